@@ -1,0 +1,66 @@
+Imports LorbeTro.LocalDatabase
+Imports LorbeTro.Models
+Imports LorbeTro.Utils
+
+Partial Friend Class MachineOptionsRepository
+    Inherits DeviceDataRepository
+
+    Private _options As List(Of OptionModel)
+    Private _command As LorbeTro.DeviceCommand.ICommand
+
+    ''' <inheritdoc />
+    Public Sub New(dbPath As String)
+        ' Both the device database path and the shared application database path go to the base
+        ' class; AppState._databasePath must already be set when this runs.
+        MyBase.New(dbPath, AppState._databasePath)
+
+        ' Options are read once, here; later changes to the MachineOptions table are not seen by
+        ' this instance.
+        Dim table As DataTable = GetTable("MachineOptions", "*", "")
+        _options = Tranfer.ConvertDataTable(Of OptionModel)(table)
+
+        _command = New LorbeTro.DeviceCommand.Command(dbPath, AppState._databasePath)
+    End Sub
+
+
+    ''' <summary>
+    ''' Returns the cached list itself, so a caller that changes it changes what this repository
+    ''' holds.
+    ''' </summary>
+    ReadOnly Property Options As List(Of OptionModel)
+        Get
+            Return _options
+        End Get
+    End Property
+
+    ReadOnly Property Command As LorbeTro.DeviceCommand.ICommand
+        Get
+            Return _command
+        End Get
+    End Property
+
+    ReadOnly Property LastEventTime As Date
+        Get
+            ' Read again on every access, so each call goes back to the stored option.
+            Dim date01 As String = GetOption("LastEventTime", EmbeddedPayload.mg(30632) <> 0)
+            If Check.IsNullOrEmpty(date01) Then
+                ' An empty or missing stored value falls back to a time relative to the current
+                ' clock.
+                date01 = DateSupport.GetDateTimeString(Now.AddDays(EmbeddedPayload.atn(30636)))
+            End If
+            Return DateSupport.ParserDateTime(date01)
+        End Get
+    End Property
+
+    ' <summary>
+    ' 同步事件延时
+    ' </summary>
+    Public ReadOnly Property Delay As Integer
+        Get
+            ' The raw option text is parsed on each read; the result for empty or non-numeric text
+            ' is whatever Check.ParserInt returns.
+            Return Check.ParserInt(GetOption("Delay", EmbeddedPayload.mg(30644) <> 0))
+        End Get
+    End Property
+
+End Class

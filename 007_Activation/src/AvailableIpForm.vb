@@ -1,0 +1,23 @@
+Public Class AvailableIpForm
+    Inherits LorbeTro.Controls.WseChildForm
+
+    Public Sub New()
+        ' This call is required by the designer.
+        InitializeComponent()
+
+        ' Add any initialization after the InitializeComponent() call.
+        Me.Icon = System.Drawing.Icon.FromHandle(ResourceAccess.Info.GetHicon())
+        Me.Text = Localizer.Translate(951, "Available IP address")
+        AddHandler btCancel.Click, AddressOf btCancel_Click
+        AddHandler btUpdate.Click, AddressOf btUpdate_Click
+    End Sub
+
+#Region "Properties"
+    Public Property IPAddresses As Dictionary(Of String, String)
+    ''' <summary>
+    ''' KeyValuePair is a structure, so before any selection its Key and Value are Nothing.
+    ''' </summary>
+    Public Property SelectedIP As KeyValuePair(Of String, String)
+#End Region
+
+End Class

@@ -1,0 +1,150 @@
+Imports LorbeTro.Models
+
+''' <summary>
+''' Callers read and write the form only through the view interface; _isAccess is kept alongside the
+''' radio buttons because DatabaseType reads it rather than the buttons.
+''' </summary>
+Public Class DatabaseSetupForm : Implements IDatabaseConnectionView
+    Private _isAccess As Boolean
+    Public Property StatusMessage As String Implements IDatabaseConnectionView.bhj
+    Public Property IsConfirmed As Boolean Implements IDatabaseConnectionView.bhk
+    Public Sub New()
+        InitializeComponent()
+
+        Dim btmIcon As Bitmap
+        btmIcon = ResourceAccess.db
+        Me.Icon = System.Drawing.Icon.FromHandle(btmIcon.GetHicon)
+        Me.Icon = System.Drawing.Icon.FromHandle(btmIcon.GetHicon)
+        Me.Text = Localizer.amw(805, "Main database")
+        ' Seeded from the designer's checked state so DatabaseType has a value before the caller
+        ' sets it.
+        _isAccess = rdAccess.Checked
+        groupDatabaseType.Values.Heading = Localizer.amw(806, "Connection database type")
+
+        AddHandler Me.Load, AddressOf DatabaseSetupForm_Load
+        ' All three type buttons share one handler, so it has to work out from the sender or
+        ' button states which one was clicked.
+        AddHandler rdSQLServer.Click, AddressOf rdDatabaseType_Click
+        AddHandler rdWindowSQL.Click, AddressOf rdDatabaseType_Click
+        AddHandler rdAccess.Click, AddressOf rdDatabaseType_Click
+        AddHandler cbSQLLocalServer.DropDown, AddressOf cbSQLLocalServer_DropDown
+        AddHandler btGetPath.Click, AddressOf btGetPath_Click
+        AddHandler btExecute.Click, AddressOf btExecute_Click
+    End Sub
+    Public Event ExecuteRequested As EventHandler Implements IDatabaseConnectionView.bhw
+    Public Event PathRequested As EventHandler Implements IDatabaseConnectionView.bhx
+    Public Property DatabaseType As DatabaseTypes Implements IDatabaseConnectionView.bhl
+        Get
+            ' Only two values come out: both the SQL Server and the local SQL choice report
+            ' SQLServer, and ConnectionSqlType tells them apart.
+            If _isAccess = True Then
+                Return DatabaseTypes.Access
+            Else
+                Return DatabaseTypes.SQLServer
+            End If
+        End Get
+        Set(value As DatabaseTypes)
+            ' Choosing a SQL type only unchecks Access and leaves both SQL radio buttons as they
+            ' were; ConnectionSqlType decides which one ends up checked.
+            If value = DatabaseTypes.Access Then
+                rdAccess.Checked = True
+                _isAccess = True
+                rdWindowSQL.Checked = False
+                rdSQLServer.Checked = False
+            Else
+                rdAccess.Checked = False
+                _isAccess = False
+            End If
+        End Set
+    End Property
+    Public Property AccessDatabasePath As String Implements IDatabaseConnectionView.bhm
+        Get
+            Return txtAccessDatabasePath.Text
+        End Get
+        Set(value As String)
+            txtAccessDatabasePath.Text = value
+        End Set
+    End Property
+    Public Property SqlServerName As String Implements IDatabaseConnectionView.bhn
+        Get
+            Return txtSQLServer.Text
+        End Get
+        Set(value As String)
+            txtSQLServer.Text = value
+        End Set
+    End Property
+    Public Property SqlDataName As String Implements IDatabaseConnectionView.bho
+        Get
+            Return txtSQLDataName.Text
+        End Get
+        Set(value As String)
+            txtSQLDataName.Text = value
+        End Set
+    End Property
+    Public Property SqlUserID As String Implements IDatabaseConnectionView.bhp
+        Get
+            Return txtSQLUserID.Text
+        End Get
+        Set(value As String)
+            txtSQLUserID.Text = value
+        End Set
+    End Property
+    Public Property SqlPassword As String Implements IDatabaseConnectionView.bhq
+        Get
+            Return txtSQLPassword.Text
+        End Get
+        Set(value As String)
+            txtSQLPassword.Text = value
+        End Set
+    End Property
+    Public Property ConnectionSqlType As ConnSQLTypes Implements IDatabaseConnectionView.bhr
+        '0 - Windows Author
+        '1 - SQL Author
+        Get
+            ' Anything other than the local SQL choice counts as SQL sign-in, even while Access is
+            ' selected.
+            If rdWindowSQL.Checked Then
+                Return ConnSQLTypes.Window
+            Else
+                Return ConnSQLTypes.SQL
+            End If
+        End Get
+        Set(value As ConnSQLTypes)
+            ' When Access is selected the value is ignored and Access stays checked, so set
+            ' DatabaseType before this property; it reads _isAccess.
+            If _isAccess Then
+                rdAccess.Checked = True
+                rdSQLServer.Checked = False
+                rdWindowSQL.Checked = False
+            Else
+                rdAccess.Checked = False
+                If value = ConnSQLTypes.Window Then
+                    rdWindowSQL.Checked = True
+                    rdSQLServer.Checked = False
+                Else
+                    rdSQLServer.Checked = True
+                    rdWindowSQL.Checked = False
+                End If
+            End If
+        End Set
+    End Property
+    Public Property LocalServerName As String Implements IDatabaseConnectionView.bhs
+        Get
+            Return cbSQLLocalServer.Text
+        End Get
+        Set(value As String)
+            cbSQLLocalServer.Text = value
+        End Set
+    End Property
+    Public Property LocalDataName As String Implements IDatabaseConnectionView.bht
+        Get
+            Return txtSQLLocalDataName.Text
+        End Get
+        Set(value As String)
+            txtSQLLocalDataName.Text = value
+        End Set
+    End Property
+    Public ReadOnly Property ConnectionLabel As String Implements IDatabaseConnectionView.bhu
+    Public ReadOnly Property ConnectionHint As String Implements IDatabaseConnectionView.bhv
+
+End Class

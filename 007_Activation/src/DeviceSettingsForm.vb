@@ -1,0 +1,282 @@
+Imports ComponentFactory.Krypton.Toolkit
+
+''' <summary>
+''' Windows Forms view behind ITreeEditorView. Apart from CurrentKey and IsModified, each
+''' property reads or writes its control directly and keeps no copy, so a read always returns
+''' what is on screen at that moment.
+''' </summary>
+Public Class DeviceSettingsForm
+    Implements ITreeEditorView
+
+    ''' <summary>
+    ''' CurrentKey and IsModified are plain stored values that no control updates; nothing in
+    ''' this class sets either one.
+    ''' </summary>
+    Public Property CurrentKey As String Implements ITreeEditorView.bhy
+
+    Public Property IsModified As Boolean Implements ITreeEditorView.bhz
+
+    Public Property SelectedNode As ComponentFactory.Krypton.Toolkit.KryptonTreeNode Implements ITreeEditorView.biv
+        Get
+            Return tvDeviceTree.SelectedNode
+        End Get
+        Set(value As ComponentFactory.Krypton.Toolkit.KryptonTreeNode)
+            tvDeviceTree.SelectedNode = value
+        End Set
+    End Property
+
+    Public Property StatusIndex As Integer Implements ITreeEditorView.bia
+        Get
+            Return cbStatus.SelectedIndex
+        End Get
+        Set(value As Integer)
+            ' Index 0 is Connected and 1 is Disconnected only because New adds them in that
+            ' order, and -1 leaves nothing selected.
+            cbStatus.SelectedIndex = value
+        End Set
+    End Property
+
+    Public Property AttLogEnabled As Boolean Implements ITreeEditorView.bib
+        Get
+            Return chkAttLog.Checked
+        End Get
+        Set(value As Boolean)
+            chkAttLog.Checked = value
+        End Set
+    End Property
+
+    Public Property OpLogEnabled As Boolean Implements ITreeEditorView.bic
+        Get
+            Return chkOpLog.Checked
+        End Get
+        Set(value As Boolean)
+            chkOpLog.Checked = value
+        End Set
+    End Property
+
+    Public Property AttPhotoEnabled As Boolean Implements ITreeEditorView.bid
+        Get
+            Return chkAttPhoto.Checked
+        End Get
+        Set(value As Boolean)
+            chkAttPhoto.Checked = value
+        End Set
+    End Property
+
+    Public Property EnrollUserEnabled As Boolean Implements ITreeEditorView.bie
+        Get
+            Return chkEnrollUser.Checked
+        End Get
+        Set(value As Boolean)
+            chkEnrollUser.Checked = value
+        End Set
+    End Property
+
+    Public Property ChgUserEnabled As Boolean Implements ITreeEditorView.bif
+        Get
+            Return chkChgUser.Checked
+        End Get
+        Set(value As Boolean)
+            chkChgUser.Checked = value
+        End Set
+    End Property
+
+    Public Property EnrollFPEnabled As Boolean Implements ITreeEditorView.big
+        Get
+            Return chkEnrollFP.Checked
+        End Get
+        Set(value As Boolean)
+            chkEnrollFP.Checked = value
+        End Set
+    End Property
+
+    Public Property ChgFPEnabled As Boolean Implements ITreeEditorView.bih
+        Get
+            Return chkChgFP.Checked
+        End Get
+        Set(value As Boolean)
+            chkChgFP.Checked = value
+        End Set
+    End Property
+
+    Public Property FPImgEnabled As Boolean Implements ITreeEditorView.bii
+        Get
+            Return chkFPImg.Checked
+        End Get
+        Set(value As Boolean)
+            chkFPImg.Checked = value
+        End Set
+    End Property
+
+    Public Property FaceEnabled As Boolean Implements ITreeEditorView.bij
+        Get
+            Return chkFACE.Checked
+        End Get
+        Set(value As Boolean)
+            chkFACE.Checked = value
+        End Set
+    End Property
+
+    Public Property UserPicEnabled As Boolean Implements ITreeEditorView.bik
+        Get
+            Return chkUserPic.Checked
+        End Get
+        Set(value As Boolean)
+            chkUserPic.Checked = value
+        End Set
+    End Property
+
+    Public Property WorkcodeEnabled As Boolean Implements ITreeEditorView.bil
+        Get
+            Return chkWorkcode.Checked
+        End Get
+        Set(value As Boolean)
+            chkWorkcode.Checked = value
+        End Set
+    End Property
+
+    Public Property ComparisonPhotoEnabled As Boolean Implements ITreeEditorView.bim
+        Get
+            Return chkComparationPhoto.Checked
+        End Get
+        Set(value As Boolean)
+            chkComparationPhoto.Checked = value
+        End Set
+    End Property
+
+    Public Property LastRecordDate As Date Implements ITreeEditorView.bin
+        Get
+            Return dtpLastRecordDate.Value
+        End Get
+        Set(value As Date)
+            dtpLastRecordDate.Value = value
+        End Set
+    End Property
+
+    Public Property ErrorDelay As Integer Implements ITreeEditorView.bio
+        Get
+            ' The control value goes through CInt, so any fractional value is rounded to the
+            ' nearest whole number, not cut off.
+            Return CInt(nmrErrorDelay.Value)
+        End Get
+        Set(value As Integer)
+            nmrErrorDelay.Value = value
+        End Set
+    End Property
+
+    Public Property Delay As Integer Implements ITreeEditorView.bip
+        Get
+            Return CInt(nmrDelay.Value)
+        End Get
+        Set(value As Integer)
+            nmrDelay.Value = value
+        End Set
+    End Property
+
+    Public Property CycleReload As Integer Implements ITreeEditorView.biq
+        Get
+            Return CInt(nmrCycleReLoad.Value)
+        End Get
+        Set(value As Integer)
+            nmrCycleReLoad.Value = value
+        End Set
+    End Property
+
+    Public Property TimeZoneIndex As Integer Implements ITreeEditorView.bir
+        Get
+            ' TimeZoneIndex goes through ComboBoxBinder in both directions instead of
+            ' SelectedIndex. Keep the getter, the setter and the list fill in New on the same
+            ' helper so the values stay consistent.
+            Return ComboBoxBinder.brv(cbTimeZone)
+        End Get
+        Set(value As Integer)
+            ComboBoxBinder.awe(cbTimeZone, value)
+        End Set
+    End Property
+
+    Public Property RegDataPriorityIndex As Integer Implements ITreeEditorView.bis
+        Get
+            Return cbRegDataPriority.SelectedIndex
+        End Get
+        Set(value As Integer)
+            ' Index 0 is Private data and 1 is General main data, following the add order in
+            ' New.
+            cbRegDataPriority.SelectedIndex = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' This is write-only, so the serial number can be shown but not read back through the
+    ''' view.
+    ''' </summary>
+    Public WriteOnly Property SerialNumber As String Implements ITreeEditorView.biu
+        Set(value As String)
+            txtSerialNumber.Text = value
+        End Set
+    End Property
+
+    Public Property DoRestart As Boolean Implements ITreeEditorView.bit
+        Get
+            Return chkDoRestart.Checked
+        End Get
+        Set(value As Boolean)
+            chkDoRestart.Checked = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' InitializeComponent has to run first, because every line after it uses controls it
+    ''' creates.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+        Me.Icon = Icon.FromHandle(ResourceAccess.dev16.GetHicon())
+        Me.Text = Localizer.amw(2, "Device")
+        ' This fills the time zone list before any TimeZoneIndex call, so the binder has items
+        ' to map against.
+        ComboBoxBinder.awe(Me.cbTimeZone)
+        ' The order of these Items.Add calls fixes what each StatusIndex value means.
+        ' Reordering them changes the meaning of stored indexes.
+        Dim statusConnected As Integer = Me.cbStatus.Items.Add(Localizer.amw(78, "Connected"))
+        Me.cbStatus.Items.Add(Localizer.amw(79, "Disconnected"))
+        ' As with status, the add order here decides what each RegDataPriorityIndex value
+        ' means.
+        Dim bssPrivateData As Integer = Me.cbRegDataPriority.Items.Add(Localizer.amw(819, "Private data"))
+        Dim bssGeneral As Integer = Me.cbRegDataPriority.Items.Add(Localizer.amw(820, "General main data"))
+        ' Every handler is attached only here. The controls are also declared WithEvents, so
+        ' adding a Handles clause for the same event would make the handler run twice.
+        AddHandler Me.Shown, AddressOf DeviceSettingsForm_Shown
+        AddHandler btUpdateParams.Click, AddressOf btUpdateParams_Click
+        AddHandler CmdAddMAC.Execute, AddressOf CmdAddMAC_Execute
+        AddHandler CmdAddProductionTime.Execute, AddressOf CmdAddProductionTime_Execute
+        AddHandler btDelete.Click, AddressOf btDelete_Click
+        AddHandler cmdOnlineLicense.Execute, AddressOf cmdOnlineLicense_Execute
+        AddHandler cmdOfflineLicense.Execute, AddressOf cmdOfflineLicense_Execute
+        AddHandler cmdAllOnlineLicense.Execute, AddressOf cmdAllOnlineLicense_Execute
+        AddHandler cmdConnectAll.Execute, AddressOf cmdConnectAll_Execute
+        AddHandler cmdDisconnectAll.Execute, AddressOf cmdDisconnectAll_Execute
+        AddHandler CmdAddOtherParameter.Execute, AddressOf CmdAddOtherParameter_Execute
+        AddHandler btDeleteAllCommand.Click, AddressOf btDeleteAllCommand_Click
+        AddHandler btGetProducTimeAndMac.Click, AddressOf btGetProducTimeAndMac_Click
+    End Sub
+
+    Public Event NodeSelected As EventHandler(Of TreeViewEventArgs) Implements ITreeEditorView.biw
+    Public Event UpdateParamsRequested As System.EventHandler Implements ITreeEditorView.bix
+    Public Event AddMacRequested As System.EventHandler Implements ITreeEditorView.biy
+    Public Event AddProductionTimeRequested As System.EventHandler Implements ITreeEditorView.biz
+    Public Event DeleteRequested As System.EventHandler Implements ITreeEditorView.bja
+    Public Event OnlineLicenseRequested As System.EventHandler Implements ITreeEditorView.bjb
+    Public Event OfflineLicenseRequested As System.EventHandler Implements ITreeEditorView.bjc
+    Public Event AllOnlineLicenseRequested As System.EventHandler Implements ITreeEditorView.bjd
+    Public Event ConnectAllRequested As System.EventHandler Implements ITreeEditorView.bje
+
+    ''' <summary>
+    ''' This uses EventHandler(Of EventArgs) where the events above use System.EventHandler. The
+    ''' arguments are the same, but the delegate types differ.
+    ''' </summary>
+    Public Event DisconnectAllRequested As EventHandler(Of System.EventArgs) Implements ITreeEditorView.bjf
+
+    Public Event AddOtherParameterRequested As EventHandler(Of System.EventArgs) Implements ITreeEditorView.bjg
+
+    Public Event DeleteAllCommandRequested As EventHandler(Of System.EventArgs) Implements ITreeEditorView.bjh
+End Class

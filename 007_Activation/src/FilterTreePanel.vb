@@ -1,0 +1,63 @@
+Imports System.ComponentModel
+Imports ComponentFactory.Krypton.Toolkit
+
+Partial Public Class FilterTreePanel
+    Private ReadOnly _renderer As IFilterableTreeRenderer
+
+    ''' <summary>
+    ''' tvDev is used from the next line on, so nh runs first. The same nh handler also runs on
+    ''' every refresh action and every selection change.
+    ''' </summary>
+    Public Sub New()
+        nh()
+        tvDev.WaterMarkText = Localizer.amw(24, "Filter")
+        _renderer = New CardDeviceAdapter()
+        AddHandler tvDev.RefreshAction, AddressOf nh
+        AddHandler Me.Load, AddressOf nm
+        AddHandler tvDev.AfterSelect, AddressOf nh
+    End Sub
+
+    Public Event NodeSelected As EventHandler(Of TreeViewEventArgs)
+
+    Public Event Refreshed As EventHandler
+
+    ''' <summary>
+    ''' DefaultValue only affects designer serialization. The property still starts False
+    ''' because that is the Boolean default.
+    ''' </summary>
+    <DefaultValue(False)>
+    Public Property IsFilterEnabled As Boolean
+
+    Public Property SelectedNode As KryptonTreeNode
+        Get
+            Return tvDev.SelectedNode
+        End Get
+        Set(value As KryptonTreeNode)
+            tvDev.SelectedNode = value
+        End Set
+    End Property
+
+    Public ReadOnly Property NodeCount As Integer
+        Get
+            Return tvDev.CountNode
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Builds a new list on each read, so changing it does not change the tree.
+    ''' </summary>
+    Public ReadOnly Property VisibleNodes As List(Of KryptonTreeNode)
+        Get
+            Dim devices = New List(Of KryptonTreeNode)()
+            Dim tvDevice = ComboBoxBinder.awe(tvDev)
+            For Each step0 In tvDevice
+                With step0
+                    ' Nodes named "0" are never returned.
+                    If .Name = "0" Then Continue For
+                    devices.Add(step0)
+                End With
+            Next step0
+            Return devices
+        End Get
+    End Property
+End Class
