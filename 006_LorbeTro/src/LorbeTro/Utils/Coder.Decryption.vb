@@ -4,7 +4,7 @@ Imports System.Text
 Namespace LorbeTro.Utils
 Partial Public Class Coder
 
-    Public Function Decrypt(ByVal cipherText As String) As String
+    Public Function DecryptString(ByVal cipherText As String) As String
         If Check.IsNullOrEmpty(cipherText) Then Return String.Empty
 
         ' Instantiate Encoding

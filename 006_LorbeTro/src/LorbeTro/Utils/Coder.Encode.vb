@@ -4,7 +4,7 @@ Imports System.Text
 Namespace LorbeTro.Utils
 Partial Public Class Coder
 
-    Public Function Encrypt(ByVal plainText As String) As String
+    Public Function EncryptString(ByVal plainText As String) As String
         If Check.IsNullOrEmpty(plainText) Then Return String.Empty
 
         ' Instantiate Encoding
