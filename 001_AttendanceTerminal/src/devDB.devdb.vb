@@ -9,17 +9,17 @@ Partial Friend Class MachineOptionsRepository
     Private _command As LorbeTro.DeviceCommand.ICommand
 
     ''' <inheritdoc />
-    Public Sub New(dbPath As String)
-        ' Both the device database path and the shared application database path go to the base
-        ' class; AppState._databasePath must already be set when this runs.
-        MyBase.New(dbPath, AppState._databasePath)
+    Public Sub New(serialNumber As String)
+        ' The terminal's serial number and the data folder go to the base class;
+        ' AppState._databasePath must already be set when this runs.
+        MyBase.New(serialNumber, AppState._databasePath)
 
         ' Options are read once, here; later changes to the MachineOptions table are not seen by
         ' this instance.
         Dim table As DataTable = GetTable("MachineOptions", "*", "")
         _options = Tranfer.ConvertDataTable(Of OptionModel)(table)
 
-        _command = New LorbeTro.DeviceCommand.Command(dbPath, AppState._databasePath)
+        _command = New LorbeTro.DeviceCommand.Command(serialNumber, AppState._databasePath)
     End Sub
 
 
@@ -42,7 +42,7 @@ Partial Friend Class MachineOptionsRepository
     ReadOnly Property LastEventTime As Date
         Get
             ' Read again on every access, so each call goes back to the stored option.
-            Dim date01 As String = GetOption("LastEventTime", EmbeddedPayload.mg(30632) <> 0)
+            Dim date01 As String = GetOptionValue("LastEventTime", EmbeddedPayload.mg(30632) <> 0)
             If Check.IsNullOrEmpty(date01) Then
                 ' An empty or missing stored value falls back to a time relative to the current
                 ' clock.
@@ -59,7 +59,7 @@ Partial Friend Class MachineOptionsRepository
         Get
             ' The raw option text is parsed on each read; the result for empty or non-numeric text
             ' is whatever Check.ParserInt returns.
-            Return Check.ParserInt(GetOption("Delay", EmbeddedPayload.mg(30644) <> 0))
+            Return Check.ParserInt(GetOptionValue("Delay", EmbeddedPayload.mg(30644) <> 0))
         End Get
     End Property
 

@@ -39,6 +39,18 @@ Namespace My
 				Return defaultInstance
 			End Get
 		End Property
+		
+		'''<summary>
+		'''  The data folder: one folder per terminal and the proxy's own store. Empty means the
+		'''  folder LorbeTroProxy in the user's home (AppState).
+		'''</summary>
+		<Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+		 Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+		Public ReadOnly Property DataDirectory() As String
+			Get
+				Return CType(Me("DataDirectory"),String)
+			End Get
+		End Property
 	End Class
 End Namespace
 
