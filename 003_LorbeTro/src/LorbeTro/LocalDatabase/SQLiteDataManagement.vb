@@ -126,18 +126,19 @@ Namespace LorbeTro.LocalDatabase
 			Dim WhileCount As Integer = 0
 			Dim ReTable As New DataSet
 
+			' Example: SelectStr "Select * from Log" with ColCondName "Id" and
+			' Operation ">" gives "Select * from Log Where (Id>@Id)". The parameter
+			' takes the column's name, so ColCondName must also work as a parameter
+			' name: a plain identifier, not a quoted or dotted one.
+			SelectStr &= " Where (" & ColCondName & Operation & "@" & ColCondName & ")"
+			' Order is pasted as SQL, e.g. "Id Desc".
+			If Check.IsNullOrEmpty(Order) = False Then SelectStr &= " Order By " & Order
+
 			Do
 				Finished = True
 				Using conn As New SQLiteConnection(ConnString)
 					Try
 						conn.Open()
-						' Example: SelectStr "Select * from Log" with ColCondName "Id" and
-						' Operation ">" gives "Select * from Log Where (Id>@Id)". The parameter
-						' takes the column's name, so ColCondName must also work as a parameter
-						' name: a plain identifier, not a quoted or dotted one.
-						SelectStr &= " Where (" & ColCondName & Operation & "@" & ColCondName & ")"
-						' Order is pasted as SQL, e.g. "Id Desc".
-						If Check.IsNullOrEmpty(Order) = False Then SelectStr &= " Order By " & Order
 
 						Dim tran As SQLiteTransaction = conn.BeginTransaction()
 						Try
@@ -203,26 +204,27 @@ Namespace LorbeTro.LocalDatabase
 			Dim WhileCount As Integer = 0
 			Dim ReTable As New DataSet
 
+			SelectStr &= " Where ("
+			For i As Integer = 0 To ColCondName.Length - 1
+				If i < ColCondName.Length - 1 Then
+					' Placeholders are numbered by position, so one column may carry
+					' two conditions. Example: {"Day","Day"} with {">=","<"} gives
+					' "Where (Day>=@0 And Day<@1)", and ColCondValue(0) and (1) bind
+					' to @0 and @1.
+					SelectStr &= ColCondName(i) & Operation(i) & "@" & i.ToString & " And "
+				Else
+					SelectStr &= ColCondName(i) & Operation(i) & "@" & i.ToString
+				End If
+			Next
+
+			SelectStr &= ")"
+			If Check.IsNullOrEmpty(Order) = False Then SelectStr &= " Order By " & Order
+
 			Do
 				Finished = True
 				Using conn As New SQLiteConnection(ConnString)
 					Try
 						conn.Open()
-						SelectStr &= " Where ("
-						For i As Integer = 0 To ColCondName.Length - 1
-							If i < ColCondName.Length - 1 Then
-								' Placeholders are numbered by position, so one column may carry
-								' two conditions. Example: {"Day","Day"} with {">=","<"} gives
-								' "Where (Day>=@0 And Day<@1)", and ColCondValue(0) and (1) bind
-								' to @0 and @1.
-								SelectStr &= ColCondName(i) & Operation(i) & "@" & i.ToString & " And "
-							Else
-								SelectStr &= ColCondName(i) & Operation(i) & "@" & i.ToString
-							End If
-						Next
-
-						SelectStr &= ")"
-						If Check.IsNullOrEmpty(Order) = False Then SelectStr &= " Order By " & Order
 
 						Using tran As SQLiteTransaction = conn.BeginTransaction()
 							Try
@@ -623,6 +625,72 @@ Namespace LorbeTro.LocalDatabase
 		End Function
 
 		''' <summary>
+		''' Conditions joined with And, bound by position as in the array form of GetTable.
+		''' </summary>
+		Public Function GetData(ByVal GetTable As String, ByVal GetArea As String, ByVal ColName As String(), ByVal Operation As String(), ByVal ColValue As Object(), Optional ByVal DefaultValue As Object = Nothing) As Object Implements ISQLiteDataManagement.GetData
+			Dim SelectStr As String = "Select " & GetArea & " from " & GetTable & " Where ("
+			For i As Integer = 0 To ColName.Length - 1
+				SelectStr &= ColName(i) & Operation(i) & "@" & i.ToString & If(i < ColName.Length - 1, " And ", ")")
+			Next
+			Dim ReTable As Object = Nothing
+
+			Dim Finished As Boolean
+			Dim WhileCount As Integer = 0
+			Do
+				Finished = True
+				Using conn As New SQLiteConnection(ConnString)
+					Try
+						conn.Open()
+						Using tran As SQLiteTransaction = conn.BeginTransaction()
+							Try
+								Dim cmd As New SQLiteCommand() With {
+									.Connection = conn,
+									.CommandText = SelectStr
+								}
+								For i As Integer = 0 To ColValue.Length - 1
+									cmd.Parameters.AddWithValue("@" & i.ToString, ColValue(i))
+								Next
+								cmd.Transaction = tran
+								ReTable = cmd.ExecuteScalar()
+
+								tran.Commit()
+							Catch ex As Exception
+								Try
+									tran.Rollback()
+								Catch ex2 As Exception
+								End Try
+
+								If ex.Message.Contains("database is locked") Then
+									System.Threading.Thread.Sleep(1000)
+									WhileCount += 1000
+									If (WhileCount > 60000) = False Then Finished = False
+								Else
+									Throw New Exception(ex.Message & vbCrLf & ConnString)
+								End If
+							End Try
+						End Using
+					Catch ex As Exception
+						If ex.Message.Contains("database is locked") Then
+							System.Threading.Thread.Sleep(30000)
+							WhileCount += 30000
+							If (WhileCount > 300000) = False Then Finished = False
+						Else
+							Throw New Exception(ex.Message & vbCrLf & ConnString)
+						End If
+					Finally
+						conn.Close()
+					End Try
+				End Using
+			Loop Until Finished = True
+
+			If Check.IsNullOrEmpty(ReTable) Then
+				Return DefaultValue
+			Else
+				Return ReTable
+			End If
+		End Function
+
+		''' <summary>
 		''' Existence is judged on the first column of the first row only. A row whose GetArea value
 		''' is NULL or empty may count as absent, depending on Check.IsNullOrEmpty.
 		''' </summary>
@@ -806,6 +874,66 @@ Namespace LorbeTro.LocalDatabase
 		End Function
 
 		''' <summary>
+		''' Inserts one row and returns ExecuteNonQuery's count, or 0 after a lock give-up.
+		''' </summary>
+		Public Function AddNew(ByVal TableName As String, ByVal ColName As String(), ByVal ColValue As Object()) As Integer Implements ISQLiteDataManagement.AddNew
+			If ColName.Length <> ColValue.Length Then Throw New Exception("Length not match!")
+
+			Dim Finished As Boolean
+			Dim WhileCount As Integer = 0
+			Dim ReVar As Integer = 0
+
+			Do
+				Finished = True
+				Using conn As New SQLiteConnection(ConnString)
+					Try
+						conn.Open()
+
+						Dim insertStr As String = SqlBuilder.GenInsertCmm(TableName, ColName)
+						Using tran As SQLiteTransaction = conn.BeginTransaction()
+							Try
+								Dim cmd As New SQLiteCommand() With {
+									.Connection = conn,
+									.CommandText = insertStr
+								}
+								SqlBuilder.GenAddParams(cmd, ColValue)
+								cmd.Transaction = tran
+								ReVar = cmd.ExecuteNonQuery()
+
+								tran.Commit()
+							Catch ex As Exception
+								Try
+									tran.Rollback()
+								Catch ex2 As Exception
+								End Try
+
+								If ex.Message.Contains("database is locked") Then
+									System.Threading.Thread.Sleep(1000)
+									WhileCount += 1000
+									If (WhileCount > 60000) = False Then Finished = False
+								Else
+									Throw New Exception(ex.Message & vbCrLf & ConnString)
+								End If
+							End Try
+						End Using
+					Catch ex As Exception
+						If ex.Message.Contains("database is locked") Then
+							System.Threading.Thread.Sleep(30000)
+							WhileCount += 30000
+							If (WhileCount > 300000) = False Then Finished = False
+						Else
+							Throw New Exception(ex.Message & vbCrLf & ConnString)
+						End If
+					Finally
+						conn.Close()
+					End Try
+				End Using
+			Loop Until Finished = True
+
+			Return ReVar
+		End Function
+
+		''' <summary>
 		''' Returns ExecuteNonQuery's count of changed rows. SqlBuilder produces the SQL text and
 		''' the parameters; this method supplies the values in ColName order.
 		''' </summary>
@@ -820,14 +948,14 @@ Namespace LorbeTro.LocalDatabase
 					Try
 						conn.Open()
 
-						Dim updateStr As String = SqlBuilder.GetUpdateStr(TableName, New String() {ColName})
+						Dim updateStr As String = SqlBuilder.GenUpdateCmm(TableName, New String() {ColName})
 						Using tran As SQLiteTransaction = conn.BeginTransaction()
 							Try
 								Dim cmd As New SQLiteCommand() With {
 									.Connection = conn,
 									.CommandText = updateStr
 								}
-								SqlBuilder.UpdateSQLStrAppendParameter(cmd, New Object() {ColValue})
+								SqlBuilder.GenAddParams(cmd, New Object() {ColValue})
 
 								cmd.Transaction = tran
 								ReVar = cmd.ExecuteNonQuery()
@@ -882,14 +1010,14 @@ Namespace LorbeTro.LocalDatabase
 					Try
 						conn.Open()
 
-						Dim updateStr As String = SqlBuilder.GetUpdateStr(TableName, ColName)
+						Dim updateStr As String = SqlBuilder.GenUpdateCmm(TableName, ColName)
 						Using tran As SQLiteTransaction = conn.BeginTransaction()
 							Try
 								Dim cmd As New SQLiteCommand() With {
 									.Connection = conn,
 									.CommandText = updateStr
 								}
-								SqlBuilder.UpdateSQLStrAppendParameter(cmd, ColValue)
+								SqlBuilder.GenAddParams(cmd, ColValue)
 
 								cmd.Transaction = tran
 								ReVar = cmd.ExecuteNonQuery()
@@ -941,14 +1069,14 @@ Namespace LorbeTro.LocalDatabase
 					Try
 						conn.Open()
 
-						Dim updateStr As String = SqlBuilder.GetUpdateStr(TableName, ColName, ColCondName, Operation)
+						Dim updateStr As String = SqlBuilder.GenUpdateCmm(TableName, ColName, ColCondName, Operation)
 						Using tran As SQLiteTransaction = conn.BeginTransaction()
 							Try
 								Dim cmd As New SQLiteCommand() With {
 									.Connection = conn,
 									.CommandText = updateStr
 								}
-								SqlBuilder.UpdateSQLStrAppendParameter(cmd, ColValue)
+								SqlBuilder.GenAddParams(cmd, ColValue)
 
 								' The condition value is bound by the column's name after the SET
 								' values, so updateStr has to contain @ColCondName for it.
@@ -1000,15 +1128,15 @@ Namespace LorbeTro.LocalDatabase
 					Try
 						conn.Open()
 
-						Dim updateStr As String = SqlBuilder.GetUpdateStr(TableName, New String() {ColName}, ColCondName, Operation)
+						Dim updateStr As String = SqlBuilder.GenUpdateCmm(TableName, New String() {ColName}, ColCondName, Operation)
 						Using tran As SQLiteTransaction = conn.BeginTransaction()
 							Try
 								Dim cmd As New SQLiteCommand() With {
 									.Connection = conn,
 									.CommandText = updateStr
 								}
-								SqlBuilder.UpdateSQLStrAppendParameter(cmd, New Object() {ColValue})
-								SqlBuilder.UpdateSQLStrAppendCondParameter(cmd, ColCondValue)
+								SqlBuilder.GenAddParams(cmd, New Object() {ColValue})
+								SqlBuilder.GenAddCondParams(cmd, ColCondValue)
 
 								cmd.Transaction = tran
 								ReVar = cmd.ExecuteNonQuery()
@@ -1061,15 +1189,15 @@ Namespace LorbeTro.LocalDatabase
 					Try
 						conn.Open()
 
-						Dim updateStr As String = SqlBuilder.GetUpdateStr(TableName, ColName, ColCondName, Operation)
+						Dim updateStr As String = SqlBuilder.GenUpdateCmm(TableName, ColName, ColCondName, Operation)
 						Using tran As SQLiteTransaction = conn.BeginTransaction()
 							Try
 								Dim cmd As New SQLiteCommand() With {
 									.Connection = conn,
 									.CommandText = updateStr
 								}
-								SqlBuilder.UpdateSQLStrAppendParameter(cmd, ColValue)
-								SqlBuilder.UpdateSQLStrAppendCondParameter(cmd, ColCondValue)
+								SqlBuilder.GenAddParams(cmd, ColValue)
+								SqlBuilder.GenAddCondParams(cmd, ColCondValue)
 
 								cmd.Transaction = tran
 								ReVar = cmd.ExecuteNonQuery()
@@ -1119,14 +1247,14 @@ Namespace LorbeTro.LocalDatabase
 					Try
 						conn.Open()
 
-						Dim updateStr As String = SqlBuilder.GetUpdateStr(TableName, New String() {ColName}, ColCondName, Operation)
+						Dim updateStr As String = SqlBuilder.GenUpdateCmm(TableName, New String() {ColName}, ColCondName, Operation)
 						Using tran As SQLiteTransaction = conn.BeginTransaction()
 							Try
 								Dim cmd As New SQLiteCommand() With {
 									.Connection = conn,
 									.CommandText = updateStr
 								}
-								SqlBuilder.UpdateSQLStrAppendParameter(cmd, New Object() {ColValue})
+								SqlBuilder.GenAddParams(cmd, New Object() {ColValue})
 
 								cmd.Parameters.AddWithValue("@" & ColCondName, ColCondValue)
 								cmd.Transaction = tran
@@ -1294,14 +1422,14 @@ Namespace LorbeTro.LocalDatabase
 					Try
 						conn.Open()
 
-						Dim deleteStr As String = SqlBuilder.GetDeleteStr(TableName, ColCondName, Operation)
+						Dim deleteStr As String = SqlBuilder.GenDeleteCmm(TableName, ColCondName, Operation)
 						Using tran As SQLiteTransaction = conn.BeginTransaction()
 							Try
 								Dim cmd As New SQLiteCommand() With {
 									.Connection = conn,
 									.CommandText = deleteStr
 								}
-								SqlBuilder.UpdateSQLStrAppendCondParameter(cmd, ColCondValue)
+								SqlBuilder.GenAddCondParams(cmd, ColCondValue)
 								cmd.Transaction = tran
 								ReVar = cmd.ExecuteNonQuery()
 
@@ -1822,6 +1950,37 @@ Namespace LorbeTro.LocalDatabase
 			Loop Until Finished = True
 
 			Return Check.ParserLong(ReVar)
+		End Function
+
+		''' <summary>
+		''' MachineOptions rows as DeviceDataRepository keeps them: an empty value is ignored, and
+		''' with Encrypted set the name and the value are stored encrypted.
+		''' </summary>
+		Public Sub SaveOption(ByVal OptionName As String, ByVal Optionvalue As String, ByVal Encrypted As Boolean) Implements ISQLiteDataManagement.SaveOption
+			If Check.IsNullOrEmpty(Optionvalue) Then Return
+			If Encrypted Then
+				Dim coder As New Coder
+				OptionName = coder.EncryptString(OptionName)
+				Optionvalue = coder.EncryptString(Optionvalue)
+			End If
+			If IsData("MachineOptions", "OptionName", "OptionName", OptionName) Then
+				Update("MachineOptions", {"OptionValue", "Encrypted"}, {Optionvalue, Encrypted}, "OptionName", OptionName)
+			Else
+				AddNew("MachineOptions", {"OptionName", "OptionValue", "Encrypted"}, {OptionName, Optionvalue, Encrypted})
+			End If
+		End Sub
+
+		Public Sub SaveOption(ByVal opt As OptionModel) Implements ISQLiteDataManagement.SaveOption
+			SaveOption(opt.OptionName, opt.OptionValue, opt.Encrypted)
+		End Sub
+
+		Public Function GetOptionValue(ByVal OptionName As String, ByVal Encrypted As Boolean) As String Implements ISQLiteDataManagement.GetOptionValue
+			If Check.IsNullOrEmpty(OptionName) Then Return String.Empty
+			Dim coder As New Coder
+			If Encrypted Then OptionName = coder.EncryptString(OptionName)
+			Dim value = GetData("MachineOptions", "OptionValue", "OptionName", OptionName, "").ToString
+			If Encrypted AndAlso Check.IsNullOrEmpty(value) = False Then value = coder.DecryptString(value)
+			Return value
 		End Function
 	End Class
 End Namespace

@@ -637,14 +637,14 @@ Namespace App.OleDbAccess
             Using Connection As New SqlConnection(_connectionStr)
                 Try
                     Connection.Open()
-                    Dim SelectStr As String = SqlBuilder.BuildDeleteStr(TableName, ColCondName, Operation)
+                    Dim SelectStr As String = SqlBuilder.GenDeleteCmm(TableName, ColCondName, Operation)
                     Dim Transact As SqlTransaction = Connection.BeginTransaction
                     Try
                         Dim SQLcomd As New SqlCommand
                         With SQLcomd
                             .Connection = Connection
                             .CommandText = SelectStr
-                            SqlBuilder.CommandAddParamValue(SQLcomd, ColCondValue)
+                            SqlBuilder.GenAddCondParams(SQLcomd, ColCondValue)
                             .Transaction = Transact
                             Dim Returns As Integer = .ExecuteNonQuery()
                             Transact.Commit()
