@@ -1,0 +1,61 @@
+Imports LorbeTro.Models
+Imports LorbeTro.Server
+Imports Newtonsoft.Json
+
+''' <summary>
+''' A manager connected over WebSocket to the proxy's port. It is sent each event that the proxy
+''' reports (ServerHost.Report); what it sends back is a DeviceCommand,
+''' {"Action":"Reboot","DeviceCoded":"<serial number>"}, which queues that command (a CommandsType
+''' name) for the terminal.
+''' </summary>
+Friend Class ManagerSocket
+    Inherits WebSocket
+    Implements IWorkerSocket
+
+    Private ReadOnly _host As ServerHost
+
+    Public Sub New(request As IHttpRequest, host As ServerHost)
+        MyBase.New(request)
+        _host = host
+    End Sub
+
+    Public Sub SendText(message As String) Implements IWorkerSocket.Send
+        Send(message, 1)
+    End Sub
+
+    Private Sub OnDeviceCommand(sender As Object, e As MessageEventArgs) Handles MyBase.Message
+        Try
+            Dim command = JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(e.Data)
+            Dim device As New MachineOptionsRepository(command("DeviceCoded"))
+            Dim created = device.Command.CreateControlCommand(CType([Enum].Parse(GetType(CommandsType), command("Action"), True), CommandsType))
+            _host.Report("CreateCmdColor", $"{device.SerialNumber}: {created.CommandValue}")
+        Catch ex As Exception
+            _host.Report("ErrorColor", $"Manager's command {e.Data}: {ex.Message}")
+        End Try
+    End Sub
+End Class
+
+Partial Friend Module PendingItemRegistry
+
+    Friend Sub Add(item As IWorkerSocket)
+        SyncLock _syncRoot
+            PendingItems.Add(item)
+        End SyncLock
+    End Sub
+
+    ''' <summary>
+    ''' Sends the message to every connected manager; one that is gone is left for the client
+    ''' monitor to drop.
+    ''' </summary>
+    Friend Sub SendToAll(message As String)
+        SyncLock _syncRoot
+            For Each item In PendingItems
+                Try
+                    item.Send(message)
+                Catch ex As Exception
+                End Try
+            Next
+        End SyncLock
+    End Sub
+
+End Module
