@@ -204,11 +204,11 @@ Namespace LorbeTro.MainDatabase
         End Function
 
         Function DropTable(tableName As String) As Boolean Implements IDataManagement.DropTable
-            Throw New NotImplementedException
+            Return _wisedata.DropTable(tableName)
         End Function
 
         Public Sub BulkInsertDataTable(tableName As String, table As DataTable) Implements IDataManagement.BulkInsertDataTable
-            Throw New NotImplementedException
+            _wisedata.BulkInsertDataTable(tableName, table)
         End Sub
 
         ''' <summary>
