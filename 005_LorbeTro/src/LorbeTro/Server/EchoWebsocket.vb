@@ -11,7 +11,7 @@ Namespace LorbeTro.Server
         ''' <summary>
         ''' Replies to every text message with "Server Side: " prepended; RawData is ignored.
         ''' </summary>
-        Private Sub OnMessageReceived(ByVal sender As Object, ByVal e As MessageEventArgs) Handles MyBase.OnMessage
+        Private Sub OnMessageReceived(ByVal sender As Object, ByVal e As MessageEventArgs) Handles MyBase.Message
             Dim readString = "Server Side: " & e.Data
             Send(readString, Core.EmbeddedResource.ll(42044))
         End Sub

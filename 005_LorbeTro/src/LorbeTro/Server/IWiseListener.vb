@@ -27,6 +27,10 @@ Namespace LorbeTro.Server
         ''' </summary>
         Event OnContext As EventHandler(Of ContextEventArgs)
         ''' <summary>
+        ''' Reports the listener's errors to its host.
+        ''' </summary>
+        Event OnError As EventHandler(Of ErrorEventArgs)
+        ''' <summary>
         ''' 停止监听
         ''' </summary>
         Sub [Stop]()

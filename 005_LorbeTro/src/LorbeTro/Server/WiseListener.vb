@@ -56,6 +56,25 @@ Namespace LorbeTro.Server
         ''' </summary>
         Public Event OnContext As EventHandler(Of ContextEventArgs) Implements IWiseListener.OnContext
 
+        ''' <summary>
+        ''' Reports the listener's errors to its host, on the listener's own threads.
+        ''' </summary>
+        Public Event OnError As EventHandler(Of ErrorEventArgs) Implements IWiseListener.OnError
+
+        ''' <summary>
+        ''' Creates the listener for the given settings and starts its listening thread.
+        ''' </summary>
+        Public Sub New(serverInfo As ServerInfomation)
+            Me.ServerInfo = serverInfo
+            Me.IsListening = True
+            Me.NewThread = New Thread(AddressOf Me.Start) With {.IsBackground = True}
+            Me.NewThread.Start()
+        End Sub
+
+        Private Sub ErrorReporting(message As String)
+            RaiseEvent OnError(Me, New ErrorEventArgs(message))
+        End Sub
+
         Private Sub Accept()
             Dim ip As IPAddress = IPAddress.Parse("127.0.0.1")
             Dim ipe As IPEndPoint = New IPEndPoint(ip, Me.ServerInfo.Port)
