@@ -28,9 +28,9 @@ Partial Friend Class HttpRequestHandler
     End Property
 
     ''' <summary>
-    ''' Where each step is reported: the server parameter that names its colour, and its text.
+    ''' The server that each step is reported to.
     ''' </summary>
-    Public Property Report As Action(Of String, String)
+    Public Property Host As ServerHost
 
     ''' <summary>
     ''' Each kind of record that a terminal uploads: its table, the colour it is reported in, and
@@ -67,9 +67,9 @@ Partial Friend Class HttpRequestHandler
     ''' </summary>
     Public Sub Handle()
         Dim sn = Request.QueryString("SN")
-        Report("RequestColor", $"{Request.HttpMethod} {Request.RawUrl}")
+        Host.Report("RequestColor", $"{Request.HttpMethod} {Request.RawUrl}")
         If Check.IsNullOrEmpty(sn) Then
-            Report("ErrorColor", "No serial number: " & Request.RawUrl)
+            Host.Report("ErrorColor", "No serial number: " & Request.RawUrl)
             Request.GetResponse().SendToBrowser("ERROR: no SN", HttpStatusCode.BadRequest)
             Return
         End If
@@ -134,7 +134,7 @@ Partial Friend Class HttpRequestHandler
             If record(0) = "USER" Then device.Delete("UserInfo", "PIN", values(0))
             device.AddNew(layout(0), columns.ToArray(), values.ToArray())
             count += 1
-            Report(layout(1), $"{device.SerialNumber} {record(0)}: {String.Join(" ", values.Take(2))}")
+            Host.Report(layout(1), $"{device.SerialNumber} {record(0)}: {String.Join(" ", values.Take(2))}")
             ' A picture also goes to the managers as BinaryPayload: {"type":"<PIN>","data":"<Base64>"}.
             If columns.Last().EndsWith("Content") Then PendingItemRegistry.SendToAll(JsonConvert.SerializeObject(New With {.type = values(0), .data = values.Last()}))
         Next
@@ -145,13 +145,14 @@ Partial Friend Class HttpRequestHandler
 
     ''' <summary>
     ''' Hands out the terminal's commands not yet sent, oldest first, one a line, and marks them
-    ''' sent.
+    ''' sent. CommandValue is text in a BLOB column, so it is read as text.
     ''' </summary>
     Private Function HandOutCommands(device As MachineOptionsRepository) As String
-        Dim commands = Tranfer.ConvertDataTable(Of CommandEventModel)(device.GetTable("Command", "*", "Sent", 0, "=", "ID"))
-        For Each command In commands
-            device.Update("Command", "Sent", 1, "ID", command.ID)
-            Report("SendCmdColor", $"{device.SerialNumber}: {command.CommandValue}")
+        Dim commands = Tranfer.ConvertDataTable(Of CommandEventModel)(device.GetTableByStr("Command",
+            "Select ID, CAST(CommandValue AS TEXT) AS CommandValue From Command", "Sent", 0, "=", "ID"))
+        For Each cmd In commands
+            device.Update("Command", "Sent", 1, "ID", cmd.ID)
+            Host.Report("SendCmdColor", $"{device.SerialNumber}: {cmd.CommandValue}")
         Next
         Return If(commands.Count = 0, "OK", String.Join(vbLf, commands.Select(Function(c) c.CommandValue)) & vbLf)
     End Function
@@ -167,7 +168,7 @@ Partial Friend Class HttpRequestHandler
             If Not fields.ContainsKey("ID") Then Continue For
             Dim reply As New ReplyCommandModel With {.ID = Check.ParserInt(fields("ID")), .Return = Check.ParserInt(fields("Return")), .CMD = fields("CMD")}
             device.Update("Command", "CommandObject", JsonConvert.SerializeObject(reply), "ID", reply.ID)
-            Report("ResultCmdColor", $"{device.SerialNumber}: command {reply.ID} returned {reply.Return} ({reply.CMD})")
+            Host.Report("ResultCmdColor", $"{device.SerialNumber}: command {reply.ID} returned {reply.Return} ({reply.CMD})")
         Next
         Return "OK"
     End Function

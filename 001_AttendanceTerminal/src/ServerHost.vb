@@ -63,7 +63,7 @@ Public Class ServerHost
             Return
         End If
         Try
-            Dim handler As New HttpRequestHandler With {.Request = request, .Report = AddressOf Report}
+            Dim handler As New HttpRequestHandler With {.Request = request, .Host = Me}
             handler.Handle()
         Catch ex As Exception
             Report("ErrorColor", $"{request.RawUrl}: {ex.Message}")

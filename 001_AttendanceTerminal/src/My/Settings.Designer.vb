@@ -52,7 +52,6 @@ Namespace My
 			End Get
 		End Property
 	End Class
-End Namespace
 
 
 <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
@@ -67,3 +66,4 @@ Friend Module SettingsAccess
 		End Get
 	End Property
 End Module
+End Namespace
