@@ -8,9 +8,9 @@ Friend Module EmbeddedPayload
             Case 32308, 32944, 33220, 33416, 33612, 34988 : Return 0  ' each main-database queue starts idle
             Case 30632, 30644 : Return 0                              ' LastEventTime, Delay: stored plain, as 003 stores them
             Case 35452 : Return 1                                     ' SyncWorker on
-            Case 36784 : Return 60                                    ' PeriodicSyncRepository interval
-            Case 36788 : Return 0                                     ' periodic sync off until set
-            Case 36964 : Return 0                                     ' PollingWorker off: no SDK-polled terminal here
+            Case 36784 : Return 60                                    ' PeriodicSyncRepository interval, minutes
+            Case 36788 : Return 1                                     ' periodic sync on
+            Case 36964 : Return 1                                     ' PollingWorker on
             Case 37112 : Return 1                                     ' ZkemMachineModel: machine number 1
         End Select
         Throw New ArgumentOutOfRangeException(NameOf(offset))

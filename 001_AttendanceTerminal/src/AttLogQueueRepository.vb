@@ -28,4 +28,20 @@ Partial Friend Class AttLogQueueRepository
     Private _isBusy As Boolean
     Private ReadOnly _queue As Queue(Of KeyValuePair(Of String, List(Of AttLogModel)))
 
+    Public Property Host As ServerHost
+
+    Public Sub Push(serialNumber As String, logs As List(Of AttLogModel)) Implements IAttLogPush.Push
+        Enqueue(_queue, _queueLock, _isBusy, New KeyValuePair(Of String, List(Of AttLogModel))(serialNumber, logs), AddressOf Drain)
+    End Sub
+
+    Private Sub Drain(state As Object)
+        SyncLock _writeLock
+            Dim batch As KeyValuePair(Of String, List(Of AttLogModel)) = Nothing
+            Do While Dequeue(_queue, _queueLock, _isBusy, batch)
+                Write(Me, Host, "AttlogColor", "AttLog", {"SN", "Pin", "TimeStr", "Status", "Verify", "Workcode"}, 3,
+                      batch.Value.Select(Function(log) New Object() {batch.Key, log.Pin, log.TimeStr, log.Status, log.Verify, log.Workcode}))
+            Loop
+        End SyncLock
+    End Sub
+
 End Class

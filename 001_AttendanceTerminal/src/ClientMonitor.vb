@@ -12,4 +12,24 @@ Partial Friend Class ClientMonitor
 
     Public Property NewThread As Thread
 
+    ''' <summary>
+    ''' Every second, drops the connected managers whose connection is gone.
+    ''' </summary>
+    Private Sub WatchClients()
+        Do
+            PendingItemRegistry.DropGone()
+            Thread.Sleep(1000)
+        Loop
+    End Sub
+
 End Class
+
+Partial Friend Module PendingItemRegistry
+
+    Friend Sub DropGone()
+        SyncLock _syncRoot
+            PendingItems.RemoveAll(Function(item) Not item.Connected)
+        End SyncLock
+    End Sub
+
+End Module

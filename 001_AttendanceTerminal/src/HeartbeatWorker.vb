@@ -1,4 +1,6 @@
 Imports System.Threading
+Imports LorbeTro.LocalDatabase
+Imports LorbeTro.Utils
 
 Partial Friend Class HeartbeatWorker
 
@@ -9,4 +11,44 @@ Partial Friend Class HeartbeatWorker
 
     Public Property NewThread As Thread
 
+    Public Property Host As ServerHost
+
+    ''' <summary>
+    ''' Every second while the server runs: a terminal is online while its last request is no older
+    ''' than its Delay option (seconds). Each change of state is reported and written to the
+    ''' terminal's DeviceLog: the time, the state (1 online, 0 offline) and the seconds since the
+    ''' terminal's last request.
+    ''' </summary>
+    Private Sub HeartbeatLoop()
+        Host.Report("RequestColor", "Heartbeat worker started")
+        Do While Host.IsRunning
+            For Each sn In ServerHost.Terminals()
+                Try
+                    Dim device As New MachineOptionsRepository(sn)
+                    Dim passed = CInt((Now - device.LastEventTime).TotalSeconds)
+                    Dim state = If(passed <= device.Delay, 1, 0)
+                    Dim log As New DeviceLogRepository(sn)
+                    Dim last = log.GetTableByStr("DeviceLog", "Select LogState From DeviceLog Order By ID Desc Limit 1")
+                    If last.Rows.Count > 0 AndAlso Check.ParserInt(last.Rows(0)(0)) = state Then Continue For
+                    log.AddNew("DeviceLog", {"LogTime", "LogState", "PassedTime"}, {DateSupport.GetDateTimeString(Now), state, passed})
+                    Host.Report(If(state = 1, "RequestColor", "ErrorColor"), $"{sn}: {If(state = 1, "online", "offline")}, last request {passed} s ago")
+                Catch ex As Exception
+                    Host.Report("ErrorColor", $"{sn}: heartbeat: {ex.Message}")
+                End Try
+            Next
+            Thread.Sleep(1000)
+        Loop
+    End Sub
+
+End Class
+
+''' <summary>
+''' The DeviceLog table of a terminal's file.
+''' </summary>
+Friend Class DeviceLogRepository
+    Inherits DeviceDataRepository
+
+    Public Sub New(serialNumber As String)
+        MyBase.New(serialNumber, AppState._databasePath)
+    End Sub
 End Class

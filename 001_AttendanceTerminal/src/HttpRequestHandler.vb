@@ -74,6 +74,7 @@ Partial Friend Class HttpRequestHandler
             Return
         End If
         Dim device As New MachineOptionsRepository(sn)
+        device.SaveOption("LastEventTime", DateSupport.GetDateTimeString(Now), EmbeddedPayload.mg(30632) <> 0)
         Dim answer As String
         Select Case Request.AbsolutePath.ToLowerInvariant()
             Case "/iclock/cdata"
@@ -133,11 +134,13 @@ Partial Friend Class HttpRequestHandler
             ' A user sent again replaces the stored one.
             If record(0) = "USER" Then device.Delete("UserInfo", "PIN", values(0))
             device.AddNew(layout(0), columns.ToArray(), values.ToArray())
+            Keep(record(0), columns, values)
             count += 1
             Host.Report(layout(1), $"{device.SerialNumber} {record(0)}: {String.Join(" ", values.Take(2))}")
             ' A picture also goes to the managers as BinaryPayload: {"type":"<PIN>","data":"<Base64>"}.
             If columns.Last().EndsWith("Content") Then PendingItemRegistry.SendToAll(JsonConvert.SerializeObject(New With {.type = values(0), .data = values.Last()}))
         Next
+        PushStored(device.SerialNumber)
         Dim stamp As String = Nothing
         If Stamps.TryGetValue(table, stamp) Then device.SaveOption(stamp, If(Request.QueryString("Stamp"), Request.QueryString("OpStamp")), False)
         Return "OK: " & count

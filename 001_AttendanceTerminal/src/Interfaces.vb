@@ -1,23 +1,29 @@
+Imports LorbeTro.Models
+
 ' The interfaces that the proxy's classes implement, each with the members that its implementers
 ' and callers use.
 
 ''' <summary>
-''' The queues to the main database, one for each kind of upload (their members come with the
-''' queues' drains).
+''' The queues to the main database, one for each kind of upload.
 ''' </summary>
 Friend Interface IAttLogPush
+    Sub Push(serialNumber As String, logs As List(Of AttLogModel))
 End Interface
 
 Friend Interface IUserPush
+    Sub Push(users As List(Of UserModel))
 End Interface
 
 Friend Interface IFpPush
+    Sub Push(templates As List(Of TemplateModel))
 End Interface
 
 Friend Interface IBioDataPush
+    Sub Push(templates As List(Of UnifiedTemplateModel))
 End Interface
 
 Friend Interface IBioPhotoPush
+    Sub Push(photo As BioPhotoModel)
 End Interface
 
 Friend Interface ITemplateQuery
@@ -45,6 +51,7 @@ End Interface
 ''' </summary>
 Friend Interface IWorkerSocket
     Sub Send(message As String)
+    ReadOnly Property Connected As Boolean
 End Interface
 
 ' Contexts.vb

@@ -23,6 +23,15 @@ Friend Class ManagerSocket
         Send(message, 1)
     End Sub
 
+    ''' <summary>
+    ''' False once the connection is closed, by either side, or a send has failed.
+    ''' </summary>
+    Public ReadOnly Property Connected As Boolean Implements IWorkerSocket.Connected
+        Get
+            Return Request.SocketClient.Connected
+        End Get
+    End Property
+
     Private Sub OnDeviceCommand(sender As Object, e As MessageEventArgs) Handles MyBase.Message
         Try
             Dim command = JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(e.Data)

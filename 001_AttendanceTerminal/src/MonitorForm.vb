@@ -18,6 +18,7 @@ Partial Public Class MonitorForm
         _hostWorker = New HostWorker()
         _hostWorker.NewThread.Start()
         _clientMonitor = New ClientMonitor()
+        _clientMonitor.NewThread.IsBackground = True
         _clientMonitor.NewThread.Start()
     End Sub
 

@@ -40,4 +40,26 @@ Partial Friend Class PeriodicSyncRepository
 
     Public Property NewThread As Thread
 
+    Public Property Host As ServerHost
+
+    ''' <summary>
+    ''' While the periodic sync is on and the server runs, runs a sync (SyncWorker) every _interval
+    ''' minutes, the first one an interval after the start, which has its own.
+    ''' </summary>
+    Private Sub PeriodicLoop()
+        If Not _enabled Then Return
+        Host.Report("RequestColor", $"Periodic sync started: every {_interval} minutes")
+        _nextRunTime = Now.AddMinutes(_interval)
+        Do While Host.IsRunning
+            If Now >= _nextRunTime Then
+                _lastRunTime = Now
+                _nextRunTime = _lastRunTime.AddMinutes(_interval)
+                Dim sync As New SyncWorker With {.Host = Host}
+                sync.NewThread.Start()
+                sync.NewThread.Join()
+            End If
+            Thread.Sleep(1000)
+        Loop
+    End Sub
+
 End Class

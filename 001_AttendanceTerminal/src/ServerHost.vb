@@ -3,7 +3,7 @@ Imports LorbeTro.Server
 Imports LorbeTro.Utils
 Imports Newtonsoft.Json
 
-Public Class ServerHost
+Partial Public Class ServerHost
 
     Private _listener As IWiseListener
     Private _serverThread As Thread
@@ -49,6 +49,7 @@ Public Class ServerHost
         AddHandler _listener.OnError, Sub(sender, e) Report("ErrorColor", e.Message)
         _isRunning = True
         Report("RequestColor", $"{info.ServerName}: listener started on port {info.Port}")
+        StartWorkers()
     End Sub
 
     ''' <summary>

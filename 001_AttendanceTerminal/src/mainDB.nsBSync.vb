@@ -26,4 +26,20 @@ Partial Friend Class UnifiedTemplateQueueRepository
     Private _isBusy As Boolean
     Private _queue As Queue(Of List(Of UnifiedTemplateModel))
 
+    Public Property Host As ServerHost
+
+    Public Sub Push(templates As List(Of UnifiedTemplateModel)) Implements IBioDataPush.Push
+        Enqueue(_queue, _queueLock, _isBusy, templates, AddressOf Drain)
+    End Sub
+
+    Private Sub Drain(state As Object)
+        SyncLock _writeLock
+            Dim templates As List(Of UnifiedTemplateModel) = Nothing
+            Do While Dequeue(_queue, _queueLock, _isBusy, templates)
+                Write(Me, Host, "RegisteredDataColor", "BioTemplate", {"Pin", "BioType", "BioNo", "BioIndex", "Valid", "Duress", "MajorVer", "MinorVer", "BioFormat", "Tmp"}, 4,
+                      templates.Select(Function(t) New Object() {t.Pin, CInt(t.BioType), t.BioNo, t.BioIndex, t.Valid, t.Duress, t.MajorVer, t.MinorVer, t.BioFormat, t.Tmp}))
+            Loop
+        End SyncLock
+    End Sub
+
 End Class

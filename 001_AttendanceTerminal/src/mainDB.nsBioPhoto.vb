@@ -26,4 +26,20 @@ Partial Friend Class BioPhotoQueueRepository
     Private _isBusy As Boolean
     Private _queue As Queue(Of BioPhotoModel)
 
+    Public Property Host As ServerHost
+
+    Public Sub Push(photo As BioPhotoModel) Implements IBioPhotoPush.Push
+        Enqueue(_queue, _queueLock, _isBusy, photo, AddressOf Drain)
+    End Sub
+
+    Private Sub Drain(state As Object)
+        SyncLock _writeLock
+            Dim photo As BioPhotoModel = Nothing
+            Do While Dequeue(_queue, _queueLock, _isBusy, photo)
+                Write(Me, Host, "RegisteredDataColor", "BioPhoto", {"Pin", "BioType", "FileName", "BioSize", "BioContent"}, 2,
+                      {New Object() {photo.Pin, CInt(photo.BioType), photo.FileName, photo.BioSize, photo.BioContent}})
+            Loop
+        End SyncLock
+    End Sub
+
 End Class

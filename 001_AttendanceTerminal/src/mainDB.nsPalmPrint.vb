@@ -26,4 +26,20 @@ Partial Friend Class TemplateBackupQueueRepository
     Private _isBusy As Boolean
     Private _queue As Queue(Of List(Of TemplateModel))
 
+    Public Property Host As ServerHost
+
+    Public Sub Push(templates As List(Of TemplateModel)) Implements IFpPush.Push
+        Enqueue(_queue, _queueLock, _isBusy, templates, AddressOf Drain)
+    End Sub
+
+    Private Sub Drain(state As Object)
+        SyncLock _writeLock
+            Dim templates As List(Of TemplateModel) = Nothing
+            Do While Dequeue(_queue, _queueLock, _isBusy, templates)
+                Write(Me, Host, "RegisteredDataColor", "Face", {"Pin", "TmpIndex", "TmpSize", "Valid", "Tmp"}, 2,
+                      templates.Select(Function(t) New Object() {t.Pin, t.TmpIndex, t.TmpSize, t.Valid, t.Tmp}))
+            Loop
+        End SyncLock
+    End Sub
+
 End Class

@@ -26,4 +26,20 @@ Partial Friend Class UserQueueRepository
     Private _isBusy As Boolean
     Private _queue As Queue(Of List(Of UserModel))
 
+    Public Property Host As ServerHost
+
+    Public Sub Push(users As List(Of UserModel)) Implements IUserPush.Push
+        Enqueue(_queue, _queueLock, _isBusy, users, AddressOf Drain)
+    End Sub
+
+    Private Sub Drain(state As Object)
+        SyncLock _writeLock
+            Dim users As List(Of UserModel) = Nothing
+            Do While Dequeue(_queue, _queueLock, _isBusy, users)
+                Write(Me, Host, "UserInfoColor", "UserInfo", {"Pin", "Name", "Pri", "Passwd", "Card", "Grp", "TZ", "Verify", "ViceCard"}, 1,
+                      users.Select(Function(u) New Object() {u.Pin, u.Name, u.Pri, u.Passwd, u.Card, u.Grp, u.TZ, u.Verify, u.ViceCard}))
+            Loop
+        End SyncLock
+    End Sub
+
 End Class
