@@ -1,6 +1,9 @@
 Imports System.IO
 Imports System.Threading
 
+' The tests drive the workers through the program's own classes.
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Tests")>
+
 Partial Public Class ServerHost
 
     ''' <summary>
