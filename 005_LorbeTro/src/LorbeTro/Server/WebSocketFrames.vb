@@ -15,8 +15,8 @@ Namespace LorbeTro.Server
         Private ReadOnly _stream As Stream
 
         ''' <summary>
-        ''' Takes over the request's connection. The handshake, Open, Message and Closed all happen
-        ''' on a background thread, so the caller's thread returns at once. The connection's
+        ''' Takes over the request's connection and answers the handshake. Open, Message and Closed
+        ''' happen on a background thread, so the caller's thread returns at once. The connection's
         ''' receive timeout stays only when ServerInfo.TimeOutWebsocket is set.
         ''' </summary>
         Protected Sub New(request As IHttpRequest)
@@ -24,6 +24,11 @@ Namespace LorbeTro.Server
             syncRoot = New Object
             _stream = If(CType(request.SSlStream, Stream), request.Stream)
             If Not request.ServerInfo.TimeOutWebsocket Then request.SocketClient.ReceiveTimeout = 0
+            ' The handshake answer goes out before the constructor returns, so that no frame sent
+            ' from another thread can come before it.
+            Dim answer = "HTTP/1.1 101 Switching Protocols" & vbCrLf & "Upgrade: websocket" & vbCrLf & "Connection: Upgrade" & vbCrLf &
+                "Sec-WebSocket-Accept: " & CreateResponseKey(Request.Sec_WebSocket_Key) & vbCrLf & vbCrLf
+            WriteBytes(Encoding.ASCII.GetBytes(answer))
             Dim reader As New Thread(AddressOf Me.Run) With {.IsBackground = True}
             reader.Start()
         End Sub
@@ -42,14 +47,11 @@ Namespace LorbeTro.Server
         End Function
 
         ''' <summary>
-        ''' Answers the handshake, raises Open, then reads frames until a close frame or an error;
+        ''' Raises Open, then reads frames until a close frame or an error;
         ''' fragments are joined into one Message. Closed is raised last in every case.
         ''' </summary>
         Private Sub Run()
             Try
-                Dim answer = "HTTP/1.1 101 Switching Protocols" & vbCrLf & "Upgrade: websocket" & vbCrLf & "Connection: Upgrade" & vbCrLf &
-                    "Sec-WebSocket-Accept: " & CreateResponseKey(Request.Sec_WebSocket_Key) & vbCrLf & vbCrLf
-                WriteBytes(Encoding.ASCII.GetBytes(answer))
                 RaiseEvent Open(Me, EventArgs.Empty)
                 Dim message As New MemoryStream
                 Dim messageOpcode As Integer = 0
