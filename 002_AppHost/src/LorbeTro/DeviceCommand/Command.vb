@@ -84,15 +84,15 @@ Public Class Command
     End Function
 
     ''' <summary>
-    ''' An option's row is named in plain text unless it was stored encrypted (DefaultOptions and
-    ''' SaveOption decide), so the plain row's presence tells which form to read and write.
+    ''' The options are stored plain: DefaultOptions' Encrypted flags are 0, and the proxy saves what
+    ''' the terminal reports plain.
     ''' </summary>
     Private Function OptionValue(name As String) As String
-        Return GetOptionValue(name, Not IsData("MachineOptions", "OptionName", "OptionName", name))
+        Return GetOptionValue(name, False)
     End Function
 
     Private Sub SetOptionValue(name As String, value As String)
-        SaveOption(name, value, Not IsData("MachineOptions", "OptionName", "OptionName", name))
+        SaveOption(name, value, False)
     End Sub
 
     Public ReadOnly Property PushVer As Version Implements ICommand.PushVer
