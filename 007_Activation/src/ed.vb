@@ -121,25 +121,21 @@ Interface IPageItemView
 End Interface
 
 Interface IDatabaseConnectionView
-    Property Host As String
-    Property UseSsl As Boolean
-    Property DatabaseType As DatabaseTypes
-    Property Server As String
-    Property Database As String
-    Property UserName As String
-    Property Password As String
-    Property ConnectionString As String
-    Property SqlConnectionType As ConnSQLTypes
-    Property ServiceName As String
-    Property Instance As String
-    ReadOnly Property ValidationMessage() As String
-    ReadOnly Property StatusText() As String
-    Sub ApplySettings()
-    Sub TestConnection()
-    Sub Connect()
-    Event Connected As EventHandler
-    Event Disconnected As EventHandler
-    Sub Disconnect()
+    Property bhj As String
+    Property bhk As Boolean
+    Property bhl As DatabaseTypes
+    Property bhm As String
+    Property bhn As String
+    Property bho As String
+    Property bhp As String
+    Property bhq As String
+    Property bhr As ConnSQLTypes
+    Property bhs As String
+    Property bht As String
+    ReadOnly Property bhu As String
+    ReadOnly Property bhv As String
+    Event bhw As EventHandler
+    Event bhx As EventHandler
 End Interface
 
 Interface ITreeEditorView
@@ -245,47 +241,42 @@ Interface IDeviceFormView
 End Interface
 
 Interface IConnectionConfigView
-    Property HostName As String
-    Property IsTrusted As Boolean
-    Property UseProxy As Boolean
-    Property ProxyHost As String
-    Property ProxyPort As String
-    Property ProxyUser As String
-    Property ProxyPassword As String
-    Property Endpoint As String
-    Property ApiKey As String
-    Property Token As String
-    Property Region As String
-    Property Protocol As String
-    Property TimeoutSeconds As Integer
-    Property CertificatePath As String
-    Event ConfigChanged As EventHandler
-    Event ConfigReset As EventHandler
-    Sub LoadConfig()
-    Sub SaveConfig()
-    Sub ValidateConfig()
+    Property bke As String
+    Property bkf As Boolean
+    Property bkg As Boolean
+    Property bkh As String
+    Property bki As String
+    Property bkj As String
+    Property bkk As String
+    Property bkl As String
+    Property bkm As String
+    Property bkn As String
+    Property bko As String
+    Property bkp As String
+    Property bkq As Integer
+    Property bkr As String
+    Event bks As EventHandler
+    Event bkt As EventHandler
 End Interface
 
 Interface IPageSettingsView
-    Property Theme As String
-    Property ShowGrid As Boolean
-    Property ShowHeaders As Boolean
-    Property Layout As String
-    Property FontSize As Integer
-    Property Language As String
-    Property AutoRefresh As Boolean
-    Property RefreshInterval As Integer
-    Property PageCount As Integer
-    Property MaxRows As Integer
-    Property EnableSorting As Boolean
-    Property ColumnWidth As Integer
-    Property ShowIcons As Boolean
-    Property Compact As Boolean
-    Event SettingsChanged As EventHandler
-    Event ThemeChanged As EventHandler
-    Event LayoutChanged As EventHandler
-    Sub ExportSettings()
-    Sub ImportSettings()
+    Property bku As String
+    Property bkv As Boolean
+    Property bkw As Boolean
+    Property bkx As String
+    Property bky As Integer
+    Property bkz As String
+    Property bla As Boolean
+    Property blb As Integer
+    Property blc As Integer
+    Property bld As Integer
+    Property ble As Boolean
+    Property blf As Integer
+    Property blg As Boolean
+    Property blh As Boolean
+    Event bli As EventHandler
+    Event blj As EventHandler
+    Event blk As EventHandler
 End Interface
 
 ''' <summary>
