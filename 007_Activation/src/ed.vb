@@ -102,22 +102,12 @@ Public Interface IDeviceCommandSink
 End Interface
 
 Interface IPageItemView
-    Property Title As String
-    Property IsSelected As Boolean
-    Property Tags As List(Of String)
-    Property IsEnabled As Boolean
+    Property bhe As String
+    Property bhf As Boolean
+    Property bhg As List(Of String)
+    Property bhh As Boolean
 
-    Sub Reload()
-    Sub Clear()
-    Sub Close()
-    ''' <summary>
-    ''' A WinForms ListViewItem can belong to only one ListView at a time; adding an item that
-    ''' another list already owns throws ArgumentException.
-    ''' </summary>
-    Sub AddItem(ByVal item As ListViewItem)
-
-
-    Event SelectionChanged As EventHandler
+    Event bhi As EventHandler
 End Interface
 
 Interface IDatabaseConnectionView
@@ -143,65 +133,53 @@ Interface IDatabaseConnectionView
 End Interface
 
 Interface ITreeEditorView
-    Property Caption As String
-    Property IsExpanded As Boolean
-    Property Depth As Integer
-    Property IsChecked As Boolean
-    Property IsVisible As Boolean
-    Property IsReadOnly As Boolean
-    Property IsEditable As Boolean
-    Property IsRequired As Boolean
-    Property IsDirty As Boolean
-    Property IsLocked As Boolean
-    Property IsHighlighted As Boolean
-    Property IsSelectable As Boolean
-    Property IsCollapsible As Boolean
-    Property IsSorted As Boolean
-    Property IsFiltered As Boolean
-    Property LastModified As DateTime
-    Property RowIndex As Integer
-    Property ColumnIndex As Integer
-    Property PageIndex As Integer
-    Property PageSize As Integer
-    Property TotalCount As Integer
-    Property HasChanges As Boolean
+    Property bhy As String
+    Property bhz As Boolean
+    Property bia As Integer
+    Property bib As Boolean
+    Property bic As Boolean
+    Property bid As Boolean
+    Property bie As Boolean
+    Property bif As Boolean
+    Property big As Boolean
+    Property bih As Boolean
+    Property bii As Boolean
+    Property bij As Boolean
+    Property bik As Boolean
+    Property bil As Boolean
+    Property bim As Boolean
+    Property bin As DateTime
+    Property bio As Integer
+    Property bip As Integer
+    Property biq As Integer
+    Property bir As Integer
+    Property bis As Integer
+    Property bit As Boolean
     ''' <summary>
-    ''' FilterText is WriteOnly, so callers that need the current filter must keep their own copy.
+    ''' biu is WriteOnly, so callers that need the serial number must keep their own copy.
     ''' </summary>
-    WriteOnly Property FilterText As String
-    Property RootNode As KryptonTreeNode
-    Sub ResetView()
-    Sub LoadTextPairs(ByVal nodeAccessVisible As Boolean, ByVal cameras As List(Of TextPairModel))
-    Sub RefreshTree()
-    Sub ApplyFilter(ByVal value As String)
-    Function GetCheckedPaths() As List(Of String)
-    Sub RenameNode(ByVal deviceGroup As String, ByVal deviceName As String)
-    Event NodeSelected As EventHandler(Of TreeViewEventArgs)
-    Event Loaded As EventHandler
-    Event Saved As EventHandler
-    Event Cancelled As EventHandler
-    Event Deleted As EventHandler
-    Event Added As EventHandler
-    Event Edited As EventHandler
-    Event Expanded As EventHandler
-    Event Collapsed As EventHandler
-    Event Activated As EventHandler(Of EventArgs)
-    Event Deactivated As EventHandler(Of EventArgs)
-    Event Focused As EventHandler(Of EventArgs)
+    WriteOnly Property biu As String
+    Property biv As KryptonTreeNode
+    Event biw As EventHandler(Of TreeViewEventArgs)
+    Event bix As EventHandler
+    Event biy As EventHandler
+    Event biz As EventHandler
+    Event bja As EventHandler
+    Event bjb As EventHandler
+    Event bjc As EventHandler
+    Event bjd As EventHandler
+    Event bje As EventHandler
+    Event bjf As EventHandler(Of EventArgs)
+    Event bjg As EventHandler(Of EventArgs)
+    Event bjh As EventHandler(Of EventArgs)
 End Interface
 Interface IBindingView
     Property Cursor As Cursor
-    Property DataSourceName As String
-    Property IsBound As Boolean
-    Sub Bind()
-    Sub Unbind()
-    Sub AttachSource(ByVal bindingSource As BindingSource)
-    Sub ShowUser(ByVal record As FingerprintRecord)
-    Sub DetachSource(ByVal bindingSource As BindingSource)
-    Sub SelectIndex(ByVal currentPage As Integer)
-    Event NodeChanged As EventHandler(Of TreeViewEventArgs)
-    Event DataChanged As EventHandler(Of EventArgs)
-    Event ItemClicked As EventHandler(Of UsersEventArgs)
+    Property bji As String
+    Property bjj As Boolean
+    Event bjk As EventHandler(Of TreeViewEventArgs)
+    Event bjl As EventHandler(Of EventArgs)
+    Event bjm As EventHandler(Of UsersEventArgs)
 End Interface
 
 Interface IListViewItemView
@@ -230,18 +208,15 @@ Interface IEditableItem
 End Interface
 
 Interface IDeviceFormView
-    Property IsOpen As Boolean
-    Property Header As String
-    Property IsModified As Boolean
-    Property Footer As String
-    Property Message As String
-    Property IconName As String
-    Event Opened As EventHandler
-    Event Closed As EventHandler
-    Event Validated As EventHandler
-    Sub Initialize()
-    Sub Show()
-    Sub Hide()
+    Property bjv As Boolean
+    Property bjw As String
+    Property bjx As Boolean
+    Property bjy As String
+    Property bjz As String
+    Property bka As String
+    Event bkb As EventHandler
+    Event bkc As EventHandler
+    Event bkd As EventHandler
 End Interface
 
 Interface IConnectionConfigView
