@@ -9,4 +9,10 @@ Class AppState
 
     Friend Shared IsInitialized As Boolean
 
+    ''' <summary>
+    ''' The proxy's data folder: one folder per terminal and the proxy's own store
+    ''' (ProxyDataRepository), by default LorbeTroProxy in the user's home as the proxy has it.
+    ''' </summary>
+    Friend Shared DataDirectory As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "LorbeTroProxy")
+
 End Class

@@ -12,20 +12,6 @@ Imports LorbeTro.Models
 ''' or call them.
 ''' </summary>
 Interface IOptionStore
-    Function GetSettings() As Dictionary(Of String, String)
-    Sub ApplyConfig(ByVal Status As ConfigPayload)
-    Function GetExportFormat() As ExportFormat
-    Function Serialize(ByVal Enrollnumber As Object) As String
-    ''' <summary>
-    ''' The caller supplies the raw BSON bytes; the returned BsonDataReader reads that buffer
-    ''' through Newtonsoft.Json's BSON support.
-    ''' </summary>
-    Function CreateBsonReader(ByVal data As Byte()) As BsonDataReader
-    ''' <summary>
-    ''' Options is a read-write List, so callers can mutate the store's list directly or replace it
-    ''' outright.
-    ''' </summary>
-    Property Options As List(Of OptionModel)
 End Interface
 
 Interface IMainDatabaseProvider
@@ -179,28 +165,17 @@ Interface IBindingView
 End Interface
 
 Interface IListViewItemView
-    Property Label As String
-    Property IsActive As Boolean
-    Property Group As String
-    Property Subtitle As String
-    Property IsPinned As Boolean
-
-    ''' <summary>
-    ''' Select is a Visual Basic keyword, so the member name must be bracketed.
-    ''' </summary>
-    Sub [Select]()
-    Sub Deselect()
-
-    Sub Activate()
-    Sub SetItem(ByVal item As ListViewItem)
-
-    Event ItemChecked As EventHandler
+    Property bjn As String
+    Property bjo As Boolean
+    Property bjp As String
+    Property bjq As String
+    Property bjr As Boolean
+    Event bjs As EventHandler
 End Interface
 
 Interface IEditableItem
-    Property Key As String
-    Property IsSaved As Boolean
-    Sub Commit()
+    Property bjt As String
+    Property bju As Boolean
 End Interface
 
 Interface IDeviceFormView
@@ -333,6 +308,10 @@ Partial Class LocalDeviceRepository
         aun()
         aum()
         bri()
+    End Sub
+
+    Public Sub New(SN As String, LorbeTroProxyDataDirectory As String)
+        MyBase.New(SN, LorbeTroProxyDataDirectory)
     End Sub
 
 End Class
