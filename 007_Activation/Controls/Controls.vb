@@ -73,7 +73,7 @@ Namespace LorbeTro.Controls
             TreeView = New KryptonTreeView With {.Dock = DockStyle.Fill, .HideSelection = False}
             Controls.Add(TreeView)
             Controls.Add(_filter)
-            Dim refresh As New ButtonSpecAny With {.Text = "↻"}
+            Dim refresh As New ButtonSpecAny With {.Text = "R", .ToolTipTitle = "Refresh"}
             _filter.ButtonSpecs.Add(refresh)
             AddHandler refresh.Click, Sub() RaiseEvent RefreshAction(Me, EventArgs.Empty)
             AddHandler _filter.TextChanged, Sub() ApplyFilter(_filter.Text.Trim())

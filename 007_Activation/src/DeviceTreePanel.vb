@@ -7,10 +7,20 @@ Public Class DeviceTreePanel
     ''' </summary>
     Public Sub New()
         InitializeComponent()
-        tvDev.WaterMarkText = Localizer.GetText(24, "Filter")
+        tvDev.WaterMarkText = Localizer.amw(24, "Filter")
         _treeBinder = New FingerprintDeviceAdapter()
         ' The handler is attached here, after tvDev exists.
         AddHandler tvDev.RefreshAction, AddressOf tvDev_RefreshAction
+        AddHandler tvDev.AfterSelect, Sub(sender, e) RaiseEvent NodeSelected(Me, e)
+        AddHandler tvDev.TreeView.NodeMouseHover, Sub(sender, e) RaiseEvent NodeHovered(Me, e)
+        AddHandler tvDev.TreeView.NodeMouseClick, Sub(sender, e) RaiseEvent NodeClicked(Me, e)
+        AddHandler Me.Load, AddressOf tvDev_RefreshAction
+    End Sub
+
+    ''' <summary>Lists the terminals again.</summary>
+    Private Sub tvDev_RefreshAction(sender As Object, e As EventArgs)
+        _treeBinder.BindFilterableTree(tvDev)
+        RaiseEvent RefreshRequested(Me, EventArgs.Empty)
     End Sub
 
     Public Event NodeSelected As EventHandler(Of TreeViewEventArgs)

@@ -49,5 +49,164 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
 
     Property _IsFirstLoad As Boolean Implements IEditableItem.bju
 
+    ''' <summary>The proxy's Windows service (the proxy program's name).</summary>
+    Private Const ServiceName As String = "LorbeTroProxy"
+
+    Private ServerAddress As String
+    Private ReadOnly EventColors As New Dictionary(Of String, Color)
+    Private ReadOnly AllEvents As New List(Of ListViewItem)
+
+    ''' <summary>
+    ''' Sets the texts of the buttons and the request check box (the program has one language).
+    ''' </summary>
+    Private Sub BtnLanguage_Click()
+        btStartService.Text = "Start service"
+        btStopService.Text = "Stop service"
+        btRestartService.Text = "Restart service"
+        chkShowRequest.Text = "Show requests"
+        btFindDevice.Text = "Find devices"
+        KryptonButton1.Text = "Device info"
+    End Sub
+
+    Private Sub EventHomeForm_Load(sender As Object, e As EventArgs) Handles Me.Load
+        command = New CommandView()
+        PopupCtl = New LorbeTro.Controls.Popup(command)
+        AddHandler command.CommandExecuted, AddressOf Command_CommandExecuted
+        Timer1_Tick(Timer1, EventArgs.Empty)
+        Timer1.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Reads the proxy's address, port and event colours from its store, shows whether the live
+    ''' feed is connected, and opens it (again) when it is not: opening does not wait.
+    ''' </summary>
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+        Dim parameters = New ProxyDataRepository(AppState.DataDirectory).GetServerParameters().ToDictionary(Function(p) p.ParamName, Function(p) p.ParamValue)
+        For Each p In parameters.Where(Function(x) x.Key.EndsWith("Color"))
+            EventColors(p.Key) = LorbeTro.Utils.Tranfer.ToDrawingColor(p.Value)
+        Next
+        Dim isOpen = socketserver IsNot Nothing AndAlso socketserver.State = WebSocket4Net.WebSocketState.Open
+        lbServerStatus.Values.ExtraText = If(isOpen, "Running", Localizer.amw(233, "Stopped"))
+        Dim address = parameters("IPAddress"), port = LorbeTro.Utils.Check.ParserInt(parameters("TCPPort"))
+        If isOpen AndAlso address = ServerAddress AndAlso port = ServerPort Then Return
+        If socketserver IsNot Nothing AndAlso socketserver.State = WebSocket4Net.WebSocketState.Connecting Then Return
+        socketserver?.Dispose()
+        ServerAddress = address
+        ServerPort = port
+        socketserver = New WebSocket4Net.WebSocket($"ws://{ServerAddress}:{ServerPort}/")
+        AddHandler socketserver.MessageReceived, Sub(s, m) If IsHandleCreated Then BeginInvoke(Sub() ShowMessage(m.Message))
+        socketserver.Open()
+    End Sub
+
+    ''' <summary>
+    ''' Shows one message of the proxy: an event (TextPayload, data "kind|text", kind naming the
+    ''' colour parameter), attendance also in ListAttlog; or a user's photo (BinaryPayload, type
+    ''' the user's PIN).
+    ''' </summary>
+    Friend Sub ShowMessage(message As String)
+        Dim text = Newtonsoft.Json.JsonConvert.DeserializeObject(Of TextPayload)(message)
+        If text.type <> "Buffer" Then
+            Dim photo = Newtonsoft.Json.JsonConvert.DeserializeObject(Of BinaryPayload)(message)
+            Using stream As New IO.MemoryStream(photo.data)
+                LstPhotos.LargeImageList.Images.Add(Image.FromStream(stream))
+            End Using
+            LstPhotos.Items.Add(photo.type, LstPhotos.LargeImageList.Images.Count - 1)
+            Return
+        End If
+        Dim parts = text.data.Split({"|"c}, 2)
+        Dim color As Color = Color.Black
+        EventColors.TryGetValue(parts(0), color)
+        Dim item As New ListViewItem({Now.ToString("HH:mm:ss"), parts.Last()}) With {.ForeColor = color, .Tag = parts(0)}
+        AllEvents.Add(item)
+        If IsShown(item) Then ListEvent.Items.Add(item).EnsureVisible()
+        If parts(0) = "AttlogColor" Then ListAttlog.Items.Add(DirectCast(item.Clone(), ListViewItem)).EnsureVisible()
+    End Sub
+
+    Private Function IsShown(item As ListViewItem) As Boolean
+        Return chkShowRequest.Checked OrElse CStr(item.Tag) <> "RequestColor"
+    End Function
+
+    Private Sub chkShowRequest_CheckedChanged(sender As Object, e As EventArgs) Handles chkShowRequest.CheckedChanged
+        ListEvent.BeginUpdate()
+        ListEvent.Items.Clear()
+        ListEvent.Items.AddRange(AllEvents.Where(AddressOf IsShown).ToArray())
+        ListEvent.EndUpdate()
+    End Sub
+
+    ''' <summary>A click on a terminal of the tree offers its commands.</summary>
+    Private Sub DevTree_NodeClicked(sender As Object, e As TreeNodeMouseClickEventArgs) Handles DevTree.NodeClicked
+        If e.Node.Name = "0" OrElse e.Button <> MouseButtons.Left Then Return
+        command.Node = e.Node
+        command.lbCmdTitle.Values.Text = e.Node.Text
+        PopupCtl.Show(DevTree, e.Location)
+    End Sub
+
+    ''' <summary>
+    ''' Runs a command of the CommandView for its terminal: the proxy is sent it as a DeviceCommand
+    ''' and queues it (ManagerSocket). The device and user screens add here what opens their forms.
+    ''' </summary>
+    Private Sub Command_CommandExecuted(sender As Object, e As CommandNodeEventArgs)
+        PopupCtl.Close()
+        Select Case e.CmdType
+            Case Else
+                If socketserver Is Nothing OrElse socketserver.State <> WebSocket4Net.WebSocketState.Open Then
+                    lbInfo.Values.Text = $"The server is stopped: {e.CmdType} not sent to {e.Node.Name}"
+                    Return
+                End If
+                socketserver.Send(Newtonsoft.Json.JsonConvert.SerializeObject(New DeviceCommand With {.Action = e.CmdType.ToString(), .DeviceCoded = e.Node.Name}))
+                lbInfo.Values.Text = $"{e.CmdType} sent to {e.Node.Name}"
+        End Select
+    End Sub
+
+    ''' <summary>Finds the terminals on the proxy's LAN without holding up the window.</summary>
+    Private Async Sub btFindDevice_Click(sender As Object, e As EventArgs) Handles btFindDevice.Click
+        btFindDevice.Enabled = False
+        lbInfo.Values.Text = "Finding devices..."
+        Dim found = Await Task.Run(Function() CommandInterface.ScanDevices())
+        lbInfo.Values.Text = $"{found.Count} device(s) found"
+        btFindDevice.Enabled = True
+        ' The device screens show the list found here (DeviceListForm, Machines = found).
+    End Sub
+
+    ''' <summary>The selected terminal's activation: its device code, and trial mode while it has no activation code.</summary>
+    Private Sub KryptonButton1_Click(sender As Object, e As EventArgs) Handles KryptonButton1.Click
+        Dim node = DevTree.SelectedTreeNode
+        If node Is Nothing OrElse node.Name = "0" Then Return
+        Dim device As New LocalDeviceRepository(node.Name, AppState.DataDirectory)
+        Using info As New InfoForm With {.InfoTitle = node.Text,
+                .DeviceCode = CStr(device.GetData("Activation", "DeviceCode", "")),
+                .IsTrialMode = CStr(device.GetData("Activation", "ActivatedCode", "")) = ""}
+            info.ShowDialog(Me)
+        End Using
+    End Sub
+
+    Private Sub btStartService_Click(sender As Object, e As EventArgs) Handles btStartService.Click
+        ControlService(Sub(service) service.Start())
+    End Sub
+
+    Private Sub btStopService_Click(sender As Object, e As EventArgs) Handles btStopService.Click
+        ControlService(Sub(service) service.Stop())
+    End Sub
+
+    Private Sub btRestartService_Click(sender As Object, e As EventArgs) Handles btRestartService.Click
+        ControlService(Sub(service)
+                           service.Stop()
+                           service.WaitForStatus(ServiceProcess.ServiceControllerStatus.Stopped, TimeSpan.FromSeconds(30))
+                           service.Start()
+                       End Sub)
+    End Sub
+
+    ''' <summary>Acts on the proxy's Windows service, or says why it cannot.</summary>
+    Private Sub ControlService(action As Action(Of ServiceProcess.ServiceController))
+        Try
+            Using service As New ServiceProcess.ServiceController(ServiceName)
+                action(service)
+            End Using
+            lbInfo.Values.Text = $"Service {ServiceName}: done"
+        Catch ex As Exception
+            lbInfo.Values.Text = $"The Windows service {ServiceName} cannot be controlled here: {ex.Message}"
+        End Try
+    End Sub
+
 
 End Class

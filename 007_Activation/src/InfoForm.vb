@@ -24,4 +24,29 @@ Public Class InfoForm
 
     Public Event RefreshRequested As EventHandler Implements IListViewItemView.bjs
 
+    ''' <summary>Lists what the view holds: the title, the device code and the mode.</summary>
+    Private Sub InfoForm_Load(sender As Object, e As EventArgs)
+        Text = InfoTitle
+        lstInfo.Items.Add(New ListViewItem({"Device", InfoTitle}))
+        lstInfo.Items.Add(New ListViewItem({"Device code", DeviceCode}))
+        lstInfo.Items.Add(New ListViewItem({"Mode", If(IsTrialMode, "Trial", "Activated")}))
+    End Sub
+
+    Private Sub InfoForm_Shown(sender As Object, e As EventArgs)
+        btExit.Focus()
+    End Sub
+
+    ''' <summary>The form stays open while it is busy.</summary>
+    Private Sub InfoForm_FormClosing(sender As Object, e As FormClosingEventArgs)
+        e.Cancel = IsBusy
+    End Sub
+
+    Private Sub InfoForm_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs)
+        If e.Cancel Then StatusMessage = "Busy"
+    End Sub
+
+    Private Sub btExit_Click(sender As Object, e As EventArgs)
+        Close()
+    End Sub
+
 End Class
