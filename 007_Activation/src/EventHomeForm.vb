@@ -52,7 +52,6 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
     ''' <summary>The proxy's Windows service (the proxy program's name).</summary>
     Private Const ServiceName As String = "LorbeTroProxy"
 
-    Private ServerAddress As String
     Private ReadOnly EventColors As New Dictionary(Of String, Color)
     Private ReadOnly AllEvents As New List(Of ListViewItem)
 
@@ -77,8 +76,9 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
     End Sub
 
     ''' <summary>
-    ''' Reads the proxy's address, port and event colours from its store, shows whether the live
-    ''' feed is connected, and opens it (again) when it is not: opening does not wait.
+    ''' Reads the proxy's port and event colours from its store, shows whether the live feed from
+    ''' the proxy on this machine is connected, and opens it (again) when it is not: opening does
+    ''' not wait.
     ''' </summary>
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         Dim parameters = New ProxyDataRepository(AppState.DataDirectory).GetServerParameters().ToDictionary(Function(p) p.ParamName, Function(p) p.ParamValue)
@@ -87,13 +87,12 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
         Next
         Dim isOpen = socketserver IsNot Nothing AndAlso socketserver.State = WebSocket4Net.WebSocketState.Open
         lbServerStatus.Values.ExtraText = If(isOpen, "Running", Localizer.amw(233, "Stopped"))
-        Dim address = parameters("IPAddress"), port = LorbeTro.Utils.Check.ParserInt(parameters("TCPPort"))
-        If isOpen AndAlso address = ServerAddress AndAlso port = ServerPort Then Return
+        Dim port = LorbeTro.Utils.Check.ParserInt(parameters("TCPPort"))
+        If isOpen AndAlso port = ServerPort Then Return
         If socketserver IsNot Nothing AndAlso socketserver.State = WebSocket4Net.WebSocketState.Connecting Then Return
         socketserver?.Dispose()
-        ServerAddress = address
         ServerPort = port
-        socketserver = New WebSocket4Net.WebSocket($"ws://{ServerAddress}:{ServerPort}/")
+        socketserver = New WebSocket4Net.WebSocket($"ws://127.0.0.1:{ServerPort}/")
         AddHandler socketserver.MessageReceived, Sub(s, m) If IsHandleCreated Then BeginInvoke(Sub() ShowMessage(m.Message))
         socketserver.Open()
     End Sub
@@ -116,10 +115,11 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
         Dim parts = text.data.Split({"|"c}, 2)
         Dim color As Color = Color.Black
         EventColors.TryGetValue(parts(0), color)
-        Dim item As New ListViewItem({Now.ToString("HH:mm:ss"), parts.Last()}) With {.ForeColor = color, .Tag = parts(0)}
+        Dim columns = {Now.ToString("HH:mm:ss"), parts.Last()}
+        Dim item As New ListViewItem(columns) With {.ForeColor = color, .Tag = parts(0)}
         AllEvents.Add(item)
         If IsShown(item) Then ListEvent.Items.Add(item).EnsureVisible()
-        If parts(0) = "AttlogColor" Then ListAttlog.Items.Add(DirectCast(item.Clone(), ListViewItem)).EnsureVisible()
+        If parts(0) = "AttlogColor" Then ListAttlog.Items.Add(New ListViewItem(columns) With {.ForeColor = color}).EnsureVisible()
     End Sub
 
     Private Function IsShown(item As ListViewItem) As Boolean
