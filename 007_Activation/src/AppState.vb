@@ -1,6 +1,8 @@
 Imports System.Security.Cryptography
 Imports System.IO.Compression
 
+<Assembly: Runtime.CompilerServices.InternalsVisibleTo("Tests")>
+
 ''' <summary>
 ''' IsInitialized is Shared, so one flag is shared by all code in the AppDomain; it reads False
 ''' until assigned.
