@@ -51,7 +51,7 @@ Public Class ViewTests
             PumpUntil(Function() main.PageHome.Controls.Count = 1)
             Assert.IsType(Of EventHomeForm)(main.PageHome.Controls(0))
             main.NavigatorMain.SelectedPage = main.PageWindowsService
-            PumpUntil(Function() main.PageWindowsService.Controls.Count = 4)
+            PumpUntil(Function() main.PageWindowsService.Controls.Count = 5)
         End Using
     End Sub
 

@@ -32,13 +32,19 @@ Public Class MainNavigatorForm
     End Sub
 
     ''' <summary>
-    ''' The proxy's Windows service: its status and the home page's buttons that control it.
+    ''' The proxy's Windows service: the home page's buttons that control it, its status above them
+    ''' and what they did below.
     ''' </summary>
     Private Sub ShowServicePage()
-        Dim status As New ComponentFactory.Krypton.Toolkit.KryptonLabel With {.Location = New Point(12, 12)}
-        status.Values.Text = HomePage.lbServerStatus.Text
-        AddHandler HomePage.lbServerStatus.TextChanged, Sub() status.Values.Text = HomePage.lbServerStatus.Text
-        PageWindowsService.Controls.Add(status)
+        Dim top = 12
+        For Each homeLabel In {HomePage.lbServerStatus, HomePage.lbInfo}
+            Dim source = homeLabel
+            Dim mirror As New ComponentFactory.Krypton.Toolkit.KryptonLabel With {.Location = New Point(12, top)}
+            mirror.Values.Text = source.Text
+            AddHandler source.TextChanged, Sub() mirror.Values.Text = source.Text
+            PageWindowsService.Controls.Add(mirror)
+            top += 72
+        Next
         Dim left = 12
         For Each serviceButton In {HomePage.btStartService, HomePage.btStopService, HomePage.btRestartService}
             Dim target = serviceButton
