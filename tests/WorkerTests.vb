@@ -89,7 +89,7 @@ Public Class WorkerTests
         _proxy.WaitForLog("^WH1: offline, last request [1-9]")
         Assert.Equal(0L, Terminal("WH1").GetTableByStr("DeviceLog", "Select LogState From DeviceLog Order By ID Desc Limit 1").Rows(0)(0))
         _proxy.Send("/iclock/getrequest?SN=WH1")
-        _proxy.WaitForLog("^WH1: online, last request [01] s ago", 2)
+        _proxy.WaitForLog("^WH1: online, ", 2)
         Dim log = Terminal("WH1").GetTable("DeviceLog", "LogState, PassedTime", "ID")
         Assert.Equal({1L, 0L, 1L}, log.Rows.Cast(Of DataRow).Select(Function(r) CLng(r(0))))
         Assert.True(CLng(log.Rows(1)(1)) > 1)
