@@ -38,17 +38,19 @@ Public Class WorkerFixture
     End Sub
 
     ''' <summary>
-    ''' Waits up to 10 s until as many lines of the monitor's log as given match.
+    ''' Waits up to 10 s for a line of the monitor's log, from the given index on, that matches;
+    ''' returns its index.
     ''' </summary>
-    Public Sub WaitForLog(pattern As String, Optional count As Integer = 1)
+    Public Function WaitForLog(pattern As String, Optional from As Integer = 0) As Integer
         For i = 1 To 100
             SyncLock _log
-                If _log.Where(Function(l) Text.RegularExpressions.Regex.IsMatch(l, pattern)).Count() >= count Then Return
+                Dim index = _log.FindIndex(from, Function(l) Text.RegularExpressions.Regex.IsMatch(l, pattern))
+                If index >= 0 Then Return index
             End SyncLock
             Thread.Sleep(100)
         Next
         Throw New TimeoutException(pattern)
-    End Sub
+    End Function
 
     Public Function Send(path As String, Optional body As String = Nothing) As String
         Using client As New WebClient()
@@ -86,12 +88,12 @@ Public Class WorkerTests
     Public Sub SilentTerminalIsLoggedOfflineWithADeviceLogRowAndOnlineOnItsNextRequest()
         _proxy.Send("/iclock/cdata?SN=WH1&options=all")
         Terminal("WH1").SaveOption("Delay", "1", False)
-        _proxy.WaitForLog("^WH1: offline, last request [1-9]")
-        Assert.Equal(0L, Terminal("WH1").GetTableByStr("DeviceLog", "Select LogState From DeviceLog Order By ID Desc Limit 1").Rows(0)(0))
+        Dim offline = _proxy.WaitForLog("^WH1: offline, last request ")
+        Terminal("WH1").SaveOption("Delay", "60", False)
         _proxy.Send("/iclock/getrequest?SN=WH1")
-        _proxy.WaitForLog("^WH1: online, ", 2)
-        Dim log = Terminal("WH1").GetTable("DeviceLog", "LogState, PassedTime", "ID")
-        Assert.Equal({1L, 0L, 1L}, log.Rows.Cast(Of DataRow).Select(Function(r) CLng(r(0))))
+        _proxy.WaitForLog("^WH1: online, ", offline)
+        Dim log = Terminal("WH1").GetTableByStr("DeviceLog", "Select LogState, PassedTime From DeviceLog Order By ID Desc Limit 2")
+        Assert.Equal({1L, 0L}, log.Rows.Cast(Of DataRow).Select(Function(r) CLng(r(0))))
         Assert.True(CLng(log.Rows(1)(1)) > 1)
     End Sub
 

@@ -27,10 +27,9 @@ Partial Friend Class HeartbeatWorker
                     Dim device As New MachineOptionsRepository(sn)
                     Dim passed = CInt((Now - device.LastEventTime).TotalSeconds)
                     Dim state = If(passed <= device.Delay, 1, 0)
-                    Dim log As New DeviceLogRepository(sn)
-                    Dim last = log.GetTableByStr("DeviceLog", "Select LogState From DeviceLog Order By ID Desc Limit 1")
+                    Dim last = device.GetTableByStr("DeviceLog", "Select LogState From DeviceLog Order By ID Desc Limit 1")
                     If last.Rows.Count > 0 AndAlso Check.ParserInt(last.Rows(0)(0)) = state Then Continue For
-                    log.AddNew("DeviceLog", {"LogTime", "LogState", "PassedTime"}, {DateSupport.GetDateTimeString(Now), state, passed})
+                    Call New DeviceLogRepository(sn).AddNew("DeviceLog", {"LogTime", "LogState", "PassedTime"}, {DateSupport.GetDateTimeString(Now), state, passed})
                     Host.Report(If(state = 1, "RequestColor", "ErrorColor"), $"{sn}: {If(state = 1, "online", "offline")}, last request {passed} s ago")
                 Catch ex As Exception
                     Host.Report("ErrorColor", $"{sn}: heartbeat: {ex.Message}")
