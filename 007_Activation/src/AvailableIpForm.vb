@@ -20,4 +20,23 @@ Public Class AvailableIpForm
     Public Property SelectedIP As KeyValuePair(Of String, String)
 #End Region
 
+    Protected Overrides Sub OnLoad(e As EventArgs)
+        MyBase.OnLoad(e)
+        If IPAddresses IsNot Nothing Then
+            For Each ip In IPAddresses
+                lstAvailableIP.Items.Add(ip)
+            Next
+        End If
+    End Sub
+
+    Private Sub btUpdate_Click(sender As Object, e As EventArgs)
+        If lstAvailableIP.SelectedItem Is Nothing Then Return
+        SelectedIP = CType(lstAvailableIP.SelectedItem, KeyValuePair(Of String, String))
+        DialogResult = DialogResult.OK
+    End Sub
+
+    Private Sub btCancel_Click(sender As Object, e As EventArgs)
+        DialogResult = DialogResult.Cancel
+    End Sub
+
 End Class
