@@ -39,8 +39,19 @@ Namespace My
 				Return defaultInstance
 			End Get
 		End Property
+		
+		'''<summary>
+		'''  The data folder: one folder per terminal and the proxy's own store. Empty means the
+		'''  folder LorbeTroProxy in the user's home (AppState).
+		'''</summary>
+		<Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+		 Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+		Public ReadOnly Property DataDirectory() As String
+			Get
+				Return CType(Me("DataDirectory"),String)
+			End Get
+		End Property
 	End Class
-End Namespace
 
 
 <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
@@ -55,3 +66,4 @@ Friend Module SettingsAccess
 		End Get
 	End Property
 End Module
+End Namespace
