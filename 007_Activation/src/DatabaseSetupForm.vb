@@ -1,4 +1,7 @@
 Imports LorbeTro.Models
+Imports LorbeTro.LocalDatabase
+Imports LorbeTro.MainDatabase
+Imports LorbeTro.Utils
 
 ''' <summary>
 ''' Callers read and write the form only through the view interface; _isAccess is kept alongside the
@@ -30,6 +33,71 @@ Public Class DatabaseSetupForm : Implements IDatabaseConnectionView
         AddHandler cbSQLLocalServer.DropDown, AddressOf cbSQLLocalServer_DropDown
         AddHandler btGetPath.Click, AddressOf btGetPath_Click
         AddHandler btExecute.Click, AddressOf btExecute_Click
+        AddHandler btCancel.Click, Sub() Close()
+    End Sub
+
+    ''' <summary>The database parameters in the proxy's store, by name.</summary>
+    Private Shared Function ReadParameters(store As ProxyDataRepository) As Dictionary(Of String, String)
+        Return Tranfer.ConvertDataTable(Of DatabaseParameterModel)(store.GetTable("DatabaseParameters", "*")).ToDictionary(Function(x) x.ParamName, Function(x) x.ParamValue)
+    End Function
+
+    Private Sub DatabaseSetupForm_Load(sender As Object, e As EventArgs)
+        Dim p = ReadParameters(New ProxyDataRepository(AppState.DataDirectory))
+        DatabaseType = CType(Check.ParserInt(p("DataType")), DatabaseTypes)
+        ConnectionSqlType = CType(Check.ParserInt(p("ConnSQLType")), ConnSQLTypes)
+        AccessDatabasePath = p("AccessDatabasePath")
+        LocalServerName = p("SQLLocalServer")
+        LocalDataName = p("SQLLocalDataName")
+        SqlServerName = p("SQLServer")
+        SqlUserID = p("SQLUserID")
+        SqlPassword = p("SQLPassword")
+        SqlDataName = p("SQLDataName")
+        rdDatabaseType_Click(sender, e)
+    End Sub
+
+    Private Sub rdDatabaseType_Click(sender As Object, e As EventArgs)
+        _isAccess = rdAccess.Checked
+        groupAccess.Enabled = rdAccess.Checked
+        groupWindowSQL.Enabled = rdWindowSQL.Checked
+        groupSQLServer.Enabled = rdSQLServer.Checked
+    End Sub
+
+    ''' <summary>Lists the SQL Server instances installed on this machine.</summary>
+    Private Sub cbSQLLocalServer_DropDown(sender As Object, e As EventArgs)
+        cbSQLLocalServer.Items.Clear()
+        Using key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft SQL Server\Instance Names\SQL")
+            If key Is Nothing Then Return
+            For Each instance In key.GetValueNames()
+                cbSQLLocalServer.Items.Add(If(instance = "MSSQLSERVER", ".", ".\" & instance))
+            Next
+        End Using
+    End Sub
+
+    Private Sub btGetPath_Click(sender As Object, e As EventArgs)
+        Using dialog As New OpenFileDialog With {.Filter = "Access database (*.mdb)|*.mdb"}
+            If dialog.ShowDialog(Me) = DialogResult.OK Then AccessDatabasePath = dialog.FileName
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Saves the choice in the proxy's store, then tries the main database as the proxy will build
+    ''' it (ResolveMainDatabase) and says whether it answers.
+    ''' </summary>
+    Private Sub btExecute_Click(sender As Object, e As EventArgs)
+        Dim store As New ProxyDataRepository(AppState.DataDirectory)
+        For Each p In New Dictionary(Of String, String) From {
+                {"DataType", CInt(DatabaseType).ToString()}, {"ConnSQLType", CInt(ConnectionSqlType).ToString()},
+                {"AccessDatabasePath", AccessDatabasePath}, {"SQLLocalServer", LocalServerName}, {"SQLLocalDataName", LocalDataName},
+                {"SQLServer", SqlServerName}, {"SQLUserID", SqlUserID}, {"SQLPassword", SqlPassword}, {"SQLDataName", SqlDataName}}
+            store.Update("DatabaseParameters", "ParamValue", p.Value, "ParamName", p.Key)
+        Next
+        IsConfirmed = True
+        Try
+            StatusMessage = If(New MainDatabaseRepository(store.ResolveMainDatabase()).IsDataConnection(), "the main database answers.", "the main database cannot be reached.")
+        Catch ex As Exception
+            StatusMessage = "the main database cannot be reached: " & ex.Message
+        End Try
+        MessageBox.Show(Me, "Saved; " & StatusMessage, Text)
     End Sub
     Public Event ExecuteRequested As EventHandler Implements IDatabaseConnectionView.bhw
     Public Event PathRequested As EventHandler Implements IDatabaseConnectionView.bhx

@@ -1,4 +1,5 @@
 Imports LorbeTro.Utils
+Imports LorbeTro.LocalDatabase
 
 Partial Public Class LocalSettingsForm
     Implements IConnectionConfigView
@@ -22,6 +23,71 @@ Partial Public Class LocalSettingsForm
         Me.Text = Localizer.amw(889, "Local settings")
         Me.GrpLocaldatabase.Values.Heading = Localizer.amw(849, "Device database")
         Me.GrpColor.Values.Heading = Localizer.amw(883, "Color of events")
+
+        AddHandler Load, AddressOf LocalSettingsForm_Load
+        AddHandler rdDefaultPath.Click, AddressOf rdPath_Click
+        AddHandler rdOtherFolder.Click, AddressOf rdPath_Click
+        AddHandler btGetPath.Click, AddressOf btGetPath_Click
+        For Each colorButton In {btRequestColor, btOpLogColor, btErrorColor, btUserInfoColor, btRegisteredDataColor, btAttlogColor, btCreateCmdColor, btSendCmdColor, btResultCmdColor}
+            AddHandler colorButton.SelectedColorChanged, Sub(s, e) RaiseEvent SelectedColorChanged(s, e)
+        Next
+        AddHandler btExecute.Click, AddressOf btExecute_Click
+        AddHandler btCancel.Click, Sub() Close()
+    End Sub
+
+    Private Sub LocalSettingsForm_Load(sender As Object, e As EventArgs)
+        OriginalPath = AppState.ConfiguredDataDirectory()
+        OptionByFolder = OriginalPath <> ""
+        PathLocal = AppState.DataDirectory
+        Dim p = New ProxyDataRepository(AppState.DataDirectory).GetServerParameters().ToDictionary(Function(x) x.ParamName, Function(x) x.ParamValue)
+        ColorOperation = p("RequestColor")
+        ColorOperationLog = p("OpLogColor")
+        ColorError = p("ErrorColor")
+        ColorUserInfo = p("UserInfoColor")
+        ColorRegistedData = p("RegisteredDataColor")
+        AttlogColorHtml = p("AttlogColor")
+        CreateCmdColorHtml = p("CreateCmdColor")
+        SendCmdColorHtml = p("SendCmdColor")
+        ResultCmdColorHtml = p("ResultCmdColor")
+        LimitedCpuCount = Check.ParserInt(p("LimitedCPU"))
+    End Sub
+
+    Private Sub rdPath_Click(sender As Object, e As EventArgs)
+        OptionByFolder = rdOtherFolder.Checked
+        RaiseEvent SelectedPathChanged(Me, e)
+    End Sub
+
+    Private Sub btGetPath_Click(sender As Object, e As EventArgs)
+        Using dialog As New FolderBrowserDialog With {.SelectedPath = PathLocal}
+            If dialog.ShowDialog(Me) <> DialogResult.OK Then Return
+            PathLocal = dialog.SelectedPath
+        End Using
+        RaiseEvent SelectedPathChanged(Me, e)
+    End Sub
+
+    ''' <summary>
+    ''' Saves the data folder in the proxy's settings file, then the colours and the CPU limit in
+    ''' the proxy's store of that folder.
+    ''' </summary>
+    Private Sub btExecute_Click(sender As Object, e As EventArgs)
+        Dim folder = If(OptionByFolder, PathLocal.Trim(), "")
+        PathChanged = folder <> OriginalPath
+        Try
+            If PathChanged Then AppState.SetDataDirectory(folder)
+            Dim store As New ProxyDataRepository(AppState.DataDirectory)
+            For Each p In New Dictionary(Of String, String) From {
+                    {"RequestColor", ColorOperation}, {"OpLogColor", ColorOperationLog}, {"ErrorColor", ColorError},
+                    {"UserInfoColor", ColorUserInfo}, {"RegisteredDataColor", ColorRegistedData}, {"AttlogColor", AttlogColorHtml},
+                    {"CreateCmdColor", CreateCmdColorHtml}, {"SendCmdColor", SendCmdColorHtml}, {"ResultCmdColor", ResultCmdColorHtml},
+                    {"LimitedCPU", CStr(LimitedCpuCount)}}
+                store.SetServerParameter(p.Key, p.Value)
+            Next
+        Catch ex As Exception
+            MessageBox.Show(Me, "Not saved: " & ex.Message, Text)
+            Return
+        End Try
+        OriginalPath = folder
+        MessageBox.Show(Me, If(PathChanged, "Saved. The proxy uses the new data folder after its restart.", "Saved."), Text)
     End Sub
 
     ''' <summary>

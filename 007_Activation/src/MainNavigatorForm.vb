@@ -25,9 +25,11 @@ Public Class MainNavigatorForm
         Select Case e.Item.Name
             Case PageHome.Name : HomePage.ShowIn(PageHome)
             Case PageWindowsService.Name : ShowServicePage()
-            ' The settings, device and user screens add their pages here as they build:
-            ' PageParameters: ServerParametersForm, PageMainDatabase: DatabaseSetupForm,
-            ' PageSetting: LocalSettingsForm, PageDevice: DeviceSettingsForm, PageUser: EnrollUserForm.
+            Case PageParameters.Name : Call New ServerParametersForm().ShowIn(PageParameters)
+            Case PageMainDatabase.Name : Call New DatabaseSetupForm().ShowIn(PageMainDatabase)
+            Case PageSetting.Name : Call New LocalSettingsForm().ShowIn(PageSetting)
+            ' The device and user screens add their pages here as they build:
+            ' PageDevice: DeviceSettingsForm, PageUser: EnrollUserForm.
         End Select
     End Sub
 

@@ -149,6 +149,7 @@ Partial Class ServerParametersForm
         'nmrBufferSize
         '
         Me.nmrBufferSize.Maximum = New Decimal(New Integer() {2147483647, 0, 0, 0})
+        Me.nmrBufferSize.Value = New Decimal(New Integer() {65536, 0, 0, 0})
         Me.nmrBufferSize.Location = New System.Drawing.Point(180, 141)
         Me.nmrBufferSize.Name = "nmrBufferSize"
         Me.nmrBufferSize.Size = New System.Drawing.Size(100, 23)

@@ -1,6 +1,7 @@
 Imports LorbeTro.Controls
 Imports LorbeTro.Utils
 Imports ComponentFactory.Krypton.Toolkit
+Imports LorbeTro.LocalDatabase
 
 ''' <summary>
 ''' Each view property reads or writes its control directly, so a read returns what is on screen
@@ -11,8 +12,7 @@ Public Class ServerParametersForm
     Implements IPageSettingsView
 
     Public Sub New()
-        ' bbl runs here and again when Load fires, so it runs twice per form.
-        bbl()
+        InitializeComponent()
 
         Dim bmp As Bitmap = ResourceAccess.server16
         Icon = Icon.FromHandle(bmp.GetHicon())
@@ -143,4 +143,57 @@ Public Class ServerParametersForm
     Public Event ExecuteClicked As EventHandler Implements IPageSettingsView.bli
     Public Event ClosingClicked As EventHandler Implements IPageSettingsView.blj
     Public Event GetIPClicked As EventHandler Implements IPageSettingsView.blk
+
+    ''' <summary>
+    ''' Shows the proxy's server parameters from its store; a value that the store does not hold
+    ''' yet keeps what the form shows.
+    ''' </summary>
+    Private Sub bbl()
+        Dim p = New ProxyDataRepository(AppState.DataDirectory).GetServerParameters().ToDictionary(Function(x) x.ParamName, Function(x) x.ParamValue)
+        Dim value = Function(name As String, shown As Object) If(p.ContainsKey(name), p(name), CStr(shown))
+        NetAddress = value("IPAddress", NetAddress)
+        TCPPort = Check.ParserInt(value("TCPPort", TCPPort))
+        KeyMac = value("KeyMac", KeyMac)
+        SelectedGroupSync = Check.ParserBool(value("GroupSync", 0))
+        UpdateCloudServerInfo = Check.ParserBool(value("UpdateCloudServerInfo", 0))
+        BufferSize = Check.ParserInt(value("BufferSize", BufferSize))
+        ReceiveTimeout = Check.ParserInt(value("ReceiveTimeout", ReceiveTimeout))
+        SendTimeout = Check.ParserInt(value("SendTimeout", SendTimeout))
+        TimeOutWebsocketEnabled = Check.ParserBool(value("TimeOutWebsocket", 0))
+        UserFullCodeLength = Check.ParserInt(value("UserFullCodeLength", UserFullCodeLength))
+        AlwaysUpdateUserFullCode = Check.ParserBool(value("AlwaysUpdateUserFullCode", 0))
+        AutoStartServerWhenStartWindows = Check.ParserBool(value("AutoStart", 0))
+    End Sub
+
+    Private Sub bbm(sender As Object, e As EventArgs)
+        Close()
+    End Sub
+
+    ''' <summary>
+    ''' Saves the parameters in the proxy's store, which it reads when it starts. A new TCP port
+    ''' must be free (LANHelper.PortAvailable); an empty one reads as 0 and is refused.
+    ''' </summary>
+    Private Sub bbn(sender As Object, e As EventArgs)
+        Dim store As New ProxyDataRepository(AppState.DataDirectory)
+        If TCPPort <> Check.ParserInt(store.GetServerParameters().First(Function(x) x.ParamName = "TCPPort").ParamValue) AndAlso Not LANHelper.PortAvailable(TCPPort) Then
+            MessageBox.Show(Me, $"The TCP port ""{txtTCPPort.Text}"" cannot be used: it must be a free port from 1025 to 65535.", Text)
+            Return
+        End If
+        Dim bit = Function(b As Boolean) If(b, "1", "0")
+        For Each p In New Dictionary(Of String, String) From {
+                {"IPAddress", NetAddress}, {"TCPPort", CStr(TCPPort)}, {"BufferSize", CStr(BufferSize)},
+                {"ReceiveTimeout", CStr(ReceiveTimeout)}, {"SendTimeout", CStr(SendTimeout)}, {"TimeOutWebsocket", bit(TimeOutWebsocketEnabled)},
+                {"KeyMac", KeyMac}, {"GroupSync", bit(SelectedGroupSync)}, {"UserFullCodeLength", CStr(UserFullCodeLength)},
+                {"AlwaysUpdateUserFullCode", bit(AlwaysUpdateUserFullCode)}, {"UpdateCloudServerInfo", bit(UpdateCloudServerInfo)}, {"AutoStart", bit(AutoStartServerWhenStartWindows)}}
+            store.SetServerParameter(p.Key, p.Value)
+        Next
+        MessageBox.Show(Me, "Saved. The proxy uses these parameters after its restart.", Text)
+    End Sub
+
+    ''' <summary>Picks the address from this machine's network adapters.</summary>
+    Private Sub bbo(sender As Object, e As EventArgs)
+        Using form As New AvailableIpForm With {.IPAddresses = LANHelper.GetAvailableIPAddress()}
+            If form.ShowDialog(Me) = DialogResult.OK Then NetAddress = form.SelectedIP.Value
+        End Using
+    End Sub
 End Class
