@@ -39,11 +39,14 @@ Public Class ServerHost
         _proxy = New ProxyMainRepository()
         _parameters = _proxy.GetServerParameters().ToDictionary(Function(p) p.ParamName, Function(p) p.ParamValue)
         WseShared.LimitedCPU = Check.ParserInt(_parameters("LimitedCPU"))
+        Dim value = Function(name As String, fallback As String) If(_parameters.ContainsKey(name), _parameters(name), fallback)
         Dim info As New ServerInfomation With {
             .IPAddress = _parameters("IPAddress"), .Port = Check.ParserInt(_parameters("TCPPort")),
             .IsSSL = Check.ParserBool(_parameters("IsSSL")), .ServerName = _parameters("ServerName"),
             .Company = _parameters("Company"), .Developer = _parameters("Developer"),
-            .LimitedCPU = WseShared.LimitedCPU, .BufferSize = 65536}
+            .LimitedCPU = WseShared.LimitedCPU, .BufferSize = Check.ParserInt(value("BufferSize", "65536")),
+            .ReceiveTimeout = Check.ParserInt(value("ReceiveTimeout", "0")), .SendTimeout = Check.ParserInt(value("SendTimeout", "0")),
+            .TimeOutWebsocket = Check.ParserBool(value("TimeOutWebsocket", "0"))}
         _listener = New WiseListener(info)
         AddHandler _listener.OnContext, AddressOf OnContext
         AddHandler _listener.OnError, Sub(sender, e) Report("ErrorColor", e.Message)

@@ -248,9 +248,13 @@ Partial Class DatabaseSetupForm
         Me.Controls.Add(Me.KryptonPanel1)
         Me.Name = "DatabaseSetupForm"
         Me.groupDatabaseType.ResumeLayout(False)
+        Me.groupDatabaseType.PerformLayout()
         Me.groupAccess.ResumeLayout(False)
+        Me.groupAccess.PerformLayout()
         Me.groupWindowSQL.ResumeLayout(False)
+        Me.groupWindowSQL.PerformLayout()
         Me.groupSQLServer.ResumeLayout(False)
+        Me.groupSQLServer.PerformLayout()
         Me.KryptonPanel1.ResumeLayout(False)
         Me.ResumeLayout(False)
     End Sub

@@ -231,7 +231,9 @@ Partial Class LocalSettingsForm
         Me.Controls.Add(Me.KryptonPanel1)
         Me.Name = "LocalSettingsForm"
         Me.GrpLocaldatabase.ResumeLayout(False)
+        Me.GrpLocaldatabase.PerformLayout()
         Me.GrpColor.ResumeLayout(False)
+        Me.GrpColor.PerformLayout()
         Me.PanelMain.ResumeLayout(False)
         Me.KryptonPanel1.ResumeLayout(False)
         Me.ResumeLayout(False)
