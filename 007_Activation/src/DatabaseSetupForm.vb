@@ -36,13 +36,8 @@ Public Class DatabaseSetupForm : Implements IDatabaseConnectionView
         AddHandler btCancel.Click, Sub() Close()
     End Sub
 
-    ''' <summary>The database parameters in the proxy's store, by name.</summary>
-    Private Shared Function ReadParameters(store As ProxyDataRepository) As Dictionary(Of String, String)
-        Return Tranfer.ConvertDataTable(Of DatabaseParameterModel)(store.GetTable("DatabaseParameters", "*")).ToDictionary(Function(x) x.ParamName, Function(x) x.ParamValue)
-    End Function
-
     Private Sub DatabaseSetupForm_Load(sender As Object, e As EventArgs)
-        Dim p = ReadParameters(New ProxyDataRepository(AppState.DataDirectory))
+        Dim p = Tranfer.ConvertDataTable(Of DatabaseParameterModel)(New ProxyDataRepository(AppState.DataDirectory).GetTable("DatabaseParameters", "*")).ToDictionary(Function(x) x.ParamName, Function(x) x.ParamValue)
         DatabaseType = CType(Check.ParserInt(p("DataType")), DatabaseTypes)
         ConnectionSqlType = CType(Check.ParserInt(p("ConnSQLType")), ConnSQLTypes)
         AccessDatabasePath = p("AccessDatabasePath")
