@@ -18,9 +18,10 @@ Public Class ActivateAllDevicesForm
     Public Sub New()
         InitializeComponent()
         Me.Icon = System.Drawing.Icon.FromHandle(ResourceAccess.monitor.GetHicon())
-        Me.Text = Localizer.Translate(932, "Activation all of devices")
+        Me.Text = Localizer.amw(932, "Activation all of devices")
         ' Wired after InitializeComponent because btExit is created there.
         AddHandler btExit.Click, AddressOf btExit_Click
+        AddHandler Shown, AddressOf ActivateAllDevicesForm_Shown
     End Sub
 
     Public Property PageName As String Implements IPageItemView.bhe
@@ -61,4 +62,30 @@ Public Class ActivateAllDevicesForm
             _autoActivate = value
         End Set
     End Property
+
+    Private Sub btExit_Click(sender As Object, e As EventArgs)
+        Close()
+    End Sub
+
+    Private Sub ActivateAllDevicesForm_Shown(sender As Object, e As EventArgs)
+        If AutoActivate Then ActivateDevices()
+    End Sub
+
+    ''' <summary>
+    ''' Asks the licence server to activate each terminal of Devices, a line of lstInfo each with
+    ''' the server's answer.
+    ''' </summary>
+    Private Sub ActivateDevices()
+        IsBusy = True
+        Dim service As New ServerFormDefaults()
+        lstInfo.Items.Clear()
+        For Each sn In Devices
+            Dim message As String = Nothing
+            service.ActivateOnline(sn, message)
+            lstInfo.Items.Add($"{sn}: {message}")
+            Application.DoEvents()
+        Next
+        IsBusy = False
+        RaiseEvent ExecuteFinished(Me, EventArgs.Empty)
+    End Sub
 End Class

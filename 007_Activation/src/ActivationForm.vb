@@ -52,4 +52,25 @@ Public Class ActivationForm
     Public Event ActivateRequested As EventHandler Implements IDeviceFormView.bkb
     Public Event CopyRequested As EventHandler Implements IDeviceFormView.bkc
     Public Event PasteRequested As EventHandler Implements IDeviceFormView.bkd
+
+    Private Sub btThoat_Click(sender As Object, e As EventArgs)
+        Close()
+    End Sub
+
+    ''' <summary>
+    ''' Whoever opened the form stores the two codes on ActivateRequested.
+    ''' </summary>
+    Private Sub btThucHien_Click(sender As Object, e As EventArgs)
+        RaiseEvent ActivateRequested(Me, EventArgs.Empty)
+    End Sub
+
+    Private Sub btCopy_Click(sender As Object, e As EventArgs)
+        If DeviceCode <> "" Then Clipboard.SetText(DeviceCode)
+        RaiseEvent CopyRequested(Me, EventArgs.Empty)
+    End Sub
+
+    Private Sub btPasteActivationCode_Click(sender As Object, e As EventArgs)
+        If Clipboard.ContainsText() Then DeviceActiveCode = Clipboard.GetText()
+        RaiseEvent PasteRequested(Me, EventArgs.Empty)
+    End Sub
 End Class

@@ -20,4 +20,26 @@ Partial Class DeviceFilterPanel
     Friend WithEvents FilterTextBox As LorbeTro.Controls.WaterMarkTextBox
     Friend WithEvents ButtonSpecAny1 As ComponentFactory.Krypton.Toolkit.ButtonSpecAny
     Friend WithEvents treeDev As LorbeTro.Controls.TriStateTreeView
+
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.treeDev = New LorbeTro.Controls.TriStateTreeView()
+        Me.FilterTextBox = New LorbeTro.Controls.WaterMarkTextBox()
+        Me.SuspendLayout()
+        '
+        'treeDev
+        '
+        Me.treeDev.Dock = System.Windows.Forms.DockStyle.Fill
+        '
+        'FilterTextBox
+        '
+        Me.FilterTextBox.Dock = System.Windows.Forms.DockStyle.Top
+        '
+        'DeviceFilterPanel
+        '
+        Me.Controls.Add(Me.treeDev)
+        Me.Controls.Add(Me.FilterTextBox)
+        Me.Size = New System.Drawing.Size(230, 400)
+        Me.ResumeLayout(False)
+    End Sub
 End Class

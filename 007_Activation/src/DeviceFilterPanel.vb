@@ -8,7 +8,7 @@ Partial Public Class DeviceFilterPanel
     ''' </summary>
     Public Sub New()
         InitializeComponent()
-        FilterTextBox.WaterMarkText = Localizer.GetText(24, "Filter")
+        FilterTextBox.WaterMarkText = Localizer.amw(24, "Filter")
         _treeRenderer = New PalmDeviceAdapter()
         ' Runs after _treeRenderer is assigned, so the renderer is already set when the tree first
         ' loads.
@@ -19,5 +19,9 @@ Partial Public Class DeviceFilterPanel
     Public Event NodeExpanded As EventHandler(Of TreeViewEventArgs)
     Public Event NodeCollapsed As EventHandler(Of TreeViewEventArgs)
     Public Event FilterCleared As EventHandler
+
+    Private Sub LoadTree()
+        _treeRenderer.RenderTriStateTree(treeDev)
+    End Sub
 
 End Class

@@ -35,4 +35,64 @@ Public Class DeviceListForm
         AddHandler btScan.Click, AddressOf btScan_Click
     End Sub
 
+
+    ''' <summary>
+    ''' Shows Machines (what the opener found, or none) and offers the proxy's network for a scan.
+    ''' </summary>
+    Private Sub DeviceListForm_Load(sender As Object, e As EventArgs)
+        If Machines Is Nothing Then Machines = New List(Of FoundDeviceModel)
+        dataTable = New BindingSource With {.DataSource = Machines}
+        GridDevice.DataSource = dataTable
+        Dim serverAddress = AppSettings.avz.FirstOrDefault(Function(p) p.ParamName = "IPAddress")?.ParamValue
+        If LorbeTro.Utils.Check.ValidateIPv4(serverAddress) Then txtNetAddress.Text = LorbeTro.Utils.LANHelper.GetIPRange(serverAddress)
+    End Sub
+
+    Private Sub chkIsChecked_Click(sender As Object, e As EventArgs)
+        For Each machine In Machines
+            machine.IsChecked = chkIsChecked.Checked
+        Next
+        dataTable.ResetBindings(False)
+    End Sub
+
+    ''' <summary>
+    ''' A click on a check box is written to its row at once.
+    ''' </summary>
+    Private Sub GridDevice_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+        If e.RowIndex >= 0 AndAlso e.ColumnIndex = clIsChecked.Index Then GridDevice.CommitEdit(DataGridViewDataErrorContexts.Commit)
+    End Sub
+
+    ''' <summary>
+    ''' Scans the range in txtNetAddress ("first-last", or one address for its whole network) for
+    ''' terminals that answer, and lists them.
+    ''' </summary>
+    Private Async Sub btScan_Click(sender As Object, e As EventArgs)
+        Dim ends = txtNetAddress.Text.Trim().Split("-"c)
+        If ends.Length > 2 OrElse Not ends.All(Function(a) LorbeTro.Utils.Check.ValidateIPv4(a.Trim())) Then
+            lstInfo.Items.Add($"Not an address or a range of addresses: {txtNetAddress.Text}")
+            Return
+        End If
+        Dim range = If(ends.Length = 2, ends(0).Trim() & "-" & ends(1).Trim(), LorbeTro.Utils.LANHelper.GetIPRange(ends(0).Trim()))
+        btScan.Enabled = False
+        lstInfo.Items.Add($"Scanning {range} ...")
+        Dim found = Await Task.Run(Function() LorbeTro.Utils.LANHelper.ScanAllDevicesOnLAN(range))
+        Machines.Clear()
+        For Each pair In found
+            Machines.Add(New FoundDeviceModel With {.IPAddress = pair.Key.ToString(), .MAC = LorbeTro.Utils.Tranfer.ToString(pair.Value, ":")})
+        Next
+        dataTable.ResetBindings(False)
+        lstInfo.Items.Add($"{found.Count} device(s) found in {range}.")
+        btScan.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' Sends the proxy's address and port to each checked terminal.
+    ''' </summary>
+    Private Sub btUpdateCloudServer_Click(sender As Object, e As EventArgs)
+        GridDevice.EndEdit()
+        Call New ServerFormDefaults().SendServerAddress(Machines, AppSettings.avz)
+        For Each machine In Machines.Where(Function(m) m.IsChecked)
+            lstInfo.Items.Add($"{machine.IPAddress}: {machine.Note}")
+        Next
+        dataTable.ResetBindings(False)
+    End Sub
 End Class

@@ -1,4 +1,6 @@
 Imports ComponentFactory.Krypton.Toolkit
+Imports LorbeTro.Models
+Imports LorbeTro.Utils
 
 ''' <summary>
 ''' Windows Forms view behind ITreeEditorView. Apart from CurrentKey and IsModified, each
@@ -258,6 +260,7 @@ Public Class DeviceSettingsForm
         AddHandler CmdAddOtherParameter.Execute, AddressOf CmdAddOtherParameter_Execute
         AddHandler btDeleteAllCommand.Click, AddressOf btDeleteAllCommand_Click
         AddHandler btGetProducTimeAndMac.Click, AddressOf btGetProducTimeAndMac_Click
+        AddHandler tvDeviceTree.NodeSelected, AddressOf tvDeviceTree_NodeSelected
     End Sub
 
     Public Event NodeSelected As EventHandler(Of TreeViewEventArgs) Implements ITreeEditorView.biw
@@ -279,4 +282,202 @@ Public Class DeviceSettingsForm
     Public Event AddOtherParameterRequested As EventHandler(Of System.EventArgs) Implements ITreeEditorView.bjg
 
     Public Event DeleteAllCommandRequested As EventHandler(Of System.EventArgs) Implements ITreeEditorView.bjh
+
+    Private ReadOnly _devices As New ServerFormDefaults()
+
+    ''' <summary>
+    ''' The serial number of the terminal selected in the tree, Nothing while none is.
+    ''' </summary>
+    Private ReadOnly Property SelectedSerialNumber As String
+        Get
+            Dim node = tvDeviceTree.SelectedNode
+            Return If(node Is Nothing OrElse node.Name = "0" OrElse node.Parent Is Nothing, Nothing, node.Name)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The check boxes of TransFlag's flags, in the order of its digits.
+    ''' </summary>
+    Private Function TransFlagBoxes() As KryptonCheckBox()
+        Return {chkAttLog, chkOpLog, chkAttPhoto, chkEnrollUser, chkChgUser, chkEnrollFP, chkChgFP, chkFPImg, chkFACE, chkUserPic, chkWorkcode, chkComparationPhoto}
+    End Function
+
+    Private Sub DeviceSettingsForm_Shown(sender As Object, e As EventArgs)
+        Dim first = tvDeviceTree.VisibleNodes.FirstOrDefault()
+        If first IsNot Nothing Then SelectedNode = first
+    End Sub
+
+    Private Sub tvDeviceTree_NodeSelected(sender As Object, e As TreeViewEventArgs)
+        ShowDevice(SelectedSerialNumber)
+        RaiseEvent NodeSelected(Me, e)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the terminal's options in the controls and all it stores in tvInfo.
+    ''' </summary>
+    Private Sub ShowDevice(serialNumber As String)
+        tvInfo.Nodes.Clear()
+        SerialNumber = serialNumber
+        If serialNumber Is Nothing Then Return
+        Dim options = _devices.GetOptions(serialNumber)
+        Dim value = Function(name As String) If(options.FirstOrDefault(Function(o) o.OptionName = name)?.OptionValue, "")
+        Dim flags = value("TransFlag").PadRight(12, "0"c)
+        Dim boxes = TransFlagBoxes()
+        For i = 0 To boxes.Length - 1
+            boxes(i).Checked = flags(i) = "1"c
+        Next
+        ErrorDelay = Check.ParserInt(value("ErrorDelay"))
+        Delay = Check.ParserInt(value("Delay"))
+        CycleReload = Check.ParserInt(value("CycleReLoad"))
+        Dim lastRecord = DateSupport.ParserDateTime(value("LastRecordDate"))
+        LastRecordDate = If(lastRecord = Date.MinValue, Now, lastRecord)
+        TimeZoneIndex = Check.ParserInt(value("TimeZone"))
+        StatusIndex = Check.ParserInt(value("Status"))
+        RegDataPriorityIndex = Check.ParserInt(value("RegDataPriority"))
+        Dim optionsNode = tvInfo.Nodes.Add(Localizer.amw(2, "Device") & " " & serialNumber)
+        For Each opt In options
+            optionsNode.Nodes.Add($"{opt.OptionName} = {opt.OptionValue}")
+        Next
+        Dim activation = _devices.GetActivation(serialNumber)
+        If activation IsNot Nothing Then
+            Dim activationNode = tvInfo.Nodes.Add("Activation")
+            activationNode.Nodes.Add($"DeviceCode = {activation("DeviceCode")}")
+            activationNode.Nodes.Add($"ActivatedCode = {activation("ActivatedCode")}")
+        End If
+        tvInfo.ExpandAll()
+    End Sub
+
+    ''' <summary>
+    ''' Saves the options shown into the terminal's file, where the proxy's next answer to it reads
+    ''' them; with chkDoRestart a restart command is queued too.
+    ''' </summary>
+    Private Sub btUpdateParams_Click(sender As Object, e As EventArgs)
+        Dim sn = SelectedSerialNumber
+        If sn Is Nothing Then Return
+        _devices.SaveOptions(sn, New Dictionary(Of String, String) From {
+            {"TransFlag", String.Concat(TransFlagBoxes().Select(Function(c) If(c.Checked, "1", "0")))},
+            {"ErrorDelay", CStr(ErrorDelay)}, {"Delay", CStr(Delay)}, {"CycleReLoad", CStr(CycleReload)},
+            {"LastRecordDate", DateSupport.GetDateTimeString(LastRecordDate)}, {"TimeZone", CStr(TimeZoneIndex)},
+            {"Status", CStr(StatusIndex)}, {"RegDataPriority", CStr(RegDataPriorityIndex)}})
+        If DoRestart Then _devices.GetCommand(sn).CreateControlCommand(CommandsType.Reboot)
+        ShowDevice(sn)
+        RaiseEvent UpdateParamsRequested(Me, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Opens an Add form for the selected terminal; what it saves shows in tvInfo.
+    ''' </summary>
+    Private Sub ShowAddForm(form As Form, setSerialNumber As Action(Of String))
+        Dim sn = SelectedSerialNumber
+        If sn Is Nothing Then Return
+        setSerialNumber(sn)
+        Using form
+            If form.ShowDialog() = DialogResult.OK Then ShowDevice(sn)
+        End Using
+    End Sub
+
+    Private Sub CmdAddMAC_Execute(sender As Object, e As EventArgs)
+        Dim form As New AddMacForm()
+        ShowAddForm(form, Sub(sn) form.SerialNumber = sn)
+        RaiseEvent AddMacRequested(Me, EventArgs.Empty)
+    End Sub
+
+    Private Sub CmdAddProductionTime_Execute(sender As Object, e As EventArgs)
+        Dim form As New AddProductionTimeForm()
+        ShowAddForm(form, Sub(sn) form.SerialNumber = sn)
+        RaiseEvent AddProductionTimeRequested(Me, EventArgs.Empty)
+    End Sub
+
+    Private Sub CmdAddOtherParameter_Execute(sender As Object, e As EventArgs)
+        Dim form As New AddParameterForm()
+        ShowAddForm(form, Sub(sn) form.SerialNumber = sn)
+        RaiseEvent AddOtherParameterRequested(Me, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the selected terminal's folder and file, after asking.
+    ''' </summary>
+    Private Sub btDelete_Click(sender As Object, e As EventArgs)
+        Dim sn = SelectedSerialNumber
+        If sn Is Nothing OrElse MessageBox.Show($"Delete the device {sn} and all its data?", Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return
+        _devices.DeleteDevice(sn)
+        tvDeviceTree.LoadTree()
+        ShowDevice(Nothing)
+        RaiseEvent DeleteRequested(Me, EventArgs.Empty)
+    End Sub
+
+    Private Sub ShowActivateAll(devices As List(Of String))
+        Using form As New ActivateAllDevicesForm With {.Devices = devices, .AutoActivate = True}
+            form.ShowDialog()
+        End Using
+    End Sub
+
+    Private Sub cmdOnlineLicense_Execute(sender As Object, e As EventArgs)
+        Dim sn = SelectedSerialNumber
+        If sn IsNot Nothing Then ShowActivateAll(New List(Of String) From {sn})
+        RaiseEvent OnlineLicenseRequested(Me, EventArgs.Empty)
+    End Sub
+
+    Private Sub cmdAllOnlineLicense_Execute(sender As Object, e As EventArgs)
+        ShowActivateAll(_devices.GetSerialNumbers())
+        RaiseEvent AllOnlineLicenseRequested(Me, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Manual activation: shows the terminal's stored device code and stores the activation code
+    ''' typed or pasted for it in the terminal's Activation table.
+    ''' </summary>
+    Private Sub cmdOfflineLicense_Execute(sender As Object, e As EventArgs)
+        Dim sn = SelectedSerialNumber
+        If sn Is Nothing Then Return
+        Using form As New ActivationForm()
+            Dim activation = _devices.GetActivation(sn)
+            If activation IsNot Nothing Then
+                form.DeviceCode = Check.ParserString(activation("DeviceCode"))
+                form.DeviceActiveCode = Check.ParserString(activation("ActivatedCode"))
+            End If
+            AddHandler form.ActivateRequested,
+                Sub()
+                    _devices.SaveActivation(sn, form.DeviceCode, form.DeviceActiveCode)
+                    form.IsActivated = True
+                    form.Close()
+                End Sub
+            form.ShowDialog()
+        End Using
+        ShowDevice(sn)
+        RaiseEvent OfflineLicenseRequested(Me, EventArgs.Empty)
+    End Sub
+
+    Private Sub cmdConnectAll_Execute(sender As Object, e As EventArgs)
+        _devices.SetStatusOfAll(0)
+        ShowDevice(SelectedSerialNumber)
+        RaiseEvent ConnectAllRequested(Me, EventArgs.Empty)
+    End Sub
+
+    Private Sub cmdDisconnectAll_Execute(sender As Object, e As EventArgs)
+        _devices.SetStatusOfAll(1)
+        ShowDevice(SelectedSerialNumber)
+        RaiseEvent DisconnectAllRequested(Me, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Empties the selected terminal's Command table, after asking.
+    ''' </summary>
+    Private Sub btDeleteAllCommand_Click(sender As Object, e As EventArgs)
+        Dim sn = SelectedSerialNumber
+        If sn Is Nothing OrElse MessageBox.Show($"Delete all the commands queued for {sn}?", Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return
+        _devices.GetCommand(sn).DeleteAllCommands()
+        RaiseEvent DeleteAllCommandRequested(Me, EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Queues the INFO command: the terminal answers with its details, MAC and production time
+    ''' among them.
+    ''' </summary>
+    Private Sub btGetProducTimeAndMac_Click(sender As Object, e As EventArgs)
+        Dim sn = SelectedSerialNumber
+        If sn Is Nothing Then Return
+        _devices.GetCommand(sn).CreateControlCommand(CommandsType.Info)
+        MessageBox.Show($"The query is queued for {sn}.", Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
 End Class

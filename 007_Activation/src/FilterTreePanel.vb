@@ -5,11 +5,11 @@ Partial Public Class FilterTreePanel
     Private ReadOnly _renderer As IFilterableTreeRenderer
 
     ''' <summary>
-    ''' tvDev is used from the next line on, so nh runs first. The same nh handler also runs on
-    ''' every refresh action and every selection change.
+    ''' tvDev is used from the next line on, so InitializeComponent runs first. The nh handler runs
+    ''' on every refresh action and every selection change.
     ''' </summary>
     Public Sub New()
-        nh()
+        InitializeComponent()
         tvDev.WaterMarkText = Localizer.amw(24, "Filter")
         _renderer = New CardDeviceAdapter()
         AddHandler tvDev.RefreshAction, AddressOf nh
@@ -60,4 +60,27 @@ Partial Public Class FilterTreePanel
             Return devices
         End Get
     End Property
+
+    ''' <summary>
+    ''' Fills the tree with the terminals that have a file in the data folder.
+    ''' </summary>
+    Public Sub LoadTree()
+        _renderer.RenderFilterableTree(tvDev, False)
+    End Sub
+
+    Private Sub nm(sender As Object, e As EventArgs)
+        LoadTree()
+    End Sub
+
+    ''' <summary>
+    ''' A selection raises NodeSelected; a refresh fills the tree again and raises Refreshed.
+    ''' </summary>
+    Private Sub nh(sender As Object, e As EventArgs)
+        If TypeOf e Is TreeViewEventArgs Then
+            RaiseEvent NodeSelected(Me, DirectCast(e, TreeViewEventArgs))
+        Else
+            LoadTree()
+            RaiseEvent Refreshed(Me, EventArgs.Empty)
+        End If
+    End Sub
 End Class

@@ -24,19 +24,9 @@ Interface ITriStateTreeBinder
 End Interface
 
 Interface IDeviceService
-    Function LoadDevice(ByVal version As String) As DeviceRecord
-    Sub SaveDevice(ByVal key As String, ByVal value As OnlineDeviceModel)
-    Function ResolveDeviceName(ByVal key As String) As String
-    Function IsDeviceOnline(ByVal value As String) As Boolean
-    Function IsDeviceRegistered(ByVal key As String) As Boolean
-    Sub RegisterDevice(ByVal key As String, ByVal value As String)
-    Sub RenameDevice(ByVal key As String, ByVal value As String)
-    Sub RemoveDevice(ByVal key As String)
-    Sub SetDeviceOption(ByVal key As String, ByVal value As Integer)
-    Sub UpdateDeviceAddress(ByVal UID As String, ByVal Bio As String)
-    Sub ResetDevice(ByVal UID As String)
-    Function GetDeviceStatus(ByVal jsonStr As String) As String
-    Function GetDeviceProperties(ByVal jsonStr As String) As Dictionary(Of String, String)
+    Function SaveMac(ByVal serialNumber As String, ByVal mac As String) As Boolean
+    Function SaveProductionTime(ByVal serialNumber As String, ByVal productTime As String) As Boolean
+    Function SaveParameter(ByVal serialNumber As String, ByVal parameter As String) As Boolean
 End Interface
 
 Interface IUserRepository
