@@ -95,6 +95,12 @@ Namespace LorbeTro.Models
         Public Property TZ As String
         Public Property Verify As Integer
         Public Property ViceCard As String
+        Public Property UID As Integer
+        Public Property CreatedTime As String
+        ''' <summary>
+        ''' Ticked in the manager's user lists; not a column of UserInfo.
+        ''' </summary>
+        Public Property IsChecked As Boolean
     End Class
 
     ''' <summary>

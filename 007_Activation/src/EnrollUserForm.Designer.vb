@@ -124,7 +124,7 @@ Partial Class EnrollUserForm
         '
         'clUserEnrollNumber
         '
-        Me.clUserEnrollNumber.DataPropertyName = "PIN"
+        Me.clUserEnrollNumber.DataPropertyName = "Pin"
         Me.clUserEnrollNumber.HeaderText = "Enroll number"
         Me.clUserEnrollNumber.Name = "clUserEnrollNumber"
         '
@@ -199,7 +199,7 @@ Partial Class EnrollUserForm
         Me.BoxFP.Panel.Controls.Add(Me.PanelFP)
         Me.BoxFP.Size = New System.Drawing.Size(390, 90)
         Me.BoxFP.TabIndex = 0
-        Me.BoxFP.Text = "Fingerprints (0 - 9)"
+        Me.BoxFP.Values.Heading = "Fingerprints (0 - 9)"
         '
         'PanelFP
         '
@@ -287,7 +287,7 @@ Partial Class EnrollUserForm
         Me.BoxVLFace.Panel.Controls.Add(Me.Face)
         Me.BoxVLFace.Size = New System.Drawing.Size(390, 90)
         Me.BoxVLFace.TabIndex = 1
-        Me.BoxVLFace.Text = "Face and palm"
+        Me.BoxVLFace.Values.Heading = "Face and palm"
         '
         'Face
         '
@@ -321,7 +321,7 @@ Partial Class EnrollUserForm
         Me.BoxUserPhoto.Panel.Controls.Add(Me.PanelUserPhoto)
         Me.BoxUserPhoto.Size = New System.Drawing.Size(140, 186)
         Me.BoxUserPhoto.TabIndex = 2
-        Me.BoxUserPhoto.Text = "Photo"
+        Me.BoxUserPhoto.Values.Heading = "Photo"
         '
         'PanelUserPhoto
         '

@@ -1,6 +1,7 @@
 Imports LorbeTro.Controls
 Imports LorbeTro.LocalDatabase
 Imports LorbeTro.Utils
+Imports LorbeTro.Models
 
 Partial Public Class EnrollUserForm : Inherits WseChildForm
     Implements IBindingView
@@ -27,7 +28,13 @@ Partial Public Class EnrollUserForm : Inherits WseChildForm
         AddHandler Me.Load, AddressOf EnrollUserForm_Load
         AddHandler GridUser.DataError, AddressOf GridUser_DataError
         AddHandler GridBioData.DataError, AddressOf GridBioData_DataError
+        AddHandler DevTree.NodeSelected, AddressOf DevTree_NodeSelected
+        AddHandler FindUser.FindRequested, AddressOf FindUser_FindRequested
+        AddHandler GridUser.SelectionChanged, AddressOf GridUser_SelectionChanged
+        AddHandler GridUser.CellDoubleClick, AddressOf GridUser_CellDoubleClick
     End Sub
+
+    Private userRepository As IUserRepository
 
     Public Property BindingKey As String Implements IBindingView.bji
 
@@ -44,5 +51,72 @@ Partial Public Class EnrollUserForm : Inherits WseChildForm
             Me.Cursor = value
         End Set
     End Property
+
+    Private Sub EnrollUserForm_Load(sender As Object, e As EventArgs)
+        ComboBoxBinder.FillPrivilege(clUserPrivilege)
+    End Sub
+
+    ''' <summary>
+    ''' A privilege or type that the combo items lack shows as an empty cell.
+    ''' </summary>
+    Private Sub GridUser_DataError(sender As Object, e As DataGridViewDataErrorEventArgs)
+        e.ThrowException = False
+    End Sub
+
+    Private Sub GridBioData_DataError(sender As Object, e As DataGridViewDataErrorEventArgs)
+        e.ThrowException = False
+    End Sub
+
+    ''' <summary>
+    ''' Lists the users of the terminal picked in the tree.
+    ''' </summary>
+    Private Sub DevTree_NodeSelected(sender As Object, e As TreeViewEventArgs)
+        FindUser.Node = e.Node
+        userRepository = New DeviceUserRepository(e.Node.Name, AppSettings.DataDirectory)
+        FindUser_FindRequested(sender, New UsersEventArgs(userRepository.GetUsers()))
+    End Sub
+
+    Private Sub FindUser_FindRequested(sender As Object, e As UsersEventArgs)
+        TabUser.SelectedPage = PageList
+        GridUser.DataSource = e.UserBindingSource
+        lbTotal.Text = Localizer.GetText(775, "Total:") & " " & e.UserCount
+        GridUser_SelectionChanged(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the selected user's biometric data: the templates, and the fingers, face, palm and
+    ''' photo marked on PageDetail, which is put back beside the list.
+    ''' </summary>
+    Private Sub GridUser_SelectionChanged(sender As Object, e As EventArgs)
+        Dim user = TryCast(GridUser.CurrentRow?.DataBoundItem, UserModel)
+        If user Is Nothing OrElse userRepository Is Nothing Then
+            GridBioData.DataSource = Nothing
+            Return
+        End If
+        Dim record = userRepository.LoadUser(user.Pin)
+        GridBioData.DataSource = userRepository.GetBioDataEvents(user.Pin)
+        For i = 0 To 9
+            PanelFP.Controls("FP" & i).BackColor = If(record.Fingers.Contains(i), Color.LimeGreen, Color.Gainsboro)
+        Next
+        Face.BackColor = If(record.HasFace, Color.LimeGreen, Color.Gainsboro)
+        chkIsEnrollFace.Checked = record.HasFace
+        chkIsEnrollPalm.Checked = record.HasPalm
+        PanelUserPhoto.BackgroundImage = Nothing
+        If record.BioPhoto?.BioContent IsNot Nothing Then
+            Try
+                PanelUserPhoto.BackgroundImage = Image.FromStream(New IO.MemoryStream(record.BioPhoto.BioContent))
+            Catch ex As ArgumentException
+                ' Content that is no picture leaves the photo empty.
+            End Try
+        End If
+        If Not TabUser.Pages.Contains(PageDetail) Then
+            TabUser.NavigatorMode = ComponentFactory.Krypton.Navigator.NavigatorMode.BarTabGroup
+            TabUser.Pages.Add(PageDetail)
+        End If
+    End Sub
+
+    Private Sub GridUser_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs)
+        If e.RowIndex >= 0 AndAlso TabUser.Pages.Contains(PageDetail) Then TabUser.SelectedPage = PageDetail
+    End Sub
 
 End Class

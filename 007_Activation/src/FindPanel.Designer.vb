@@ -38,7 +38,6 @@ Partial Public Class FindPanel
         Me.txtFind.Name = "txtFind"
         Me.txtFind.Size = New System.Drawing.Size(300, 24)
         Me.txtFind.TabIndex = 0
-        Me.txtFind.WaterMarkText = "Find user"
         '
         'FindPanel
         '

@@ -73,7 +73,7 @@ Partial Class UserManagementForm
         Me.KryptonGroupBox4.Panel.Controls.Add(Me.btDeleteUser)
         Me.KryptonGroupBox4.Size = New System.Drawing.Size(178, 70)
         Me.KryptonGroupBox4.TabIndex = 0
-        Me.KryptonGroupBox4.Text = "Users"
+        Me.KryptonGroupBox4.Values.Heading = "Users"
         '
         'btDeleteUser
         '
@@ -93,7 +93,7 @@ Partial Class UserManagementForm
         Me.KryptonGroupBox3.Panel.Controls.Add(Me.btDeleteEnrollment)
         Me.KryptonGroupBox3.Size = New System.Drawing.Size(178, 145)
         Me.KryptonGroupBox3.TabIndex = 1
-        Me.KryptonGroupBox3.Text = "Enrollments"
+        Me.KryptonGroupBox3.Values.Heading = "Enrollments"
         '
         'chkDelFP
         '
@@ -134,7 +134,7 @@ Partial Class UserManagementForm
         Me.KryptonGroupBox2.Panel.Controls.AddRange(New System.Windows.Forms.Control() {Me.chkFP0, Me.chkFP1, Me.chkFP2, Me.chkFP3, Me.chkFP4, Me.chkFP5, Me.chkFP6, Me.chkFP7, Me.chkFP8, Me.chkFP9, Me.btDeleteFP})
         Me.KryptonGroupBox2.Size = New System.Drawing.Size(178, 125)
         Me.KryptonGroupBox2.TabIndex = 2
-        Me.KryptonGroupBox2.Text = "Fingerprints"
+        Me.KryptonGroupBox2.Values.Heading = "Fingerprints"
         '
         'chkFP0
         '
@@ -252,7 +252,7 @@ Partial Class UserManagementForm
         '
         'clUserEnrollNumber
         '
-        Me.clUserEnrollNumber.DataPropertyName = "PIN"
+        Me.clUserEnrollNumber.DataPropertyName = "Pin"
         Me.clUserEnrollNumber.HeaderText = "Enroll number"
         Me.clUserEnrollNumber.Name = "clUserEnrollNumber"
         Me.clUserEnrollNumber.ReadOnly = True

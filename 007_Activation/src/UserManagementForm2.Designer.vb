@@ -148,7 +148,7 @@ Partial Class UserManagementForm2
         '
         'clUserEnrollNumber
         '
-        Me.clUserEnrollNumber.DataPropertyName = "PIN"
+        Me.clUserEnrollNumber.DataPropertyName = "Pin"
         Me.clUserEnrollNumber.HeaderText = "Enroll number"
         Me.clUserEnrollNumber.Name = "clUserEnrollNumber"
         Me.clUserEnrollNumber.ReadOnly = True

@@ -24,10 +24,82 @@ Public Class UserManagementForm2
         AddHandler chkIsChecked.Click, AddressOf chkIsChecked_Click
         AddHandler btUpdateUserInfo.Click, AddressOf btUpdateUserInfo_Click
         AddHandler btExit.Click, AddressOf btExit_Click
+        AddHandler FindUser.FindRequested, AddressOf FindUser_FindRequested
     End Sub
 
     Public Property DesNode As TreeNode
 
     Private dbEnrollUsers As String
+
+    ''' <summary>
+    ''' Lists the users of DesNode's terminal; the terminals to send them to are ticked in DevTree.
+    ''' </summary>
+    Private Sub UserManagementForm2_Load(sender As Object, e As EventArgs)
+        If DesNode Is Nothing Then Return
+        dbEnrollUsers = DesNode.Name
+        Text &= " - " & DesNode.Text
+        userRepository = New DeviceUserRepository(dbEnrollUsers, AppSettings.DataDirectory)
+        FindUser.Node = DesNode
+        FindUser_FindRequested(Me, New UsersEventArgs(userRepository.GetUsers()))
+    End Sub
+
+    Private Sub FindUser_FindRequested(sender As Object, e As UsersEventArgs)
+        UserBindingSource = e.UserBindingSource
+        GridUser.DataSource = UserBindingSource
+        lbTotal.Text = Localizer.clstr(775, "Total:") & " " & e.UserCount
+    End Sub
+
+    ''' <summary>
+    ''' A tick in the check column reaches the user at once, not when the cell is left.
+    ''' </summary>
+    Private Sub GridUser_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+        If e.ColumnIndex = clIsChecked.Index Then GridUser.CommitEdit(DataGridViewDataErrorContexts.Commit)
+    End Sub
+
+    Private Sub chkIsChecked_Click(sender As Object, e As EventArgs)
+        If UserBindingSource Is Nothing Then Return
+        For Each user As UserModel In UserBindingSource.List
+            user.IsChecked = chkIsChecked.Checked
+        Next
+        UserBindingSource.ResetBindings(False)
+    End Sub
+
+    ''' <summary>
+    ''' Queues, on each terminal ticked in DevTree, each checked user and the biometric data of
+    ''' the kinds ticked.
+    ''' </summary>
+    Private Sub btUpdateUserInfo_Click(sender As Object, e As EventArgs)
+        If UserBindingSource Is Nothing Then Return
+        GridUser.EndEdit()
+        Dim users = UserBindingSource.List.OfType(Of UserModel)().Where(Function(u) u.IsChecked).ToList()
+        Dim terminals = DevTree.VisibleNodes.Where(Function(n) n.Checked).ToList()
+        Dim reg As New RegisterModel With {.IsFP = chkFP.Checked, .IsFace = chkFace.Checked, .IsPalm = chkPalm.Checked, .IsBioPhoto = chkBioPhoto.Checked}
+        Dim count = 0
+        For Each terminal In terminals
+            Dim cmd As New LorbeTro.DeviceCommand.Command(terminal.Name, AppSettings.DataDirectory)
+            For Each user In users
+                cmd.CreateCommandUser(user, reg)
+                count += 1
+                For Each bio In userRepository.GetBioDataEvents(user.Pin)
+                    If (reg.IsFP AndAlso bio.BioType = BioTypes.Fingerprint) OrElse
+                       (reg.IsFace AndAlso (bio.BioType = BioTypes.Face OrElse bio.BioType = BioTypes.VisibleLightFace)) OrElse
+                       (reg.IsPalm AndAlso (bio.BioType = BioTypes.Palm OrElse bio.BioType = BioTypes.PalmPrint)) Then
+                        cmd.CreateCommandTemplate(CommandsType.UpdateBioData, bio)
+                        count += 1
+                    End If
+                Next
+                Dim photo = If(reg.IsBioPhoto, userRepository.LoadUser(user.Pin).BioPhoto, Nothing)
+                If photo IsNot Nothing Then
+                    cmd.CreateCommandBioPhoto(photo)
+                    count += 1
+                End If
+            Next
+        Next
+        MessageBox.Show(Me, $"{count} commands queued for {users.Count} users on {terminals.Count} terminals.", Text)
+    End Sub
+
+    Private Sub btExit_Click(sender As Object, e As EventArgs)
+        Close()
+    End Sub
 
 End Class

@@ -191,17 +191,11 @@ Interface ITreeEditorView
 End Interface
 Interface IBindingView
     Property Cursor As Cursor
-    Property DataSourceName As String
-    Property IsBound As Boolean
-    Sub Bind()
-    Sub Unbind()
-    Sub AttachSource(ByVal bindingSource As BindingSource)
-    Sub ShowUser(ByVal record As FingerprintRecord)
-    Sub DetachSource(ByVal bindingSource As BindingSource)
-    Sub SelectIndex(ByVal currentPage As Integer)
-    Event NodeChanged As EventHandler(Of TreeViewEventArgs)
-    Event DataChanged As EventHandler(Of EventArgs)
-    Event ItemClicked As EventHandler(Of UsersEventArgs)
+    Property bji As String
+    Property bjj As Boolean
+    Event bjk As EventHandler(Of TreeViewEventArgs)
+    Event bjl As EventHandler(Of EventArgs)
+    Event bjm As EventHandler(Of UsersEventArgs)
 End Interface
 
 Interface IListViewItemView

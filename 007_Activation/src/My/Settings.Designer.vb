@@ -43,6 +43,42 @@ Namespace My
 				Return defaultInstance
 			End Get
 		End Property
+		
+		<Global.System.Configuration.UserScopedSettingAttribute(),  _
+		 Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+		 Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+		Public Property IsUserNameFind() As Boolean
+			Get
+				Return CType(Me("IsUserNameFind"),Boolean)
+			End Get
+			Set
+				Me("IsUserNameFind") = value
+			End Set
+		End Property
+		
+		<Global.System.Configuration.UserScopedSettingAttribute(),  _
+		 Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+		 Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+		Public Property IsCardNoFind() As Boolean
+			Get
+				Return CType(Me("IsCardNoFind"),Boolean)
+			End Get
+			Set
+				Me("IsCardNoFind") = value
+			End Set
+		End Property
+		
+		<Global.System.Configuration.UserScopedSettingAttribute(),  _
+		 Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+		 Global.System.Configuration.DefaultSettingValueAttribute("True")>  _
+		Public Property IsUserEnrollFind() As Boolean
+			Get
+				Return CType(Me("IsUserEnrollFind"),Boolean)
+			End Get
+			Set
+				Me("IsUserEnrollFind") = value
+			End Set
+		End Property
 	End Class
 End Namespace
 
