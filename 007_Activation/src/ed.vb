@@ -102,92 +102,72 @@ Public Interface IDeviceCommandSink
 End Interface
 
 Interface IPageItemView
-    Property Title As String
-    Property IsSelected As Boolean
-    Property Tags As List(Of String)
-    Property IsEnabled As Boolean
+    Property bhe As String
+    Property bhf As Boolean
+    Property bhg As List(Of String)
+    Property bhh As Boolean
 
-    Sub Reload()
-    Sub Clear()
-    Sub Close()
-    ''' <summary>
-    ''' A WinForms ListViewItem can belong to only one ListView at a time; adding an item that
-    ''' another list already owns throws ArgumentException.
-    ''' </summary>
-    Sub AddItem(ByVal item As ListViewItem)
-
-
-    Event SelectionChanged As EventHandler
+    Event bhi As EventHandler
 End Interface
 
 Interface IDatabaseConnectionView
-    Property Host As String
-    Property UseSsl As Boolean
-    Property DatabaseType As DatabaseTypes
-    Property Server As String
-    Property Database As String
-    Property UserName As String
-    Property Password As String
-    Property ConnectionString As String
-    Property SqlConnectionType As ConnSQLTypes
-    Property ServiceName As String
-    Property Instance As String
-    ReadOnly Property ValidationMessage() As String
-    ReadOnly Property StatusText() As String
-    Sub ApplySettings()
-    Sub TestConnection()
-    Sub Connect()
-    Event Connected As EventHandler
-    Event Disconnected As EventHandler
-    Sub Disconnect()
+    Property bhj As String
+    Property bhk As Boolean
+    Property bhl As DatabaseTypes
+    Property bhm As String
+    Property bhn As String
+    Property bho As String
+    Property bhp As String
+    Property bhq As String
+    Property bhr As ConnSQLTypes
+    Property bhs As String
+    Property bht As String
+    ReadOnly Property bhu As String
+    ReadOnly Property bhv As String
+    Event bhw As EventHandler
+    Event bhx As EventHandler
 End Interface
 
 Interface ITreeEditorView
-    Property Caption As String
-    Property IsExpanded As Boolean
-    Property Depth As Integer
-    Property IsChecked As Boolean
-    Property IsVisible As Boolean
-    Property IsReadOnly As Boolean
-    Property IsEditable As Boolean
-    Property IsRequired As Boolean
-    Property IsDirty As Boolean
-    Property IsLocked As Boolean
-    Property IsHighlighted As Boolean
-    Property IsSelectable As Boolean
-    Property IsCollapsible As Boolean
-    Property IsSorted As Boolean
-    Property IsFiltered As Boolean
-    Property LastModified As DateTime
-    Property RowIndex As Integer
-    Property ColumnIndex As Integer
-    Property PageIndex As Integer
-    Property PageSize As Integer
-    Property TotalCount As Integer
-    Property HasChanges As Boolean
+    Property bhy As String
+    Property bhz As Boolean
+    Property bia As Integer
+    Property bib As Boolean
+    Property bic As Boolean
+    Property bid As Boolean
+    Property bie As Boolean
+    Property bif As Boolean
+    Property big As Boolean
+    Property bih As Boolean
+    Property bii As Boolean
+    Property bij As Boolean
+    Property bik As Boolean
+    Property bil As Boolean
+    Property bim As Boolean
+    Property bin As DateTime
+    Property bio As Integer
+    Property bip As Integer
+    Property biq As Integer
+    Property bir As Integer
+    Property bis As Integer
+    Property bit As Boolean
     ''' <summary>
-    ''' FilterText is WriteOnly, so callers that need the current filter must keep their own copy.
+    ''' biu is WriteOnly, so callers that need the serial number must keep their own copy.
     ''' </summary>
-    WriteOnly Property FilterText As String
-    Property RootNode As KryptonTreeNode
-    Sub ResetView()
-    Sub LoadTextPairs(ByVal nodeAccessVisible As Boolean, ByVal cameras As List(Of TextPairModel))
-    Sub RefreshTree()
-    Sub ApplyFilter(ByVal value As String)
-    Function GetCheckedPaths() As List(Of String)
-    Sub RenameNode(ByVal deviceGroup As String, ByVal deviceName As String)
-    Event NodeSelected As EventHandler(Of TreeViewEventArgs)
-    Event Loaded As EventHandler
-    Event Saved As EventHandler
-    Event Cancelled As EventHandler
-    Event Deleted As EventHandler
-    Event Added As EventHandler
-    Event Edited As EventHandler
-    Event Expanded As EventHandler
-    Event Collapsed As EventHandler
-    Event Activated As EventHandler(Of EventArgs)
-    Event Deactivated As EventHandler(Of EventArgs)
-    Event Focused As EventHandler(Of EventArgs)
+    WriteOnly Property biu As String
+    Property biv As KryptonTreeNode
+    Event biw As EventHandler(Of TreeViewEventArgs)
+    Event bix As EventHandler
+    Event biy As EventHandler
+    Event biz As EventHandler
+    Event bja As EventHandler
+    Event bjb As EventHandler
+    Event bjc As EventHandler
+    Event bjd As EventHandler
+    Event bje As EventHandler
+    Event bjf As EventHandler(Of EventArgs)
+    Event bjg As EventHandler(Of EventArgs)
+    Event bjh As EventHandler(Of EventArgs)
 End Interface
 Interface IBindingView
     Property Cursor As Cursor
@@ -224,62 +204,54 @@ Interface IEditableItem
 End Interface
 
 Interface IDeviceFormView
-    Property IsOpen As Boolean
-    Property Header As String
-    Property IsModified As Boolean
-    Property Footer As String
-    Property Message As String
-    Property IconName As String
-    Event Opened As EventHandler
-    Event Closed As EventHandler
-    Event Validated As EventHandler
-    Sub Initialize()
-    Sub Show()
-    Sub Hide()
+    Property bjv As Boolean
+    Property bjw As String
+    Property bjx As Boolean
+    Property bjy As String
+    Property bjz As String
+    Property bka As String
+    Event bkb As EventHandler
+    Event bkc As EventHandler
+    Event bkd As EventHandler
 End Interface
 
 Interface IConnectionConfigView
-    Property HostName As String
-    Property IsTrusted As Boolean
-    Property UseProxy As Boolean
-    Property ProxyHost As String
-    Property ProxyPort As String
-    Property ProxyUser As String
-    Property ProxyPassword As String
-    Property Endpoint As String
-    Property ApiKey As String
-    Property Token As String
-    Property Region As String
-    Property Protocol As String
-    Property TimeoutSeconds As Integer
-    Property CertificatePath As String
-    Event ConfigChanged As EventHandler
-    Event ConfigReset As EventHandler
-    Sub LoadConfig()
-    Sub SaveConfig()
-    Sub ValidateConfig()
+    Property bke As String
+    Property bkf As Boolean
+    Property bkg As Boolean
+    Property bkh As String
+    Property bki As String
+    Property bkj As String
+    Property bkk As String
+    Property bkl As String
+    Property bkm As String
+    Property bkn As String
+    Property bko As String
+    Property bkp As String
+    Property bkq As Integer
+    Property bkr As String
+    Event bks As EventHandler
+    Event bkt As EventHandler
 End Interface
 
 Interface IPageSettingsView
-    Property Theme As String
-    Property ShowGrid As Boolean
-    Property ShowHeaders As Boolean
-    Property Layout As String
-    Property FontSize As Integer
-    Property Language As String
-    Property AutoRefresh As Boolean
-    Property RefreshInterval As Integer
-    Property PageCount As Integer
-    Property MaxRows As Integer
-    Property EnableSorting As Boolean
-    Property ColumnWidth As Integer
-    Property ShowIcons As Boolean
-    Property Compact As Boolean
-    Event SettingsChanged As EventHandler
-    Event ThemeChanged As EventHandler
-    Event LayoutChanged As EventHandler
-    Sub ExportSettings()
-    Sub ImportSettings()
+    Property bku As String
+    Property bkv As Boolean
+    Property bkw As Boolean
+    Property bkx As String
+    Property bky As Integer
+    Property bkz As String
+    Property bla As Boolean
+    Property blb As Integer
+    Property blc As Integer
+    Property bld As Integer
+    Property ble As Boolean
+    Property blf As Integer
+    Property blg As Boolean
+    Property blh As Boolean
+    Event bli As EventHandler
+    Event blj As EventHandler
+    Event blk As EventHandler
 End Interface
 
 ''' <summary>
