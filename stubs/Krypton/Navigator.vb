@@ -52,6 +52,10 @@ Namespace ComponentFactory.Krypton.Navigator
                     Appearance = TabAppearance.FlatButtons
                     ItemSize = New Size(0, 1)
                     SizeMode = TabSizeMode.Fixed
+                Else
+                    Appearance = TabAppearance.Normal
+                    ItemSize = New Size(0, Font.Height + 8)
+                    SizeMode = TabSizeMode.Normal
                 End If
             End Set
         End Property
