@@ -9,17 +9,10 @@ Namespace LorbeTro.Models
     End Class
 
     ' Placeholders so that ed.vb builds until the device screens (IDeviceService: DeviceRecord,
-    ' OnlineDeviceModel) and the user screens (IUserRepository: FingerprintRecord, BioDataEventModel)
-    ' bring their own: delete each here when its own lands.
+    ' OnlineDeviceModel) bring their own: delete each here when its own lands.
     Public Class DeviceRecord
     End Class
 
     Public Class OnlineDeviceModel
-    End Class
-
-    Public Class FingerprintRecord
-    End Class
-
-    Public Class BioDataEventModel
     End Class
 End Namespace

@@ -72,7 +72,7 @@ Partial Public Class EnrollUserForm : Inherits WseChildForm
     ''' </summary>
     Private Sub DevTree_NodeSelected(sender As Object, e As TreeViewEventArgs)
         FindUser.Node = e.Node
-        userRepository = New DeviceUserRepository(e.Node.Name, AppSettings.DataDirectory)
+        userRepository = New DeviceUserRepository(e.Node.Name, AppState.DataDirectory)
         FindUser_FindRequested(sender, New UsersEventArgs(userRepository.GetUsers()))
     End Sub
 

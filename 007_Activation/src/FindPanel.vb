@@ -45,7 +45,7 @@ Partial Public Class FindPanel
     ''' </summary>
     Private Sub ou(sender As Object, e As EventArgs)
         If Node Is Nothing Then Return
-        Dim provider As IUserListProvider = New DeviceUserRepository(Node.Name, AppSettings.DataDirectory)
+        Dim provider As IUserListProvider = New DeviceUserRepository(Node.Name, AppState.DataDirectory)
         provider.UserFilter = txtFind.Text
         RaiseEvent FindRequested(Me, New UsersEventArgs(provider.LoadUsers()))
     End Sub

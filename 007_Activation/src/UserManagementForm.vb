@@ -32,7 +32,7 @@ Public Class UserManagementForm
         If DesNode Is Nothing Then Return
         mSelectedNode = DesNode.Name
         Text &= " - " & DesNode.Text
-        mUserRepository = New DeviceUserRepository(mSelectedNode, AppSettings.DataDirectory)
+        mUserRepository = New DeviceUserRepository(mSelectedNode, AppState.DataDirectory)
         FindUser.Node = DesNode
     End Sub
 
@@ -64,7 +64,7 @@ Public Class UserManagementForm
     Private Sub QueueForCheckedUsers(queue As Func(Of LorbeTro.DeviceCommand.Command, String, Integer))
         If UserBindingSource Is Nothing Then Return
         GridUser.EndEdit()
-        Dim cmd As New LorbeTro.DeviceCommand.Command(mSelectedNode, AppSettings.DataDirectory)
+        Dim cmd As New LorbeTro.DeviceCommand.Command(mSelectedNode, AppState.DataDirectory)
         Dim count = 0
         For Each user In UserBindingSource.List.OfType(Of LorbeTro.Models.UserModel)().Where(Function(u) u.IsChecked)
             count += queue(cmd, user.Pin)

@@ -38,7 +38,7 @@ Public Class UserManagementForm2
         If DesNode Is Nothing Then Return
         dbEnrollUsers = DesNode.Name
         Text &= " - " & DesNode.Text
-        userRepository = New DeviceUserRepository(dbEnrollUsers, AppSettings.DataDirectory)
+        userRepository = New DeviceUserRepository(dbEnrollUsers, AppState.DataDirectory)
         FindUser.Node = DesNode
         FindUser_FindRequested(Me, New UsersEventArgs(userRepository.GetUsers()))
     End Sub
@@ -76,7 +76,7 @@ Public Class UserManagementForm2
         Dim reg As New RegisterModel With {.IsFP = chkFP.Checked, .IsFace = chkFace.Checked, .IsPalm = chkPalm.Checked, .IsBioPhoto = chkBioPhoto.Checked}
         Dim count = 0
         For Each terminal In terminals
-            Dim cmd As New LorbeTro.DeviceCommand.Command(terminal.Name, AppSettings.DataDirectory)
+            Dim cmd As New LorbeTro.DeviceCommand.Command(terminal.Name, AppState.DataDirectory)
             For Each user In users
                 cmd.CreateCommandUser(user, reg)
                 count += 1
