@@ -88,7 +88,7 @@ Public Class ServerFormDefaults
 
     Public Function SaveProductionTime(serialNumber As String, productTime As String) As Boolean Implements IDeviceService.SaveProductionTime
         If Not Check.IsDate(productTime) Then Return False
-        SaveOptions(serialNumber, New Dictionary(Of String, String) From {{"~ProductTime", DateSupport.GetDateTimeString(CDate(productTime))}})
+        SaveOptions(serialNumber, New Dictionary(Of String, String) From {{"ProductTime", DateSupport.GetDateTimeString(CDate(productTime))}})
         Return True
     End Function
 
