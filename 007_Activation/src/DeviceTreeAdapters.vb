@@ -8,7 +8,7 @@ Imports LorbeTro.Controls
 Friend Module DeviceTreeNodes
     Friend Function Build(Optional addEmployees As Boolean = False) As KryptonTreeNode
         Dim devices As New ServerFormDefaults()
-        Dim root As New KryptonTreeNode(Localizer.amw(2, "Device")) With {.Name = "0"}
+        Dim root As New KryptonTreeNode("Devices") With {.Name = "0"}
         For Each sn In devices.GetSerialNumbers()
             Dim node As New KryptonTreeNode(sn) With {.Name = sn}
             If addEmployees Then
@@ -22,16 +22,6 @@ Friend Module DeviceTreeNodes
         Return root
     End Function
 End Module
-
-''' <summary>The home page's device tree.</summary>
-Class FingerprintDeviceAdapter
-    Implements IFilterableTreeBinder
-
-    Public Sub BindFilterableTree(deviceTree As FilterableTreeView) Implements IFilterableTreeBinder.BindFilterableTree
-        deviceTree.TreeView.Nodes.Clear()
-        deviceTree.TreeView.Nodes.Add(DeviceTreeNodes.Build())
-    End Sub
-End Class
 
 ''' <summary>The device tree of the device and user screens; addEmployees adds each terminal's users under it.</summary>
 Class CardDeviceAdapter
