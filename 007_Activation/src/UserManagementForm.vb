@@ -12,11 +12,11 @@ Public Class UserManagementForm
     Public Sub New()
         InitializeComponent()
         Me.Icon = Icon.FromHandle(ResourceAccess.file_delete.GetHicon())
-        Me.Text = Localizer.Translate(786, "Delete user command")
+        Me.Text = Localizer.amw(786, "Delete user command")
         ' Keeps only the designer columns; otherwise binding would add an extra column for each
         ' property of the bound items.
         GridUser.AutoGenerateColumns = False
-        lbTotal.Text = Localizer.Translate(775, "Total:") & " 0"
+        lbTotal.Text = Localizer.amw(775, "Total:") & " 0"
         ComboBoxBinder.FillPrivilege(clUserPrivilege)
         AddHandler Me.Load, AddressOf UserManagementForm_Load
         AddHandler Me.Shown, AddressOf UserManagementForm_Shown
@@ -43,7 +43,7 @@ Public Class UserManagementForm
     Private Sub FindUser_FindRequested(sender As Object, e As UsersEventArgs)
         UserBindingSource = e.UserBindingSource
         GridUser.DataSource = UserBindingSource
-        lbTotal.Text = Localizer.Translate(775, "Total:") & " " & e.UserCount
+        lbTotal.Text = Localizer.amw(775, "Total:") & " " & e.UserCount
     End Sub
 
     Private Sub GridUser_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)

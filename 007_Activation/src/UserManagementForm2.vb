@@ -10,15 +10,17 @@ Public Class UserManagementForm2
     Public Sub New()
         InitializeComponent()
         Icon = System.Drawing.Icon.FromHandle(ResourceAccess.cmdUser.GetHicon())
-        Text = Localizer.clstr(776, "User command")
+        Text = Localizer.amw(776, "User command")
 
 
         ' Columns come from the designer; left on, binding would add an extra column for each
         ' public property of the bound items.
         GridUser.AutoGenerateColumns = False
+        ' The users go to the terminals ticked in the tree.
+        DevTree.tvDev.TreeView.CheckBoxes = True
         ' The total reads zero until users are loaded.
-        lbTotal.Text = Localizer.clstr(775, "Total:") & " 0"
-        ComboBoxBinder.BindPrivileges(clUserPrivilege)
+        lbTotal.Text = Localizer.amw(775, "Total:") & " 0"
+        ComboBoxBinder.FillPrivilege(clUserPrivilege)
         AddHandler Me.Load, AddressOf UserManagementForm2_Load
         AddHandler GridUser.CellContentClick, AddressOf GridUser_CellContentClick
         AddHandler chkIsChecked.Click, AddressOf chkIsChecked_Click
@@ -46,7 +48,7 @@ Public Class UserManagementForm2
     Private Sub FindUser_FindRequested(sender As Object, e As UsersEventArgs)
         UserBindingSource = e.UserBindingSource
         GridUser.DataSource = UserBindingSource
-        lbTotal.Text = Localizer.clstr(775, "Total:") & " " & e.UserCount
+        lbTotal.Text = Localizer.amw(775, "Total:") & " " & e.UserCount
     End Sub
 
     ''' <summary>
