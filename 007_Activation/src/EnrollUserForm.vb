@@ -68,9 +68,10 @@ Partial Public Class EnrollUserForm : Inherits WseChildForm
     End Sub
 
     ''' <summary>
-    ''' Lists the users of the terminal picked in the tree.
+    ''' Lists the users of the terminal picked in the tree (not of its root, named "0").
     ''' </summary>
     Private Sub DevTree_NodeSelected(sender As Object, e As TreeViewEventArgs)
+        If e.Node.Name = "0" Then Return
         FindUser.Node = e.Node
         userRepository = New DeviceUserRepository(e.Node.Name, AppState.DataDirectory)
         FindUser_FindRequested(sender, New UsersEventArgs(userRepository.GetUsers()))
