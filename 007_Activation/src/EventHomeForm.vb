@@ -148,6 +148,10 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
     Private Sub Command_CommandExecuted(sender As Object, e As CommandNodeEventArgs)
         PopupCtl.Close()
         Select Case e.CmdType
+            Case CommandsType.QueryAttLog
+                Using export As New AttendanceExportForm With {.Node = e.Node}
+                    If export.ShowDialog(Me) = DialogResult.OK Then lbInfo.Values.Text = $"Download of {e.Node.Name}'s records queued"
+                End Using
             Case Else
                 If socketserver Is Nothing OrElse socketserver.State <> WebSocket4Net.WebSocketState.Open Then
                     lbInfo.Values.Text = $"The server is stopped: {e.CmdType} not sent to {e.Node.Name}"
@@ -165,7 +169,9 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
         Dim found = Await Task.Run(Function() CommandInterface.ScanDevices())
         lbInfo.Values.Text = $"{found.Count} device(s) found"
         btFindDevice.Enabled = True
-        ' The device screens show the list found here (DeviceListForm, Machines = found).
+        Using list As New DeviceListForm With {.Machines = found}
+            list.ShowDialog(Me)
+        End Using
     End Sub
 
     ''' <summary>The selected terminal's activation: its device code, and trial mode while it has no activation code.</summary>

@@ -25,6 +25,7 @@ Public Class MainNavigatorForm
         Select Case e.Item.Name
             Case PageHome.Name : HomePage.ShowIn(PageHome)
             Case PageWindowsService.Name : ShowServicePage()
+            Case PageDevice.Name : Call New DeviceSettingsForm().ShowIn(PageDevice)
             ' The settings, device and user screens add their pages here as they build:
             ' PageParameters: ServerParametersForm, PageMainDatabase: DatabaseSetupForm,
             ' PageSetting: LocalSettingsForm, PageDevice: DeviceSettingsForm, PageUser: EnrollUserForm.
