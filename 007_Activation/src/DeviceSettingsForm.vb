@@ -303,6 +303,8 @@ Public Class DeviceSettingsForm
     End Function
 
     Private Sub DeviceSettingsForm_Shown(sender As Object, e As EventArgs)
+        ' Shown can come before the tree's own Load, which then finds it filled.
+        If tvDeviceTree.NodeCount = 0 Then tvDeviceTree.LoadTree()
         Dim first = tvDeviceTree.VisibleNodes.FirstOrDefault()
         If first IsNot Nothing Then SelectedNode = first
     End Sub
@@ -315,11 +317,11 @@ Public Class DeviceSettingsForm
     ''' <summary>
     ''' Shows the terminal's options in the controls and all it stores in tvInfo.
     ''' </summary>
-    Private Sub ShowDevice(serialNumber As String)
+    Private Sub ShowDevice(sn As String)
         tvInfo.Nodes.Clear()
-        SerialNumber = serialNumber
-        If serialNumber Is Nothing Then Return
-        Dim options = _devices.GetOptions(serialNumber)
+        SerialNumber = sn
+        If sn Is Nothing Then Return
+        Dim options = _devices.GetOptions(sn)
         Dim value = Function(name As String) If(options.FirstOrDefault(Function(o) o.OptionName = name)?.OptionValue, "")
         Dim flags = value("TransFlag").PadRight(12, "0"c)
         Dim boxes = TransFlagBoxes()
@@ -334,11 +336,11 @@ Public Class DeviceSettingsForm
         TimeZoneIndex = Check.ParserInt(value("TimeZone"))
         StatusIndex = Check.ParserInt(value("Status"))
         RegDataPriorityIndex = Check.ParserInt(value("RegDataPriority"))
-        Dim optionsNode = tvInfo.Nodes.Add(Localizer.amw(2, "Device") & " " & serialNumber)
+        Dim optionsNode = tvInfo.Nodes.Add(Localizer.amw(2, "Device") & " " & sn)
         For Each opt In options
             optionsNode.Nodes.Add($"{opt.OptionName} = {opt.OptionValue}")
         Next
-        Dim activation = _devices.GetActivation(serialNumber)
+        Dim activation = _devices.GetActivation(sn)
         If activation IsNot Nothing Then
             Dim activationNode = tvInfo.Nodes.Add("Activation")
             activationNode.Nodes.Add($"DeviceCode = {activation("DeviceCode")}")

@@ -69,7 +69,7 @@ Partial Public Class FilterTreePanel
     End Sub
 
     Private Sub nm(sender As Object, e As EventArgs)
-        LoadTree()
+        If tvDev.CountNode = 0 Then LoadTree()
     End Sub
 
     ''' <summary>
