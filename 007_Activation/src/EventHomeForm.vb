@@ -152,6 +152,14 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
                 Using export As New AttendanceExportForm With {.Node = e.Node}
                     If export.ShowDialog(Me) = DialogResult.OK Then lbInfo.Values.Text = $"Download of {e.Node.Name}'s records queued"
                 End Using
+            Case CommandsType.UpdateUser
+                Using users As New UserManagementForm2 With {.DesNode = e.Node}
+                    users.ShowDialog(Me)
+                End Using
+            Case CommandsType.DeleteUser
+                Using users As New UserManagementForm With {.DesNode = e.Node}
+                    users.ShowDialog(Me)
+                End Using
             Case Else
                 If socketserver Is Nothing OrElse socketserver.State <> WebSocket4Net.WebSocketState.Open Then
                     lbInfo.Values.Text = $"The server is stopped: {e.CmdType} not sent to {e.Node.Name}"

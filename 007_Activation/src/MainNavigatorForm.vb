@@ -29,7 +29,7 @@ Public Class MainNavigatorForm
             Case PageMainDatabase.Name : Call New DatabaseSetupForm().ShowIn(PageMainDatabase)
             Case PageSetting.Name : Call New LocalSettingsForm().ShowIn(PageSetting)
             Case PageDevice.Name : Call New DeviceSettingsForm().ShowIn(PageDevice)
-            ' The user screens add their page here as they build: PageUser: EnrollUserForm.
+            Case PageUser.Name : Call New EnrollUserForm().ShowIn(PageUser)
         End Select
     End Sub
 

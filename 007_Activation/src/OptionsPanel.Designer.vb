@@ -33,12 +33,12 @@ Partial Public Class OptionsPanel
         Me.KryptonPanel1.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.KryptonPanel1.Location = New System.Drawing.Point(0, 84)
         Me.KryptonPanel1.Name = "KryptonPanel1"
-        Me.KryptonPanel1.Size = New System.Drawing.Size(180, 32)
+        Me.KryptonPanel1.Size = New System.Drawing.Size(220, 32)
         Me.KryptonPanel1.TabIndex = 1
         '
         'btApply
         '
-        Me.btApply.Location = New System.Drawing.Point(95, 4)
+        Me.btApply.Location = New System.Drawing.Point(135, 4)
         Me.btApply.Name = "btApply"
         Me.btApply.Size = New System.Drawing.Size(80, 25)
         Me.btApply.TabIndex = 0
@@ -52,11 +52,12 @@ Partial Public Class OptionsPanel
         Me.KryptonPanel2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.KryptonPanel2.Location = New System.Drawing.Point(0, 0)
         Me.KryptonPanel2.Name = "KryptonPanel2"
-        Me.KryptonPanel2.Size = New System.Drawing.Size(180, 84)
+        Me.KryptonPanel2.Size = New System.Drawing.Size(220, 84)
         Me.KryptonPanel2.TabIndex = 0
         '
         'chkIsUserNameFind
         '
+        Me.chkIsUserNameFind.AutoSize = True
         Me.chkIsUserNameFind.Location = New System.Drawing.Point(8, 6)
         Me.chkIsUserNameFind.Name = "chkIsUserNameFind"
         Me.chkIsUserNameFind.Size = New System.Drawing.Size(165, 22)
@@ -65,6 +66,7 @@ Partial Public Class OptionsPanel
         '
         'chkIsCardNoFind
         '
+        Me.chkIsCardNoFind.AutoSize = True
         Me.chkIsCardNoFind.Location = New System.Drawing.Point(8, 31)
         Me.chkIsCardNoFind.Name = "chkIsCardNoFind"
         Me.chkIsCardNoFind.Size = New System.Drawing.Size(165, 22)
@@ -73,6 +75,7 @@ Partial Public Class OptionsPanel
         '
         'chkIsUserEnrollFind
         '
+        Me.chkIsUserEnrollFind.AutoSize = True
         Me.chkIsUserEnrollFind.Location = New System.Drawing.Point(8, 56)
         Me.chkIsUserEnrollFind.Name = "chkIsUserEnrollFind"
         Me.chkIsUserEnrollFind.Size = New System.Drawing.Size(165, 22)
@@ -84,7 +87,7 @@ Partial Public Class OptionsPanel
         Me.Controls.Add(Me.KryptonPanel2)
         Me.Controls.Add(Me.KryptonPanel1)
         Me.Name = "OptionsPanel"
-        Me.Size = New System.Drawing.Size(180, 116)
+        Me.Size = New System.Drawing.Size(220, 116)
         Me.KryptonPanel1.ResumeLayout(False)
         Me.KryptonPanel2.ResumeLayout(False)
         Me.ResumeLayout(False)
