@@ -1,17 +1,38 @@
 Imports System.IO
+Imports System.Threading
+Imports System.Windows.Forms
 Imports Activation
-Imports LorbeTro.DeviceCommand
+Imports LorbeTro.LocalDatabase
 Imports LorbeTro.Models
 Imports Xunit
 
 ''' <summary>
-''' The user screens' jobs (issue 10) through the classes their forms call, since the forms need a
-''' display: DeviceUserRepository over a terminal's file, and Command for what they queue.
+''' The user screens (issue 10) through their forms, on a data folder of their own with the
+''' terminals T1, T2 and T3 as the proxy makes them; the windows need a display (xvfb-run).
 ''' </summary>
 Public Class UserScreenTests
     Implements IDisposable
 
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "UserScreenTests-" & Guid.NewGuid().ToString("N"))
+
+    ''' <summary>
+    ''' T1 holds what the proxy stores from uploads: users 1 Anna, 2 Bob, 3 Carl (cards 1001..1003);
+    ''' user n has fingers 0 to n, and Carl a face too. T2 and T3 are empty.
+    ''' </summary>
+    Public Sub New()
+        AppState.DataDirectory = _dir
+        Dim t1 As New DeviceDataRepository("T1", _dir)
+        For i = 1 To 3
+            t1.AddNew("UserInfo", {"UID", "PIN", "Name", "Pri", "Card"}, {i, CStr(i), {"Anna", "Bob", "Carl"}(i - 1), 0, "100" & i})
+            For finger = 0 To i
+                t1.AddNew("BioTemplate", {"Pin", "BioNo", "BioIndex", "BioType", "MajorVer", "Tmp"}, {CStr(i), finger, 0, CInt(BioTypes.Fingerprint), 12, New Byte() {1, 2}})
+            Next
+        Next
+        t1.AddNew("BioTemplate", {"Pin", "BioNo", "BioIndex", "BioType"}, {"3", 0, 0, CInt(BioTypes.VisibleLightFace)})
+        For Each sn In {"T2", "T3"}
+            Dim empty As New DeviceDataRepository(sn, _dir)
+        Next
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         GC.Collect()
@@ -19,76 +40,105 @@ Public Class UserScreenTests
         If Directory.Exists(_dir) Then Directory.Delete(_dir, True)
     End Sub
 
-    ''' <summary>
-    ''' A terminal's file as the proxy stores uploads: users 1 Anna, 2 Bob, 3 Carl (cards 1001..1003);
-    ''' user n has fingers 0 to n, and user 3 a face too.
-    ''' </summary>
-    Private Function Terminal(sn As String) As DeviceUserRepository
-        Dim users As New DeviceUserRepository(sn, _dir)
-        For i = 1 To 3
-            users.AddNew("UserInfo", {"UID", "PIN", "Name", "Pri", "Card"}, {i, CStr(i), {"Anna", "Bob", "Carl"}(i - 1), 0, "100" & i})
-            For finger = 0 To i
-                users.AddNew("BioTemplate", {"Pin", "BioNo", "BioIndex", "BioType", "MajorVer", "Tmp"}, {CStr(i), finger, 0, CInt(BioTypes.Fingerprint), 12, New Byte() {1, 2}})
-            Next
-        Next
-        users.AddNew("BioTemplate", {"Pin", "BioNo", "BioIndex", "BioType"}, {"3", 0, 0, CInt(BioTypes.VisibleLightFace)})
-        Return users
+    Private Shared Sub PumpUntil(done As Func(Of Boolean))
+        Dim deadline = Now.AddSeconds(10)
+        Do Until done()
+            Assert.True(Now < deadline, "timed out")
+            Application.DoEvents()
+            Thread.Sleep(20)
+        Loop
+    End Sub
+
+    Private Shared Function T1() As TreeNode
+        Return New TreeNode("T1") With {.Name = "T1"}
     End Function
 
-    Private Shared Function Pins(users As List(Of UserModel)) As String()
-        Return users.Select(Function(u) u.Pin).ToArray()
+    Private Shared Function Pins(grid As DataGridView) As String()
+        Return grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) DirectCast(r.DataBoundItem, UserModel).Pin).ToArray()
+    End Function
+
+    Private Function Commands(sn As String) As String()
+        Return New DeviceDataRepository(sn, _dir).GetTableByStr("Command", "Select CAST(CommandValue AS TEXT) From Command Order By ID").
+            Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray()
+    End Function
+
+    ''' <summary>The user page with T1 picked in its tree.</summary>
+    Private Shared Function EnrollT1() As EnrollUserForm
+        Dim form As New EnrollUserForm()
+        form.Show()
+        PumpUntil(Function() form.DevTree.VisibleNodes.Count = 3)
+        form.DevTree.tvDev.TreeView.SelectedNode = form.DevTree.VisibleNodes.Single(Function(n) n.Name = "T1")
+        Return form
     End Function
 
     <Fact>
-    Public Sub EnrollUserListsTheUsersAndTheSelectedUsersBiometricData()
-        Dim users As IUserRepository = Terminal("T1")
-        Assert.Equal({"1", "2", "3"}, Pins(users.GetUsers()))
-        Assert.Equal("Bob", users.GetUsers()(1).Name)
-        Dim bob = users.LoadUser("2")
-        Assert.Equal({0, 1, 2}, bob.Fingers)
-        Assert.False(bob.HasFace)
-        Assert.True(users.LoadUser("3").HasFace)
-        Assert.Equal(3, users.GetBioDataEvents("2").Count)
+    Public Sub EnrollUserListsTheTerminalsUsersAndTheSelectedUsersBiometricData()
+        Using form = EnrollT1()
+            Assert.Equal({"1", "2", "3"}, Pins(form.GridUser))
+            form.GridUser.CurrentCell = form.GridUser.Rows(1).Cells(0)
+            Assert.Equal(3, form.GridBioData.Rows.Count)
+            Assert.Equal(Drawing.Color.LimeGreen, form.FP2.BackColor)
+            Assert.NotEqual(Drawing.Color.LimeGreen, form.FP3.BackColor)
+            Assert.False(form.chkIsEnrollFace.Checked)
+            Assert.Contains(form.PageDetail, form.TabUser.Pages.Cast(Of TabPage)())
+            form.GridUser.CurrentCell = form.GridUser.Rows(2).Cells(0)
+            Assert.True(form.chkIsEnrollFace.Checked)
+        End Using
     End Sub
 
     <Fact>
     Public Sub FindNarrowsByTheTickedOptionsAndAnEmptyBoxFindsAll()
-        Dim users As IUserListProvider = Terminal("T1")
-        users.UserFilter = "bo"
-        Assert.Equal({"2"}, Pins(users.LoadUsers()))
-        users.UserFilter = "1003"
-        Assert.Equal({"3"}, Pins(users.LoadUsers()))
-        users.UserFilter = " "
-        Assert.Equal(3, users.LoadUsers().Count)
-        SettingsAccess.Settings.IsCardNoFind = False
-        Try
-            users.UserFilter = "1003"
-            Assert.Empty(users.LoadUsers())
-        Finally
-            SettingsAccess.Settings.IsCardNoFind = True
-        End Try
+        Using form = EnrollT1()
+            form.FindUser.txtFind.Text = "bo"
+            form.FindUser.btFind.PerformClick()
+            Assert.Equal({"2"}, Pins(form.GridUser))
+            form.FindUser.txtFind.Text = "1003"
+            form.FindUser.btFind.PerformClick()
+            Assert.Equal({"3"}, Pins(form.GridUser))
+            SettingsAccess.Settings.IsCardNoFind = False
+            Try
+                form.FindUser.btFind.PerformClick()
+                Assert.Empty(Pins(form.GridUser))
+            Finally
+                SettingsAccess.Settings.IsCardNoFind = True
+            End Try
+            form.FindUser.txtFind.Text = ""
+            form.FindUser.btFind.PerformClick()
+            Assert.Equal(3, form.GridUser.Rows.Count)
+        End Using
     End Sub
 
     <Fact>
-    Public Sub SendingTwoCheckedUsersQueuesTwoUserCommandsOnEachTerminal()
-        Dim checkedUsers = Terminal("T1").GetUsers().Take(2).ToList()
-        For Each sn In {"T2", "T3"}
-            Dim cmd As New Command(sn, _dir)
-            For Each user In checkedUsers
-                cmd.CreateCommandUser(user, New RegisterModel)
+    Public Sub SendingTwoCheckedUsersToTwoTerminalsQueuesTwoUserCommandsOnEach()
+        Using form As New UserManagementForm2 With {.DesNode = T1()}
+            form.Show()
+            PumpUntil(Function() form.DevTree.VisibleNodes.Count = 3)
+            For Each row In {0, 1}
+                DirectCast(form.GridUser.Rows(row).DataBoundItem, UserModel).IsChecked = True
             Next
-            Dim queued = cmd.GetTableByStr("Command", "Select CAST(CommandValue AS TEXT) From Command", "CmdType", CInt(CommandsType.UpdateUser))
-            Assert.Equal(2, queued.Rows.Count)
-            Assert.Contains("PIN=2" & vbTab & "Name=Bob", CStr(queued.Rows(1)(0)))
+            For Each node In form.DevTree.VisibleNodes.Where(Function(n) n.Name <> "T1")
+                node.Checked = True
+            Next
+            form.btUpdateUserInfo.PerformClick()
+        End Using
+        For Each sn In {"T2", "T3"}
+            Dim queued = Commands(sn)
+            Assert.Equal(2, queued.Length)
+            Assert.StartsWith("C:2:DATA UPDATE USERINFO PIN=2" & vbTab & "Name=Bob", queued(1))
         Next
+        Assert.Empty(Commands("T1"))
     End Sub
 
     <Fact>
-    Public Sub DeletingFingerprintThreeQueuesThatDelete()
-        Dim users = Terminal("T1")
-        Dim cmd As New Command(users.SerialNumber, _dir)
-        cmd.CreateCommandDeleteFP(users.GetUsers()(1).Pin, 3)
-        Assert.EndsWith("DATA DELETE FINGERTMP PIN=2" & vbTab & "FID=3", CStr(cmd.GetData("Command", "CAST(CommandValue AS TEXT)")))
+    Public Sub DeletingOneUsersFingerprintThreeQueuesThatDelete()
+        Using form As New UserManagementForm With {.DesNode = T1()}
+            form.Show()
+            PumpUntil(Function() form.GridUser.Rows.Count = 3)
+            DirectCast(form.GridUser.Rows(1).DataBoundItem, UserModel).IsChecked = True
+            form.chkFP3.Checked = True
+            form.btDeleteFP.PerformClick()
+        End Using
+        Assert.Equal({"C:1:DATA DELETE FINGERTMP PIN=2" & vbTab & "FID=3"}, Commands("T1"))
     End Sub
 
 End Class

@@ -2,9 +2,6 @@ Imports LorbeTro.LocalDatabase
 Imports LorbeTro.Models
 Imports LorbeTro.Utils
 
-' The tests reach the program's own Friend classes and settings.
-<Assembly: Runtime.CompilerServices.InternalsVisibleTo("Tests")>
-
 ''' <summary>
 ''' The users of one terminal and what they have enrolled, read from the terminal's file
 ''' (UserInfo, BioTemplate, BioPhoto). LoadUsers keeps the users that UserFilter finds by the

@@ -69,7 +69,7 @@ Public Class UserManagementForm
         For Each user In UserBindingSource.List.OfType(Of LorbeTro.Models.UserModel)().Where(Function(u) u.IsChecked)
             count += queue(cmd, user.Pin)
         Next
-        MessageBox.Show(Me, $"{count} commands queued.", Text)
+        lbTotal.Text = $"{count} commands queued"
     End Sub
 
     Private Sub btDeleteUser_Click(sender As Object, e As EventArgs)

@@ -97,7 +97,7 @@ Public Class UserManagementForm2
                 End If
             Next
         Next
-        MessageBox.Show(Me, $"{count} commands queued for {users.Count} users on {terminals.Count} terminals.", Text)
+        lbTotal.Text = $"{count} commands queued for {users.Count} users on {terminals.Count} terminals"
     End Sub
 
     Private Sub btExit_Click(sender As Object, e As EventArgs)
