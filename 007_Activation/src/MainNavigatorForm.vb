@@ -28,8 +28,8 @@ Public Class MainNavigatorForm
             Case PageParameters.Name : Call New ServerParametersForm().ShowIn(PageParameters)
             Case PageMainDatabase.Name : Call New DatabaseSetupForm().ShowIn(PageMainDatabase)
             Case PageSetting.Name : Call New LocalSettingsForm().ShowIn(PageSetting)
-            ' The device and user screens add their pages here as they build:
-            ' PageDevice: DeviceSettingsForm, PageUser: EnrollUserForm.
+            Case PageDevice.Name : Call New DeviceSettingsForm().ShowIn(PageDevice)
+            Case PageUser.Name : Call New EnrollUserForm().ShowIn(PageUser)
         End Select
     End Sub
 
