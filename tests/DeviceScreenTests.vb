@@ -1,26 +1,28 @@
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
+Imports System.Threading
+Imports System.Windows.Forms
 Imports Activation
 Imports LorbeTro.LocalDatabase
 Imports LorbeTro.Models
 Imports Xunit
 
 ''' <summary>
-''' The device screens' jobs (issue 9) through ServerFormDefaults, the class their forms call, since
-''' the forms need a display. Each terminal is made as the proxy makes it on its first request.
+''' The device screens' jobs (issue 9) through their forms, on a data folder of their own with two
+''' terminals made as the proxy makes them on their first request; the windows need a display (the
+''' tests run under xvfb-run).
 ''' </summary>
 Public Class DeviceScreenTests
     Implements IDisposable
 
     Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "DeviceScreenTests-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly _devices As ServerFormDefaults
 
     Public Sub New()
+        AppState.DataDirectory = _dir
         For Each sn In {"B2", "A1"}
             Dim terminal As New DeviceDataRepository(sn, _dir)
         Next
-        _devices = New ServerFormDefaults(_dir)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -29,86 +31,165 @@ Public Class DeviceScreenTests
         If Directory.Exists(_dir) Then Directory.Delete(_dir, True)
     End Sub
 
+    ''' <summary>Runs the window messages until done holds, for up to 10 s.</summary>
+    Private Shared Sub PumpUntil(done As Func(Of Boolean))
+        Dim deadline = Now.AddSeconds(10)
+        Do Until done()
+            Assert.True(Now < deadline, "timed out")
+            Application.DoEvents()
+            Thread.Sleep(20)
+        Loop
+    End Sub
+
+    ''' <summary>Once a modal window that answer accepts is open, answer acts on it.</summary>
+    Private Shared Sub Answer(answer As Func(Of Form, Boolean))
+        Dim timer As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim modal = Application.OpenForms.Cast(Of Form)().LastOrDefault()
+                                   If modal IsNot Nothing AndAlso answer(modal) Then timer.Dispose()
+                               End Sub
+        timer.Start()
+    End Sub
+
+    ''' <summary>Clicks Yes in the question box that is open (Mono's MessageBox is a form).</summary>
+    Private Shared Function ClickYes(box As Form) As Boolean
+        Dim yes = box.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Yes")
+        yes?.PerformClick()
+        Return yes IsNot Nothing
+    End Function
+
+    Private Function OptionOf(sn As String, name As String) As String
+        Return New DeviceDataRepository(sn, _dir).GetOptionValue(name, False)
+    End Function
+
+    Private Function Rows(sn As String, table As String) As DataRowCollection
+        Return New DeviceDataRepository(sn, _dir).GetTable(table, "*").Rows
+    End Function
+
     <Fact>
-    Public Sub SavedOptionsAreWhatTheProxyReads()
-        Dim terminal As New DeviceDataRepository("A1", _dir)
-        _devices.SaveOptions("A1", New Dictionary(Of String, String) From {{"TransFlag", "100000000001"}, {"Delay", "30"}})
-        Assert.Equal("100000000001", terminal.GetOptionValue("TransFlag", False))
-        Assert.Equal("30", terminal.GetOptionValue("Delay", False))
-        Assert.Equal("30", _devices.GetOptions("A1").Single(Function(o) o.OptionName = "Delay").OptionValue)
-        _devices.SetStatusOfAll(1)
-        Assert.All(_devices.GetSerialNumbers(), Sub(sn) Assert.Equal("1", New DeviceDataRepository(sn, _dir).GetOptionValue("Status", False)))
+    Public Sub DeviceSettingsShowTheFirstTerminalAndSaveItsOptionsWhereTheProxyReadsThem()
+        Using form As New DeviceSettingsForm()
+            form.Show()
+            PumpUntil(Function() form.txtSerialNumber.Text = "A1")
+            Assert.Equal({"A1", "B2"}, form.tvDeviceTree.VisibleNodes.Select(Function(n) n.Name))
+            Assert.Equal(15, form.Delay)
+            Assert.Equal(7, form.TimeZoneIndex)
+            form.chkOpLog.Checked = False
+            form.Delay = 30
+            form.btUpdateParams.PerformClick()
+            Assert.Equal("101111111111", OptionOf("A1", "TransFlag"))
+            Assert.Equal("30", OptionOf("A1", "Delay"))
+            form.cmdDisconnectAll.PerformExecute()
+            Assert.Equal({"1", "1"}, {OptionOf("A1", "Status"), OptionOf("B2", "Status")})
+            Assert.Equal(1, form.StatusIndex)
+        End Using
     End Sub
 
     <Fact>
-    Public Sub TheTreeListsTheTerminalsWithAFileAndADeletedOneIsGone()
-        Directory.CreateDirectory(Path.Combine(_dir, "NoFile"))
-        Assert.Equal({"A1", "B2"}, _devices.GetSerialNumbers())
-        Assert.True(_devices.DeleteDevice("A1"))
-        Assert.False(Directory.Exists(Path.Combine(_dir, "A1")))
-        Assert.Equal({"B2"}, _devices.GetSerialNumbers())
+    Public Sub DeletingATerminalRemovesItsFolderAndDeleteAllEmptiesItsCommands()
+        Dim command As New LorbeTro.DeviceCommand.Command("A1", _dir)
+        command.CreateControlCommand(CommandsType.Reboot)
+        Using form As New DeviceSettingsForm()
+            form.Show()
+            PumpUntil(Function() form.txtSerialNumber.Text = "A1")
+            Answer(AddressOf ClickYes)
+            form.btDeleteAllCommand.PerformClick()
+            Assert.Equal(0, Rows("A1", "Command").Count)
+            Answer(AddressOf ClickYes)
+            form.btDelete.PerformClick()
+            Assert.False(Directory.Exists(Path.Combine(_dir, "A1")))
+            Assert.Equal({"B2"}, form.tvDeviceTree.VisibleNodes.Select(Function(n) n.Name))
+        End Using
     End Sub
 
     <Fact>
-    Public Sub AddFormsSaveOnlyWhatTheirCheckAccepts()
-        Assert.False(_devices.SaveMac("A1", "00:17:61:12:34:5"))
-        Assert.True(_devices.SaveMac("A1", "00:17:61:12:34:56"))
-        Assert.False(_devices.SaveProductionTime("A1", "not a date"))
-        Assert.True(_devices.SaveProductionTime("A1", "2020-03-04 05:06:07"))
-        Assert.False(_devices.SaveParameter("A1", "NoValue="))
-        Assert.True(_devices.SaveParameter("A1", "~DeviceName=Gate"))
-        Dim options = _devices.GetOptions("A1").ToDictionary(Function(o) o.OptionName, Function(o) o.OptionValue)
-        Assert.Equal("00:17:61:12:34:56", options("MAC"))
-        Assert.Equal("2020-03-04 05:06:07", options("ProductTime"))
-        Assert.Equal("Gate", options("~DeviceName"))
-        Assert.False(options.ContainsKey("NoValue"))
+    Public Sub AddFormsSaveWhatTheirChecksAcceptAndRefuseTheRest()
+        Using form As New AddMacForm With {.SerialNumber = "A1"}
+            form.Show()
+            form.txtMAC.Text = "00:17:61:12:34:56"
+            form.btExecute.PerformClick()
+            Assert.Equal(DialogResult.OK, form.DialogResult)
+        End Using
+        Assert.Equal("00:17:61:12:34:56", OptionOf("A1", "MAC"))
+        Dim devices As IDeviceService = New ServerFormDefaults()
+        Assert.False(devices.SaveMac("B2", "00:17:61:12:34:5"))
+        Assert.False(devices.SaveProductionTime("B2", "not a date"))
+        Assert.True(devices.SaveProductionTime("B2", "2020-03-04 05:06:07"))
+        Assert.False(devices.SaveParameter("B2", "NoValue="))
+        Assert.True(devices.SaveParameter("B2", "DeviceName=Gate"))
+        Assert.Equal({"", "2020-03-04 05:06:07", "Gate"}, {OptionOf("B2", "MAC"), OptionOf("B2", "ProductTime"), OptionOf("B2", "DeviceName")})
     End Sub
 
     <Fact>
-    Public Sub ActivationCodesGoInTheActivationTableAndTheLicenceServerRefuses()
-        _devices.SaveActivation("A1", "DEV-1", "")
-        _devices.SaveActivation("A1", "DEV-1", "ACT-1")
-        Dim rows = New DeviceDataRepository("A1", _dir).GetTable("Activation", "*").Rows
-        Assert.Equal(1, rows.Count)
-        Assert.Equal("ACT-1", rows(0)("ActivatedCode"))
-        Dim message As String = Nothing
-        Assert.False(_devices.ActivateOnline("B2", message))
-        Assert.Contains("refused", message)
-        Assert.Null(_devices.GetActivation("B2"))
+    Public Sub ManualActivationStoresTheCodesAndOnlineActivationShowsTheRefusal()
+        Using form As New DeviceSettingsForm()
+            form.Show()
+            PumpUntil(Function() form.txtSerialNumber.Text = "A1")
+            Answer(Function(modal)
+                       Dim activation = TryCast(modal, ActivationForm)
+                       If activation Is Nothing Then Return False
+                       activation.DeviceActiveCode = " ACT-1 "
+                       activation.btThucHien.PerformClick()
+                       Return True
+                   End Function)
+            form.cmdOfflineLicense.PerformExecute()
+            Assert.Equal("ACT-1", Rows("A1", "Activation")(0)("ActivatedCode"))
+        End Using
+        Using form As New ActivateAllDevicesForm With {.Devices = New List(Of String) From {"A1", "B2"}, .AutoActivate = True}
+            form.Show()
+            PumpUntil(Function() form.lstInfo.Items.Count = 2)
+            Assert.Equal("B2: The licence server refused the activation of B2.", form.lstInfo.Items(1).Text)
+        End Using
+        Assert.Equal(0, Rows("B2", "Activation").Count)
     End Sub
 
     <Fact>
-    Public Sub ARedownloadIsOneQueuedCommandAndDeleteAllEmptiesTheTable()
-        Dim command = _devices.GetCommand("A1")
-        command.CreateCommandByTime(CommandsType.QueryAttLog, "2024-05-01 00:00:00", "2024-05-02 00:00:00")
-        Dim queued = New DeviceDataRepository("A1", _dir).GetTableByStr("Command", "Select CAST(CommandValue AS TEXT) AS V From Command")
-        Assert.Equal("C:1:DATA QUERY ATTLOG StartTime=2024-05-01 00:00:00" & vbTab & "EndTime=2024-05-02 00:00:00", queued.Rows.Cast(Of DataRow).Single()("V"))
-        command.DeleteAllCommands()
-        Assert.Equal(0, New DeviceDataRepository("A1", _dir).GetTable("Command", "*").Rows.Count)
-    End Sub
-
-    <Fact>
-    Public Sub TheProxysAddressGoesToTheCheckedTerminalsOnly()
+    Public Sub DeviceListSendsTheProxysAddressToTheCheckedTerminalsAndScansTheRangeGiven()
+        Dim store As New ProxyDataRepository(_dir)
+        store.SetServerParameter("IPAddress", "127.0.0.1")
+        store.SetServerParameter("TCPPort", "18121")
         Dim listener As New TcpListener(IPAddress.Loopback, 18127)
         listener.Start()
+        TerminalSetup.Port = 18127
+        Dim received = Task.Run(Function()
+                                    Using client = listener.AcceptTcpClient(), reader As New StreamReader(client.GetStream())
+                                        Return reader.ReadToEnd()
+                                    End Using
+                                End Function)
+        Dim machines As New List(Of FoundDeviceModel) From {
+            New FoundDeviceModel With {.IPAddress = "127.0.0.1", .IsChecked = True},
+            New FoundDeviceModel With {.IPAddress = "127.0.0.1"}}
         Try
-            TerminalSetup.Port = 18127
-            Dim received = Task.Run(Function()
-                                        Using client = listener.AcceptTcpClient(), reader As New StreamReader(client.GetStream())
-                                            Return reader.ReadToEnd()
-                                        End Using
-                                    End Function)
-            Dim machines As New List(Of FoundDeviceModel) From {
-                New FoundDeviceModel With {.IPAddress = "127.0.0.1", .IsChecked = True},
-                New FoundDeviceModel With {.IPAddress = "127.0.0.1"}}
-            _devices.SendServerAddress(machines, New List(Of ServerParameterModel) From {
-                New ServerParameterModel With {.ParamName = "IPAddress", .ParamValue = "127.0.0.1"},
-                New ServerParameterModel With {.ParamName = "TCPPort", .ParamValue = "18121"}})
-            Assert.Equal("ServerAddress=127.0.0.1" & vbLf & "ServerPort=18121" & vbLf, received.Result)
-            Assert.Equal("Sent 127.0.0.1:18121", machines(0).Note)
-            Assert.Null(machines(1).Note)
+            Using form As New DeviceListForm With {.Machines = machines}
+                form.Show()
+                form.btUpdateCloudServer.PerformClick()
+                Assert.Equal("ServerAddress=127.0.0.1" & vbLf & "ServerPort=18121" & vbLf, received.Result)
+                Assert.Equal({"Sent 127.0.0.1:18121", Nothing}, machines.Select(Function(m) m.Note))
+                form.txtNetAddress.Text = "127.0.0.300"
+                form.btScan.PerformClick()
+                Assert.StartsWith("Not an address", form.lstInfo.Items.Cast(Of ListViewItem)().Last().Text)
+                form.txtNetAddress.Text = "127.0.0.1-127.0.0.1"
+                form.btScan.PerformClick()
+                PumpUntil(Function() form.lstInfo.Items.Cast(Of ListViewItem)().Last().Text.EndsWith("found in 127.0.0.1-127.0.0.1."))
+            End Using
         Finally
             listener.Stop()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub ARedownloadForAPeriodQueuesOneCommand()
+        Using form As New AttendanceExportForm With {.Node = New TreeNode("A1") With {.Name = "A1"}}
+            form.Show()
+            form.cbTime.SelectedIndex = 1
+            Assert.True(form.dtpStartDate.Enabled)
+            form.dtpStartDate.Value = #2024-05-01#
+            form.dtpEndDate.Value = #2024-05-02#
+            form.btExecute.PerformClick()
+            Assert.True(form.IsDone)
+        End Using
+        Dim queued = New DeviceDataRepository("A1", _dir).GetTableByStr("Command", "Select CAST(CommandValue AS TEXT) AS V, Sent From Command").Rows
+        Assert.Equal(1, queued.Count)
+        Assert.Equal("C:1:DATA QUERY ATTLOG StartTime=2024-05-01 00:00:00" & vbTab & "EndTime=2024-05-02 00:00:00", queued(0)("V"))
     End Sub
 End Class
