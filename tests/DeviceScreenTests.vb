@@ -2,7 +2,6 @@ Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Threading
-Imports System.Windows.Forms
 Imports Activation
 Imports LorbeTro.LocalDatabase
 Imports LorbeTro.Models

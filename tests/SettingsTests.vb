@@ -1,6 +1,4 @@
-Imports System.Drawing
 Imports System.IO
-Imports System.Windows.Forms
 Imports Activation
 Imports Attendance.Terminal
 Imports LorbeTro.LocalDatabase

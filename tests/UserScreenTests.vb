@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Threading
-Imports System.Windows.Forms
 Imports Activation
 Imports LorbeTro.LocalDatabase
 Imports LorbeTro.Models

@@ -1,4 +1,3 @@
-Imports System.Drawing
 Imports System.Net.NetworkInformation
 Imports System.Reflection
 
