@@ -9,17 +9,17 @@ Partial Friend Class MachineOptionsRepository
     Private _command As LorbeTro.DeviceCommand.ICommand
 
     ''' <inheritdoc />
-    Public Sub New(serialNumber As String)
-        ' The terminal's serial number and the data folder go to the base class;
+    Public Sub New(dbPath As String)
+        ' The terminal's serial number (dbPath) and the data folder go to the base class;
         ' AppState._databasePath must already be set when this runs.
-        MyBase.New(serialNumber, AppState._databasePath)
+        MyBase.New(dbPath, AppState._databasePath)
 
         ' Options are read once, here; later changes to the MachineOptions table are not seen by
         ' this instance.
         Dim table As DataTable = GetTable("MachineOptions", "*", "")
         _options = Tranfer.ConvertDataTable(Of OptionModel)(table)
 
-        _command = New LorbeTro.DeviceCommand.Command(serialNumber, AppState._databasePath)
+        _command = New LorbeTro.DeviceCommand.Command(dbPath, AppState._databasePath)
     End Sub
 
 

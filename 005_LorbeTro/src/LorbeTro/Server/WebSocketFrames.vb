@@ -1,4 +1,3 @@
-Option Strict On
 Imports System.IO
 Imports System.Security.Cryptography
 Imports System.Text
