@@ -40,27 +40,8 @@ Namespace App.OleDbAccess
         ''' True once the table is dropped; a failed drop throws, as in SqlDataManagement.
         ''' </summary>
         Public Function DropTable(tableName As String) As Boolean Implements IDataManagement.DropTable
-            Dim cmm As String = "DROP TABLE " & tableName
-            Using DataConnection As New OleDbConnection(ConnStr)
-                Try
-                    DataConnection.Open()
-                    Using DataTran As OleDbTransaction = DataConnection.BeginTransaction()
-                        Try
-                            Dim DataComm As New OleDbCommand With {.Connection = DataConnection, .CommandText = cmm, .Transaction = DataTran}
-                            DataComm.ExecuteNonQuery()
-                            DataTran.Commit()
-                            Return True
-                        Catch ex As Exception
-                            DataTran.Rollback()
-                            Throw New System.Exception(ex.Message & vbCrLf & cmm)
-                        End Try
-                    End Using
-                Catch ex As Exception
-                    Throw ex
-                Finally
-                    DataConnection.Close()
-                End Try
-            End Using
+            DataExecute("DROP TABLE " & tableName)
+            Return True
         End Function
 
         ''' <summary>
