@@ -110,6 +110,19 @@ Public Class WorkerTests
     End Sub
 
     <Fact>
+    Public Sub PeriodicSyncRunsASyncEveryInterval()
+        ' The interval (minutes) comes from the hidden-value stand-in: 0 here, so a run comes every tick.
+        Dim periodic As New PeriodicSyncRepository With {.Host = _proxy.Host}
+        Dim interval = GetType(PeriodicSyncRepository).GetField("_interval", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        interval.SetValue(periodic, 0)
+        periodic.NewThread.IsBackground = True
+        periodic.NewThread.Start()
+        Dim started = _proxy.WaitForLog("^Periodic sync started: every 0 minutes$")
+        _proxy.WaitForLog("^Sync worker started$", _proxy.WaitForLog("^Sync worker started$", started) + 1)
+        interval.SetValue(periodic, 60)
+    End Sub
+
+    <Fact>
     Public Sub PollingReadsEachTerminalThroughTheSdkAndReportsOneThatCannotBeReached()
         Dim terminal As New Sockets.TcpListener(IPAddress.Loopback, 18148)
         terminal.Start()
