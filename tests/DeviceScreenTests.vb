@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
-Imports System.Threading
 Imports Activation
 Imports LorbeTro.LocalDatabase
 Imports LorbeTro.Models
@@ -13,31 +12,12 @@ Imports Xunit
 ''' tests run under xvfb-run).
 ''' </summary>
 Public Class DeviceScreenTests
-    Implements IDisposable
-
-    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "DeviceScreenTests-" & Guid.NewGuid().ToString("N"))
+    Inherits DataFolderTests
 
     Public Sub New()
-        AppState.DataDirectory = _dir
         For Each sn In {"B2", "A1"}
             Dim terminal As New DeviceDataRepository(sn, _dir)
         Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        GC.Collect()
-        GC.WaitForPendingFinalizers()
-        If Directory.Exists(_dir) Then Directory.Delete(_dir, True)
-    End Sub
-
-    ''' <summary>Runs the window messages until done holds, for up to 10 s.</summary>
-    Private Shared Sub PumpUntil(done As Func(Of Boolean))
-        Dim deadline = Now.AddSeconds(10)
-        Do Until done()
-            Assert.True(Now < deadline, "timed out")
-            Application.DoEvents()
-            Thread.Sleep(20)
-        Loop
     End Sub
 
     ''' <summary>Once a modal window that answer accepts is open, answer acts on it.</summary>
@@ -50,9 +30,9 @@ Public Class DeviceScreenTests
         timer.Start()
     End Sub
 
-    ''' <summary>Clicks Yes in the question box that is open (Mono's MessageBox is a form).</summary>
+    ''' <summary>Clicks Yes (or OK) in the message box that is open (Mono's MessageBox is a form).</summary>
     Private Shared Function ClickYes(box As Form) As Boolean
-        Dim yes = box.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Yes")
+        Dim yes = box.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Yes" OrElse b.Text = "OK")
         yes?.PerformClick()
         Return yes IsNot Nothing
     End Function
@@ -85,12 +65,13 @@ Public Class DeviceScreenTests
     End Sub
 
     <Fact>
-    Public Sub DeletingATerminalRemovesItsFolderAndDeleteAllEmptiesItsCommands()
-        Dim command As New LorbeTro.DeviceCommand.Command("A1", _dir)
-        command.CreateControlCommand(CommandsType.Reboot)
+    Public Sub TheInfoQueryIsQueuedDeleteAllEmptiesTheCommandsAndDeleteRemovesTheFolder()
         Using form As New DeviceSettingsForm()
             form.Show()
             PumpUntil(Function() form.txtSerialNumber.Text = "A1")
+            Answer(AddressOf ClickYes)
+            form.btGetProducTimeAndMac.PerformClick()
+            Assert.Equal(1, Rows("A1", "Command").Count)
             Answer(AddressOf ClickYes)
             form.btDeleteAllCommand.PerformClick()
             Assert.Equal(0, Rows("A1", "Command").Count)

@@ -11,13 +11,6 @@ Imports Xunit
 ''' </summary>
 Public Class SettingsTests
 
-    Private Shared Function NewDataFolder(port As Integer) As ProxyDataRepository
-        Activation.AppState.DataDirectory = Path.Combine(Path.GetTempPath(), "settingstests-" & Guid.NewGuid().ToString("N"))
-        Dim store As New ProxyDataRepository(Activation.AppState.DataDirectory)
-        store.SetServerParameter("TCPPort", port.ToString())
-        Return store
-    End Function
-
     Private Shared Function Parameter(name As String) As String
         Return New ProxyDataRepository(Activation.AppState.DataDirectory).GetServerParameters().First(Function(p) p.ParamName = name).ParamValue
     End Function

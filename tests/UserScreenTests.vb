@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Threading
 Imports Activation
 Imports LorbeTro.LocalDatabase
 Imports LorbeTro.Models
@@ -10,16 +9,13 @@ Imports Xunit
 ''' terminals T1, T2 and T3 as the proxy makes them; the windows need a display (xvfb-run).
 ''' </summary>
 Public Class UserScreenTests
-    Implements IDisposable
-
-    Private ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "UserScreenTests-" & Guid.NewGuid().ToString("N"))
+    Inherits DataFolderTests
 
     ''' <summary>
     ''' T1 holds what the proxy stores from uploads: users 1 Anna, 2 Bob, 3 Carl (cards 1001..1003);
     ''' user n has fingers 0 to n, and Carl a face too. T2 and T3 are empty.
     ''' </summary>
     Public Sub New()
-        AppState.DataDirectory = _dir
         Dim t1 As New DeviceDataRepository("T1", _dir)
         For i = 1 To 3
             t1.AddNew("UserInfo", {"UID", "PIN", "Name", "Pri", "Card"}, {i, CStr(i), {"Anna", "Bob", "Carl"}(i - 1), 0, "100" & i})
@@ -31,21 +27,6 @@ Public Class UserScreenTests
         For Each sn In {"T2", "T3"}
             Dim empty As New DeviceDataRepository(sn, _dir)
         Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        GC.Collect()
-        GC.WaitForPendingFinalizers()
-        If Directory.Exists(_dir) Then Directory.Delete(_dir, True)
-    End Sub
-
-    Private Shared Sub PumpUntil(done As Func(Of Boolean))
-        Dim deadline = Now.AddSeconds(10)
-        Do Until done()
-            Assert.True(Now < deadline, "timed out")
-            Application.DoEvents()
-            Thread.Sleep(20)
-        Loop
     End Sub
 
     Private Shared Function T1() As TreeNode

@@ -13,24 +13,6 @@ Imports Xunit
 ''' </summary>
 Public Class ViewTests
 
-    ''' <summary>A fresh data folder whose store names port as the proxy's.</summary>
-    Private Shared Function NewDataFolder(port As Integer) As ProxyDataRepository
-        AppState.DataDirectory = Path.Combine(Path.GetTempPath(), "viewtests-" & Guid.NewGuid().ToString("N"))
-        Dim store As New ProxyDataRepository(AppState.DataDirectory)
-        store.SetServerParameter("TCPPort", port.ToString())
-        Return store
-    End Function
-
-    ''' <summary>Runs the window messages until done holds, for up to 10 s.</summary>
-    Private Shared Sub PumpUntil(done As Func(Of Boolean))
-        Dim deadline = Now.AddSeconds(10)
-        Do Until done()
-            Assert.True(Now < deadline, "timed out")
-            Application.DoEvents()
-            Thread.Sleep(20)
-        Loop
-    End Sub
-
     ''' <summary>The proxy's side of the live feed: it records what the manager sends.</summary>
     Private Class ProxySocket
         Inherits WebSocket
@@ -49,8 +31,19 @@ Public Class ViewTests
             main.Show()
             PumpUntil(Function() main.PageHome.Controls.Count = 1)
             Assert.IsType(Of EventHomeForm)(main.PageHome.Controls(0))
+            ' A settings page's Cancel drops the edits and the page keeps its form.
+            main.NavigatorMain.SelectedPage = main.PageParameters
+            PumpUntil(Function() main.PageParameters.Controls.Count = 1)
+            Dim parameters = DirectCast(main.PageParameters.Controls(0), ServerParametersForm)
+            parameters.txtTCPPort.Text = "1"
+            parameters.btCancel.PerformClick()
+            Assert.Equal({parameters}, main.PageParameters.Controls.Cast(Of Control)())
+            Assert.Equal("18105", parameters.txtTCPPort.Text)
+            ' The service page's buttons run the home page's, which is hidden meanwhile.
             main.NavigatorMain.SelectedPage = main.PageWindowsService
             PumpUntil(Function() main.PageWindowsService.Controls.Count = 5)
+            main.PageWindowsService.Controls.OfType(Of Button)().First().PerformClick()
+            Assert.Contains("LorbeTroProxy cannot be controlled here", main.PageWindowsService.Controls(1).Text)
         End Using
     End Sub
 
@@ -89,16 +82,6 @@ Public Class ViewTests
             Finally
                 listener.Stop1()
             End Try
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub ServiceButtonsSayThatTheServiceIsNotToBeHad()
-        NewDataFolder(18106)
-        Using home As New EventHomeForm()
-            home.Show()
-            home.btStartService.PerformClick()
-            Assert.Contains("LorbeTroProxy cannot be controlled here", home.lbInfo.Text)
         End Using
     End Sub
 
@@ -144,4 +127,42 @@ Public Class ViewTests
         End Using
     End Sub
 
+End Class
+
+''' <summary>What the manager's tests share.</summary>
+Friend Module ViewTestSupport
+    ''' <summary>A fresh data folder whose store names port as the proxy's.</summary>
+    Friend Function NewDataFolder(port As Integer) As ProxyDataRepository
+        AppState.DataDirectory = Path.Combine(Path.GetTempPath(), "viewtests-" & Guid.NewGuid().ToString("N"))
+        Dim store As New ProxyDataRepository(AppState.DataDirectory)
+        store.SetServerParameter("TCPPort", port.ToString())
+        Return store
+    End Function
+
+    ''' <summary>Runs the window messages until done holds, for up to 10 s.</summary>
+    Friend Sub PumpUntil(done As Func(Of Boolean))
+        Dim deadline = Now.AddSeconds(10)
+        Do Until done()
+            Assert.True(Now < deadline, "timed out")
+            Application.DoEvents()
+            Thread.Sleep(20)
+        Loop
+    End Sub
+End Module
+
+''' <summary>A test class on a data folder of its own, deleted after each test.</summary>
+Public MustInherit Class DataFolderTests
+    Implements IDisposable
+
+    Protected ReadOnly _dir As String = Path.Combine(Path.GetTempPath(), "viewtests-" & Guid.NewGuid().ToString("N"))
+
+    Protected Sub New()
+        AppState.DataDirectory = _dir
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        If Directory.Exists(_dir) Then Directory.Delete(_dir, True)
+    End Sub
 End Class

@@ -15,6 +15,17 @@ Namespace LorbeTro.Controls
             container.Controls.Add(Me)
             Show()
         End Sub
+
+        ''' <summary>
+        ''' Inside a page the form stays when it is closed (its Cancel): the edits are dropped and
+        ''' it shows again what Load shows.
+        ''' </summary>
+        Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
+            MyBase.OnFormClosing(e)
+            If TopLevel Then Return
+            e.Cancel = True
+            OnLoad(EventArgs.Empty)
+        End Sub
     End Class
 
     Public Class WseTextBox : Inherits TextBox
@@ -73,7 +84,7 @@ Namespace LorbeTro.Controls
             TreeView = New KryptonTreeView With {.Dock = DockStyle.Fill, .HideSelection = False}
             Controls.Add(TreeView)
             Controls.Add(_filter)
-            Dim refresh As New ButtonSpecAny With {.Text = "R", .ToolTipTitle = "Refresh"}
+            Dim refresh As New ButtonSpecAny With {.Text = "R"}
             _filter.ButtonSpecs.Add(refresh)
             AddHandler refresh.Click, Sub() RaiseEvent RefreshAction(Me, EventArgs.Empty)
             AddHandler _filter.TextChanged, Sub() ApplyFilter(_filter.Text.Trim())

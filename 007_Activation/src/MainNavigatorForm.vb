@@ -35,7 +35,8 @@ Public Class MainNavigatorForm
 
     ''' <summary>
     ''' The proxy's Windows service: the home page's buttons that control it, its status above them
-    ''' and what they did below.
+    ''' and what they did below. A click runs the home page's button's Click, which PerformClick
+    ''' would not while the home page is hidden.
     ''' </summary>
     Private Sub ShowServicePage()
         Dim top = 12
@@ -51,7 +52,7 @@ Public Class MainNavigatorForm
         For Each serviceButton In {HomePage.btStartService, HomePage.btStopService, HomePage.btRestartService}
             Dim target = serviceButton
             Dim button As New ComponentFactory.Krypton.Toolkit.KryptonButton With {.Text = target.Text, .Location = New Point(left, 44), .Size = target.Size}
-            AddHandler button.Click, Sub() target.PerformClick()
+            AddHandler button.Click, Sub() InvokeOnClick(target, EventArgs.Empty)
             PageWindowsService.Controls.Add(button)
             left += button.Width + 8
         Next
