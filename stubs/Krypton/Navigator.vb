@@ -12,13 +12,11 @@ Namespace ComponentFactory.Krypton.Navigator
     End Class
 
     Public Class KryptonPageEventArgs : Inherits EventArgs
-        Public Sub New(page As KryptonPage, index As Integer)
+        Public Sub New(page As KryptonPage)
             Item = page
-            Me.Index = index
         End Sub
 
         Public ReadOnly Property Item As KryptonPage
-        Public ReadOnly Property Index As Integer
     End Class
 
     Public Class KryptonNavigator : Inherits TabControl
@@ -63,7 +61,7 @@ Namespace ComponentFactory.Krypton.Navigator
         Protected Overrides Sub OnSelected(e As TabControlEventArgs)
             MyBase.OnSelected(e)
             If e.Action = TabControlAction.Selected AndAlso TypeOf e.TabPage Is KryptonPage Then
-                RaiseEvent TabClicked(Me, New KryptonPageEventArgs(DirectCast(e.TabPage, KryptonPage), e.TabPageIndex))
+                RaiseEvent TabClicked(Me, New KryptonPageEventArgs(DirectCast(e.TabPage, KryptonPage)))
             End If
         End Sub
     End Class

@@ -148,12 +148,6 @@ Namespace ComponentFactory.Krypton.Toolkit
     Public Class KryptonContextMenuItem : Inherits Component
         Public Property Text As String
         Public Property KryptonCommand As KryptonCommand
-        Public Event Click As EventHandler
-
-        Friend Sub PerformClick()
-            RaiseEvent Click(Me, EventArgs.Empty)
-            If KryptonCommand IsNot Nothing Then KryptonCommand.PerformExecute()
-        End Sub
     End Class
 
     Public Class KryptonContextMenuItems : Inherits Component
@@ -170,7 +164,7 @@ Namespace ComponentFactory.Krypton.Toolkit
                 If strip.Items.Count > 0 Then strip.Items.Add(New ToolStripSeparator())
                 For Each item In group.Items
                     Dim target = item
-                    strip.Items.Add(item.Text, Nothing, Sub() target.PerformClick())
+                    strip.Items.Add(item.Text, Nothing, Sub() target.KryptonCommand?.PerformExecute())
                 Next
             Next
             strip.Show(owner, location)
@@ -190,8 +184,6 @@ Namespace ComponentFactory.Krypton.Toolkit
     ''' <summary>A small button that a text box shows at its right edge (see ButtonSpecs).</summary>
     Public Class ButtonSpecAny : Inherits Component
         Public Property Text As String
-        Public Property Image As Image
-        Public Property ToolTipTitle As String
         Public Event Click As EventHandler
 
         Public Sub PerformClick()
@@ -199,7 +191,11 @@ Namespace ComponentFactory.Krypton.Toolkit
         End Sub
     End Class
 
-    ''' <summary>The button specs of a text box: each added one becomes a button docked right in it.</summary>
+    ''' <summary>
+    ''' The button specs of a text box: each added one becomes a button docked right in it: a label
+    ''' with a border, drawing its text as GDI+ does, which fits in the box's height under Mono (a
+    ''' button's text does not).
+    ''' </summary>
     Public Class ButtonSpecs : Inherits Collection(Of ButtonSpecAny)
         Private ReadOnly _owner As Control
 
@@ -215,8 +211,8 @@ Namespace ComponentFactory.Krypton.Toolkit
 
         Protected Overrides Sub InsertItem(index As Integer, spec As ButtonSpecAny)
             MyBase.InsertItem(index, spec)
-            Dim button As New Button With {.Dock = DockStyle.Right, .Width = 22, .Image = spec.Image,
-                .Text = If(spec.Image Is Nothing, spec.Text, Nothing), .Cursor = Cursors.Default}
+            Dim button As New Label With {.Dock = DockStyle.Right, .AutoSize = True, .Text = spec.Text,
+                .BorderStyle = BorderStyle.FixedSingle, .UseCompatibleTextRendering = True, .Cursor = Cursors.Default}
             AddHandler button.Click, Sub() spec.PerformClick()
             _owner.Controls.Add(button)
         End Sub
