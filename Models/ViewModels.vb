@@ -7,12 +7,4 @@ Namespace LorbeTro.Models
 
     Public Class EntityRecord
     End Class
-
-    ' Placeholders so that ed.vb builds until the device screens (IDeviceService: DeviceRecord,
-    ' OnlineDeviceModel) bring their own: delete each here when its own lands.
-    Public Class DeviceRecord
-    End Class
-
-    Public Class OnlineDeviceModel
-    End Class
 End Namespace

@@ -2,34 +2,37 @@ Imports ComponentFactory.Krypton.Toolkit
 Imports LorbeTro.Controls
 
 ''' <summary>
-''' The device trees: a root node named "0" holding a node for each terminal that has a file in the
-''' data folder, named by its serial number.
+''' The device trees: a root node "Devices" (Name "0") holding a node for each terminal that has a
+''' file in the data folder (ServerFormDefaults.GetSerialNumbers), named by its serial number.
 ''' </summary>
 Friend Module DeviceTreeNodes
-    Friend Function Build(Optional addEmployees As Boolean = False) As KryptonTreeNode
-        Dim devices As New ServerFormDefaults()
+    Friend Function Build() As KryptonTreeNode
         Dim root As New KryptonTreeNode("Devices") With {.Name = "0"}
-        For Each sn In devices.GetSerialNumbers()
-            Dim node As New KryptonTreeNode(sn) With {.Name = sn}
-            If addEmployees Then
-                For Each user In devices.GetUsers(sn)
-                    node.Nodes.Add(New KryptonTreeNode($"{user.Pin} {user.Name}") With {.Name = user.Pin})
-                Next
-            End If
-            root.Nodes.Add(node)
+        For Each sn In New ServerFormDefaults().GetSerialNumbers()
+            root.Nodes.Add(New KryptonTreeNode(sn) With {.Name = sn})
         Next
         root.Expand()
         Return root
     End Function
 End Module
 
-''' <summary>The device tree of the device and user screens; addEmployees adds each terminal's users under it.</summary>
+''' <summary>The home page's device tree.</summary>
+Friend Class FingerprintDeviceAdapter
+    Implements IFilterableTreeBinder
+
+    Public Sub BindFilterableTree(deviceTree As FilterableTreeView) Implements IFilterableTreeBinder.BindFilterableTree
+        deviceTree.TreeView.Nodes.Clear()
+        deviceTree.TreeView.Nodes.Add(DeviceTreeNodes.Build())
+    End Sub
+End Class
+
+''' <summary>The device tree of the device and user screens (no caller asks for the users under the terminals).</summary>
 Class CardDeviceAdapter
+    Inherits FingerprintDeviceAdapter
     Implements IFilterableTreeRenderer
 
     Public Sub RenderFilterableTree(deviceTree As FilterableTreeView, addEmployees As Boolean) Implements IFilterableTreeRenderer.RenderFilterableTree
-        deviceTree.TreeView.Nodes.Clear()
-        deviceTree.TreeView.Nodes.Add(DeviceTreeNodes.Build(addEmployees))
+        BindFilterableTree(deviceTree)
     End Sub
 End Class
 

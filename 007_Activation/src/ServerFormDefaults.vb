@@ -33,10 +33,6 @@ Public Class ServerFormDefaults
         Return New LocalDeviceRepository(serialNumber, _dataDirectory)
     End Function
 
-    Public Function GetUsers(serialNumber As String) As List(Of UserModel)
-        Return Tranfer.ConvertDataTable(Of UserModel)(Open(serialNumber).GetTable("UserInfo", "*"))
-    End Function
-
     Public Function GetCommand(serialNumber As String) As ICommand
         Return New Command(serialNumber, _dataDirectory)
     End Function

@@ -41,9 +41,7 @@ Public Class UserManagementForm
     End Sub
 
     Private Sub FindUser_FindRequested(sender As Object, e As UsersEventArgs)
-        UserBindingSource = e.UserBindingSource
-        GridUser.DataSource = UserBindingSource
-        lbTotal.Text = Localizer.amw(775, "Total:") & " " & e.UserCount
+        UserBindingSource = UserGrid.Show(GridUser, lbTotal, e)
     End Sub
 
     Private Sub GridUser_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
@@ -51,11 +49,7 @@ Public Class UserManagementForm
     End Sub
 
     Private Sub chkIsChecked_Click(sender As Object, e As EventArgs)
-        If UserBindingSource Is Nothing Then Return
-        For Each user As LorbeTro.Models.UserModel In UserBindingSource.List
-            user.IsChecked = chkIsChecked.Checked
-        Next
-        UserBindingSource.ResetBindings(False)
+        UserGrid.CheckAll(UserBindingSource, chkIsChecked.Checked)
     End Sub
 
     ''' <summary>
@@ -101,3 +95,22 @@ Public Class UserManagementForm
                              End Function)
     End Sub
 End Class
+
+''' <summary>The user list of the two user command forms.</summary>
+Friend Module UserGrid
+    ''' <summary>Shows the users found in grid, their number in total; returns their list.</summary>
+    Friend Function Show(grid As DataGridView, total As ToolStripStatusLabel, e As UsersEventArgs) As BindingSource
+        grid.DataSource = e.UserBindingSource
+        total.Text = Localizer.amw(775, "Total:") & " " & e.UserCount
+        Return e.UserBindingSource
+    End Function
+
+    ''' <summary>Ticks or clears every user of users.</summary>
+    Friend Sub CheckAll(users As BindingSource, isChecked As Boolean)
+        If users Is Nothing Then Return
+        For Each user As LorbeTro.Models.UserModel In users.List
+            user.IsChecked = isChecked
+        Next
+        users.ResetBindings(False)
+    End Sub
+End Module

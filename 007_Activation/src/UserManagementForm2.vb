@@ -46,9 +46,7 @@ Public Class UserManagementForm2
     End Sub
 
     Private Sub FindUser_FindRequested(sender As Object, e As UsersEventArgs)
-        UserBindingSource = e.UserBindingSource
-        GridUser.DataSource = UserBindingSource
-        lbTotal.Text = Localizer.amw(775, "Total:") & " " & e.UserCount
+        UserBindingSource = UserGrid.Show(GridUser, lbTotal, e)
     End Sub
 
     ''' <summary>
@@ -59,11 +57,7 @@ Public Class UserManagementForm2
     End Sub
 
     Private Sub chkIsChecked_Click(sender As Object, e As EventArgs)
-        If UserBindingSource Is Nothing Then Return
-        For Each user As UserModel In UserBindingSource.List
-            user.IsChecked = chkIsChecked.Checked
-        Next
-        UserBindingSource.ResetBindings(False)
+        UserGrid.CheckAll(UserBindingSource, chkIsChecked.Checked)
     End Sub
 
     ''' <summary>
