@@ -101,19 +101,24 @@ Public Class DeviceScreenTests
     End Sub
 
     <Fact>
-    Public Sub ManualActivationStoresTheCodesAndOnlineActivationShowsTheRefusal()
+    Public Sub ManualAndOnlineActivationShowTheLicenceServersRefusal()
         Using form As New DeviceSettingsForm()
             form.Show()
             PumpUntil(Function() form.txtSerialNumber.Text = "A1")
+            Dim refusal As String = Nothing
             Answer(Function(modal)
                        Dim activation = TryCast(modal, ActivationForm)
                        If activation Is Nothing Then Return False
                        activation.DeviceActiveCode = " ACT-1 "
+                       Answer(Function(box) box IsNot activation AndAlso ClickYes(box))
                        activation.btThucHien.PerformClick()
+                       If activation.Visible AndAlso Not activation.IsActivated Then refusal = activation.StatusMessage
+                       activation.btThoat.PerformClick()
                        Return True
                    End Function)
             form.cmdOfflineLicense.PerformExecute()
-            Assert.Equal("ACT-1", Rows("A1", "Activation")(0)("ActivatedCode"))
+            Assert.Equal("The licence server refused the activation code of A1.", refusal)
+            Assert.Equal(0, Rows("A1", "Activation").Count)
         End Using
         Using form As New ActivateAllDevicesForm With {.Devices = New List(Of String) From {"A1", "B2"}, .AutoActivate = True}
             form.Show()

@@ -427,7 +427,8 @@ Public Class DeviceSettingsForm
 
     ''' <summary>
     ''' Manual activation: shows the terminal's stored device code and stores the activation code
-    ''' typed or pasted for it in the terminal's Activation table.
+    ''' typed or pasted for it in the terminal's Activation table once the licence server accepts
+    ''' it; a refused code is shown and the form stays open.
     ''' </summary>
     Private Sub cmdOfflineLicense_Execute(sender As Object, e As EventArgs)
         Dim sn = SelectedSerialNumber
@@ -440,9 +441,14 @@ Public Class DeviceSettingsForm
             End If
             AddHandler form.ActivateRequested,
                 Sub()
-                    _devices.SaveActivation(sn, form.DeviceCode, form.DeviceActiveCode)
-                    form.IsActivated = True
-                    form.Close()
+                    Dim message As String = ""
+                    If _devices.ActivateManually(sn, form.DeviceCode, form.DeviceActiveCode, message) Then
+                        form.IsActivated = True
+                        form.Close()
+                    Else
+                        form.StatusMessage = message
+                        MessageBox.Show(message, form.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    End If
                 End Sub
             form.ShowDialog()
         End Using

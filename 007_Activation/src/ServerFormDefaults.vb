@@ -129,6 +129,16 @@ Public Class ServerFormDefaults
     End Function
 
     ''' <summary>
+    ''' Stores the activation code typed for the terminal once the licence server accepts it;
+    ''' message is its refusal.
+    ''' </summary>
+    Public Function ActivateManually(serialNumber As String, deviceCode As String, activatedCode As String, ByRef message As String) As Boolean
+        If Not New LicenseServer().Verify(serialNumber, deviceCode, activatedCode, message) Then Return False
+        SaveActivation(serialNumber, deviceCode, activatedCode)
+        Return True
+    End Function
+
+    ''' <summary>
     ''' Hands each checked terminal the proxy's address and port (IPAddress and TCPPort of the server
     ''' parameters); its Note tells whether the terminal took them.
     ''' </summary>
