@@ -13,7 +13,7 @@ Public Class UserScreenTests
 
     ''' <summary>
     ''' T1 holds what the proxy stores from uploads: users 1 Anna, 2 Bob, 3 Carl (cards 1001..1003);
-    ''' user n has fingers 0 to n, and Carl a face too. T2 and T3 are empty.
+    ''' user n has fingers 0 to n, Bob finger 5 as an FP upload, and Carl a face too. T2 and T3 are empty.
     ''' </summary>
     Public Sub New()
         Dim t1 As New DeviceDataRepository("T1", _dir)
@@ -24,6 +24,7 @@ Public Class UserScreenTests
             Next
         Next
         t1.AddNew("BioTemplate", {"Pin", "BioNo", "BioIndex", "BioType"}, {"3", 0, 0, CInt(BioTypes.VisibleLightFace)})
+        t1.AddNew("Fingerprint", {"Pin", "TmpIndex", "TmpSize", "Valid", "Tmp"}, {"2", 5, 4, 1, New Byte() {1, 2}})
         For Each sn In {"T2", "T3"}
             Dim empty As New DeviceDataRepository(sn, _dir)
         Next
@@ -59,6 +60,7 @@ Public Class UserScreenTests
             Assert.Equal(3, form.GridBioData.Rows.Count)
             Assert.Equal(Drawing.Color.LimeGreen, form.FP2.BackColor)
             Assert.NotEqual(Drawing.Color.LimeGreen, form.FP3.BackColor)
+            Assert.Equal(Drawing.Color.LimeGreen, form.FP5.BackColor)
             Assert.False(form.chkIsEnrollFace.Checked)
             Assert.Contains(form.PageDetail, form.TabUser.Pages.Cast(Of TabPage)())
             form.GridUser.CurrentCell = form.GridUser.Rows(2).Cells(0)
@@ -89,7 +91,7 @@ Public Class UserScreenTests
     End Sub
 
     <Fact>
-    Public Sub SendingTwoCheckedUsersToTwoTerminalsQueuesTwoUserCommandsOnEach()
+    Public Sub SendingTwoCheckedUsersWithFingerprintsToTwoTerminalsQueuesThemOnEach()
         Using form As New UserManagementForm2 With {.DesNode = T1()}
             form.Show()
             PumpUntil(Function() form.DevTree.VisibleNodes.Count = 3)
@@ -99,12 +101,14 @@ Public Class UserScreenTests
             For Each node In form.DevTree.VisibleNodes.Where(Function(n) n.Name <> "T1")
                 node.Checked = True
             Next
+            form.chkFP.Checked = True
             form.btUpdateUserInfo.PerformClick()
         End Using
         For Each sn In {"T2", "T3"}
             Dim queued = Commands(sn)
-            Assert.Equal(2, queued.Length)
-            Assert.StartsWith("C:2:DATA UPDATE USERINFO PIN=2" & vbTab & "Name=Bob", queued(1))
+            Assert.Equal(8, queued.Length)
+            Assert.StartsWith("C:4:DATA UPDATE USERINFO PIN=2" & vbTab & "Name=Bob", queued(3))
+            Assert.Equal("C:8:DATA UPDATE FINGERTMP PIN=2" & vbTab & "FID=5" & vbTab & "Size=4" & vbTab & "Valid=1" & vbTab & "TMP=AQI=", queued(7))
         Next
         Assert.Empty(Commands("T1"))
     End Sub

@@ -4,7 +4,7 @@ Imports LorbeTro.Utils
 
 ''' <summary>
 ''' The users of one terminal and what they have enrolled, read from the terminal's file
-''' (UserInfo, BioTemplate, BioPhoto). LoadUsers keeps the users that UserFilter finds by the
+''' (UserInfo, BioTemplate, Fingerprint, Face, BioPhoto). LoadUsers keeps the users that UserFilter finds by the
 ''' find options of the program's settings; an empty filter keeps them all.
 ''' </summary>
 Class DeviceUserRepository
@@ -35,13 +35,21 @@ Class DeviceUserRepository
         Return Tranfer.ConvertDataTable(Of BioDataEventModel)(GetTableByStr("BioTemplate", "Select * From BioTemplate", "Pin", UserID, "=", "BioType, BioNo, BioIndex"))
     End Function
 
+    ''' <summary>
+    ''' The user's rows of Fingerprint or Face, where the proxy keeps the terminal's FP and FACE uploads.
+    ''' </summary>
+    Public Function GetTemplates(table As String, UserID As String) As List(Of TemplateModel) Implements IUserRepository.GetTemplates
+        Return Tranfer.ConvertDataTable(Of TemplateModel)(GetTableByStr(table, "Select * From " & table, "Pin", UserID, "=", "TmpIndex"))
+    End Function
+
     Public Function LoadUser(UserID As String) As FingerprintRecord Implements IUserRepository.LoadUser
         Dim bio = GetBioDataEvents(UserID)
         Dim photos = Tranfer.ConvertDataTable(Of BioPhotoModel)(GetTableByStr("BioPhoto", "Select * From BioPhoto", "Pin", UserID))
         Return New FingerprintRecord With {
             .Pin = UserID,
-            .Fingers = bio.Where(Function(b) b.BioType = BioTypes.Fingerprint).Select(Function(b) b.BioNo).Distinct().ToList(),
-            .HasFace = bio.Any(Function(b) b.BioType = BioTypes.Face OrElse b.BioType = BioTypes.VisibleLightFace),
+            .Fingers = bio.Where(Function(b) b.BioType = BioTypes.Fingerprint).Select(Function(b) b.BioNo).
+                Concat(GetTemplates("Fingerprint", UserID).Select(Function(t) t.TmpIndex)).Distinct().ToList(),
+            .HasFace = bio.Any(Function(b) b.BioType = BioTypes.Face OrElse b.BioType = BioTypes.VisibleLightFace) OrElse GetTemplates("Face", UserID).Any(),
             .HasPalm = bio.Any(Function(b) b.BioType = BioTypes.Palm OrElse b.BioType = BioTypes.PalmPrint),
             .BioPhoto = photos.FirstOrDefault()}
     End Function

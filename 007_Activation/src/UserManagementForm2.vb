@@ -84,6 +84,14 @@ Public Class UserManagementForm2
                         count += 1
                     End If
                 Next
+                For Each template In If(reg.IsFP, userRepository.GetTemplates("Fingerprint", user.Pin), New List(Of TemplateModel))
+                    cmd.CreateCommandTemplate(CommandsType.UpdateFingerTmp, template)
+                    count += 1
+                Next
+                For Each template In If(reg.IsFace, userRepository.GetTemplates("Face", user.Pin), New List(Of TemplateModel))
+                    cmd.CreateCommandTemplate(CommandsType.UpdateFace, template)
+                    count += 1
+                Next
                 Dim photo = If(reg.IsBioPhoto, userRepository.LoadUser(user.Pin).BioPhoto, Nothing)
                 If photo IsNot Nothing Then
                     cmd.CreateCommandBioPhoto(photo)

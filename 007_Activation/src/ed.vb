@@ -34,6 +34,7 @@ Interface IUserRepository
     Function GetUsers() As List(Of UserModel)
     Function LoadUser(ByVal UserID As String) As FingerprintRecord
     Function GetBioDataEvents(ByVal UserID As String) As List(Of BioDataEventModel)
+    Function GetTemplates(ByVal table As String, ByVal UserID As String) As List(Of TemplateModel)
 End Interface
 
 Interface IFilterableTreeBinder
