@@ -91,6 +91,9 @@ Public Class SettingsTests
             form.Show()
             form.rdOtherFolder.PerformClick()
             Assert.True(form.txtDataDirectory.Enabled)
+            form.txtDataDirectory.Text = Path.Combine(Activation.AppState.ProxyConfigFile, "under a file")
+            ClickAndConfirm(form.btExecute)
+            Assert.Equal("", Activation.AppState.ConfiguredDataDirectory())
             form.txtDataDirectory.Text = folder
             form.btAttlogColor.SelectedColor = Color.FromArgb(1, 2, 3)
             ClickAndConfirm(form.btExecute)

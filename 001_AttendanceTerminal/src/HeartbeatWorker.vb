@@ -17,12 +17,14 @@ Partial Friend Class HeartbeatWorker
     ''' Every second while the server runs: a terminal is online while its last request is no older
     ''' than its Delay option (seconds). Each change of state is reported and written to the
     ''' terminal's DeviceLog: the time, the state (1 online, 0 offline) and the seconds since the
-    ''' terminal's last request.
+    ''' terminal's last request. A terminal whose file is gone by its turn (deleted from the manager)
+    ''' is skipped, so that the heartbeat never makes its file again.
     ''' </summary>
     Private Sub HeartbeatLoop()
         Host.Report("RequestColor", "Heartbeat worker started")
         Do While Host.IsRunning
             For Each sn In ServerHost.Terminals()
+                If Not IO.File.Exists(IO.Path.Combine(AppState._databasePath, sn, $"SN{sn}.db")) Then Continue For
                 Try
                     Dim device As New MachineOptionsRepository(sn)
                     Dim passed = CInt((Now - device.LastEventTime).TotalSeconds)

@@ -36,8 +36,12 @@ Class AppState
         Return If(IO.File.Exists(ProxyConfigFile), DataDirectorySetting(XDocument.Load(ProxyConfigFile)).Value, "")
     End Function
 
-    ''' <summary>Names folder ("" for the default) in the proxy's settings file, and uses it here.</summary>
+    ''' <summary>
+    ''' Names folder ("" for the default) in the proxy's settings file, and uses it here, once the
+    ''' proxy's store opened there: a folder that cannot hold it throws and leaves the file as it was.
+    ''' </summary>
     Friend Shared Sub SetDataDirectory(folder As String)
+        Dim store As New LorbeTro.LocalDatabase.ProxyDataRepository(DataFolder(folder))
         Dim config = XDocument.Load(ProxyConfigFile)
         DataDirectorySetting(config).Value = folder
         config.Save(ProxyConfigFile)
