@@ -4,8 +4,8 @@ Imports LorbeTro.Utils
 
 ''' <summary>
 ''' The users of one terminal and what they have enrolled, read from the terminal's file
-''' (UserInfo, BioTemplate, Fingerprint, Face, BioPhoto). LoadUsers keeps the users that UserFilter finds by the
-''' find options of the program's settings; an empty filter keeps them all.
+''' (UserInfo, BioTemplate, Fingerprint, Face, BioPhoto). LoadUsers keeps the users that UserFilter
+''' finds by the find options of the program's settings; an empty filter keeps them all.
 ''' </summary>
 Class DeviceUserRepository
     Inherits DeviceDataRepository
@@ -36,7 +36,8 @@ Class DeviceUserRepository
     End Function
 
     ''' <summary>
-    ''' The user's rows of Fingerprint or Face, where the proxy keeps the terminal's FP and FACE uploads.
+    ''' The user's rows of Fingerprint or Face, where the proxy keeps the terminal's FP and FACE
+    ''' uploads.
     ''' </summary>
     Public Function GetTemplates(table As String, UserID As String) As List(Of TemplateModel) Implements IUserRepository.GetTemplates
         Return Tranfer.ConvertDataTable(Of TemplateModel)(GetTableByStr(table, "Select * From " & table, "Pin", UserID, "=", "TmpIndex"))
