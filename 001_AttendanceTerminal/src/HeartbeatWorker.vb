@@ -31,7 +31,7 @@ Partial Friend Class HeartbeatWorker
                     Dim state = If(passed <= device.Delay, 1, 0)
                     Dim last = device.GetTableByStr("DeviceLog", "Select LogState From DeviceLog Order By ID Desc Limit 1")
                     If last.Rows.Count > 0 AndAlso Check.ParserInt(last.Rows(0)(0)) = state Then Continue For
-                    Call New DeviceLogRepository(sn).AddNew("DeviceLog", {"LogTime", "LogState", "PassedTime"}, {DateSupport.GetDateTimeString(Now), state, passed})
+                    device.AddNew("DeviceLog", {"LogTime", "LogState", "PassedTime"}, {DateSupport.GetDateTimeString(Now), state, passed})
                     Host.Report(If(state = 1, "RequestColor", "ErrorColor"), $"{sn}: {If(state = 1, "online", "offline")}, last request {passed} s ago")
                 Catch ex As Exception
                     Host.Report("ErrorColor", $"{sn}: heartbeat: {ex.Message}")
