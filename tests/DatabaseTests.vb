@@ -126,6 +126,27 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub AReadThatMeetsALockIsTriedAgainWithTheSameConditions()
+        Dim repo As New DeviceDataRepository("LK", _dir)
+        ' A lock is reported after 1 s here (the default waits 30 s); the retry follows 30 s later.
+        Dim local As New SQLiteDataManagement("Data Source=" & FilePath("LK") & ";Default Timeout=1")
+        local.AddNew("AttLog", {"Pin", "Status"}, New Object() {"1", 1})
+        Dim reads As Task(Of DataTable)()
+        Using holder As New SQLiteConnection("Data Source=" & FilePath("LK"))
+            holder.Open()
+            Using writing = holder.BeginTransaction()
+                reads = {Task.Run(Function() local.GetTableByStr("AttLog", "Select Pin from AttLog", "Status", 1, "=", "ID")),
+                         Task.Run(Function() local.GetTableByStr("AttLog", "Select Pin from AttLog", {"Pin", "Status"}, {"=", "="}, New Object() {"1", 1}))}
+                Threading.Thread.Sleep(3000)
+                writing.Commit()
+            End Using
+        End Using
+        For Each read In reads
+            Assert.Equal("1", read.Result.Rows(0)(0).ToString())
+        Next
+    End Sub
+
+    <Fact>
     Public Sub MissingMainDatabaseServerReportsNoConnection()
         Dim main As New MainDatabaseRepository(New MainDatabaseModel With {
             .DataType = DataTypeEnum.Sqlserver,

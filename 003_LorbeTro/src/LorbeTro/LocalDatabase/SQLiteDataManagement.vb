@@ -8,7 +8,8 @@ Namespace LorbeTro.LocalDatabase
 	''' Data access over one SQLite file. Every public method opens its own connection, runs one
 	''' statement inside its own transaction, and closes the connection again, so nothing outlives a
 	''' call. Table names, column names, GetArea, Operation and Order are pasted into the SQL text
-	''' as given; only condition values travel as parameters.
+	''' as given; only condition values travel as parameters. A lock is retried; one that outlasts
+	''' the retries throws TimeoutException from the methods that return a value or a count.
 	''' </summary>
 	Public Class SQLiteDataManagement
 		Implements ISQLiteDataManagement
@@ -536,17 +537,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -557,8 +558,8 @@ Namespace LorbeTro.LocalDatabase
 			Loop Until Finished = True
 
 			' No row gives Nothing, which falls back to DefaultValue. Check.IsNullOrEmpty decides
-			' whether a NULL or empty column value also falls back. After a lock give-up ReTable
-			' is still Nothing, so that case quietly returns DefaultValue too.
+			' whether a NULL or empty column value also falls back. A lock that outlasts the
+			' retries throws TimeoutException instead.
 			If Check.IsNullOrEmpty(ReTable) Then
 				Return DefaultValue
 			Else
@@ -597,17 +598,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -663,17 +664,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -724,17 +725,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -744,7 +745,7 @@ Namespace LorbeTro.LocalDatabase
 				End Using
 			Loop Until Finished = True
 
-			' A lock give-up leaves ReTable as Nothing, so it reports False, the same as no row.
+			' A lock that outlasts the retries throws TimeoutException, so False means no row.
 			Return Check.IsNullOrEmpty(ReTable) = False
 		End Function
 
@@ -779,17 +780,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -850,17 +851,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -874,7 +875,8 @@ Namespace LorbeTro.LocalDatabase
 		End Function
 
 		''' <summary>
-		''' Inserts one row and returns ExecuteNonQuery's count, or 0 after a lock give-up.
+		''' Inserts one row and returns ExecuteNonQuery's count; a lock that outlasts the retries
+		''' throws TimeoutException.
 		''' </summary>
 		Public Function AddNew(ByVal TableName As String, ByVal ColName As String(), ByVal ColValue As Object()) As Integer Implements ISQLiteDataManagement.AddNew
 			If ColName.Length <> ColValue.Length Then Throw New Exception("Length not match!")
@@ -910,17 +912,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -971,17 +973,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -991,8 +993,8 @@ Namespace LorbeTro.LocalDatabase
 				End Using
 			Loop Until Finished = True
 
-			' Stays 0 when the lock budget runs out, with no exception. Callers cannot tell that
-			' case from a statement that matched no rows.
+			' When the lock budget runs out, TimeoutException is thrown instead, so 0 means that
+			' the statement matched no rows.
 			Return ReVar
 		End Function
 
@@ -1033,17 +1035,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -1094,17 +1096,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -1153,17 +1155,19 @@ Namespace LorbeTro.LocalDatabase
 									WhileCount += 1000
 									If (WhileCount > 60000) = False Then
 										Finished = False
+									Else
+										Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 									End If
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -1213,17 +1217,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -1272,17 +1276,19 @@ Namespace LorbeTro.LocalDatabase
 									WhileCount += 1000
 									If (WhileCount > 60000) = False Then
 										Finished = False
+									Else
+										Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 									End If
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -1297,7 +1303,7 @@ Namespace LorbeTro.LocalDatabase
 
 		''' <summary>
 		''' Removes every row of TableName, since no condition is applied. Returns the number of
-		''' rows deleted, or 0 after a lock give-up.
+		''' rows deleted; a lock that outlasts the retries throws TimeoutException.
 		''' </summary>
 		Public Function Delete(ByVal TableName As String) As Integer Implements ISQLiteDataManagement.Delete
 			Dim Finished As Boolean
@@ -1330,17 +1336,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -1388,17 +1394,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -1445,17 +1451,19 @@ Namespace LorbeTro.LocalDatabase
 									WhileCount += 1000
 									If (WhileCount > 60000) = False Then
 										Finished = False
+									Else
+										Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 									End If
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -1471,8 +1479,7 @@ Namespace LorbeTro.LocalDatabase
 		''' <summary>
 		''' Returns the smallest FindArea over the whole table, converted by Check.ParserLong. On an
 		''' empty table Min yields SQL NULL, so the result is whatever ParserLong makes of a null
-		''' value. The same holds after a lock give-up. Text or real values also pass through
-		''' ParserLong.
+		''' value. Text or real values also pass through ParserLong.
 		''' </summary>
 		Public Function DMin(ByVal CountTable As String, ByVal FindArea As String) As Long Implements ISQLiteDataManagement.DMin
 			Dim Finished As Boolean
@@ -1505,17 +1512,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -1564,17 +1571,19 @@ Namespace LorbeTro.LocalDatabase
 									WhileCount += 1000
 									If (WhileCount > 60000) = False Then
 										Finished = False
+									Else
+										Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 									End If
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -1623,17 +1632,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -1690,17 +1699,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -1747,17 +1756,19 @@ Namespace LorbeTro.LocalDatabase
 									WhileCount += 1000
 									If (WhileCount > 60000) = False Then
 										Finished = False
+									Else
+										Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 									End If
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -1814,17 +1825,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -1871,17 +1882,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
@@ -1929,17 +1940,17 @@ Namespace LorbeTro.LocalDatabase
 								If ex.Message.Contains("database is locked") Then
 									System.Threading.Thread.Sleep(1000)
 									WhileCount += 1000
-									If (WhileCount > 60000) = False Then Finished = False
+									If (WhileCount > 60000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 								Else
 									Throw New Exception(ex.Message & vbCrLf & ConnString)
 								End If
 							End Try
 						End Using
-					Catch ex As Exception
+					Catch ex As Exception When TypeOf ex IsNot TimeoutException
 						If ex.Message.Contains("database is locked") Then
 							System.Threading.Thread.Sleep(30000)
 							WhileCount += 30000
-							If (WhileCount > 300000) = False Then Finished = False
+							If (WhileCount > 300000) = False Then Finished = False Else Throw New TimeoutException(ex.Message & vbCrLf & ConnString)
 						Else
 							Throw New Exception(ex.Message & vbCrLf & ConnString)
 						End If
