@@ -1360,10 +1360,9 @@ Namespace App.OleDbAccess
                     sqlStr = "ALTER TABLE Shifts ADD SpecialOTPoint Int"
                     Dim un As Integer = DataExecute(sqlStr)
                     ' A newly added column is NULL in all existing rows, so each row is filled one
-                    ' by one through its key. From here on ShiftsTable holds only the ShiftID
-                    ' column.
-                    ShiftsTable = GetTable("Shifts", "ShiftID")
-                    For Each rs As DataRow In ShiftsTable.Rows
+                    ' by one through its key. ShiftsTable keeps the columns read above for the
+                    ' checks that follow.
+                    For Each rs As DataRow In GetTable("Shifts", "ShiftID").Rows
                         Update("Shifts", "SpecialOTPoint", 1, "ShiftID", rs("ShiftID"))
                     Next
                 End If
@@ -1371,8 +1370,7 @@ Namespace App.OleDbAccess
                 If n = -1 Then
                     sqlStr = "ALTER TABLE Shifts ADD SpecialWD real"
                     Dim un As Integer = DataExecute(sqlStr)
-                    ShiftsTable = GetTable("Shifts", "ShiftID")
-                    For Each rs As DataRow In ShiftsTable.Rows
+                    For Each rs As DataRow In GetTable("Shifts", "ShiftID").Rows
                         Dim fl As Integer = Update("Shifts", "SpecialWD", 1, "ShiftID", rs("ShiftID"))
                     Next
                 End If
@@ -1380,8 +1378,7 @@ Namespace App.OleDbAccess
                 If n = -1 Then
                     sqlStr = "ALTER TABLE Shifts ADD SpecialMaxOT int"
                     Dim un As Integer = DataExecute(sqlStr)
-                    ShiftsTable = GetTable("Shifts", "ShiftID")
-                    For Each rs As DataRow In ShiftsTable.Rows
+                    For Each rs As DataRow In GetTable("Shifts", "ShiftID").Rows
                         Update("Shifts", "SpecialMaxOT", 12, "ShiftID", rs("ShiftID"))
                     Next
                 End If
@@ -1389,8 +1386,7 @@ Namespace App.OleDbAccess
                 If n = -1 Then
                     sqlStr = "ALTER TABLE Shifts ADD SpecialLevelOT1 int"
                     Dim un As Integer = DataExecute(sqlStr)
-                    ShiftsTable = GetTable("Shifts", "ShiftID")
-                    For Each rs As DataRow In ShiftsTable.Rows
+                    For Each rs As DataRow In GetTable("Shifts", "ShiftID").Rows
                         Dim fl As Integer = Update("Shifts", "SpecialLevelOT1", 1, "ShiftID", rs("ShiftID"))
                     Next
                 End If
@@ -1398,8 +1394,7 @@ Namespace App.OleDbAccess
                 If n = -1 Then
                     sqlStr = "ALTER TABLE Shifts ADD SpecialLevelOT2 int"
                     Dim un As Integer = DataExecute(sqlStr)
-                    ShiftsTable = GetTable("Shifts", "ShiftID")
-                    For Each rs As DataRow In ShiftsTable.Rows
+                    For Each rs As DataRow In GetTable("Shifts", "ShiftID").Rows
                         Dim fl As Integer = Update("Shifts", "SpecialLevelOT2", 1, "ShiftID", rs("ShiftID"))
                     Next
                 End If
@@ -1408,8 +1403,7 @@ Namespace App.OleDbAccess
                 If n = -1 Then
                     sqlStr = "ALTER TABLE Shifts ADD BFOTLevel int"
                     Dim un As Integer = DataExecute(sqlStr)
-                    ShiftsTable = GetTable("Shifts", "ShiftID")
-                    For Each rs As DataRow In ShiftsTable.Rows
+                    For Each rs As DataRow In GetTable("Shifts", "ShiftID").Rows
                         Dim fl As Integer = Update("Shifts", "BFOTLevel", 1, "ShiftID", rs("ShiftID"))
                     Next
                 End If
@@ -1422,8 +1416,7 @@ Namespace App.OleDbAccess
                 If n = -1 Then
                     sqlStr = "ALTER TABLE Schedule ADD MaxOT int"
                     Dim un As Integer = DataExecute(sqlStr)
-                    ShiftsTable = GetTable("Schedule", "SchID")
-                    For Each rs As DataRow In ShiftsTable.Rows
+                    For Each rs As DataRow In GetTable("Schedule", "SchID").Rows
                         Dim fl As Integer = Update("Schedule", "MaxOT", 360, "SchID", rs("SchID"))
                     Next
                 End If
@@ -1432,12 +1425,11 @@ Namespace App.OleDbAccess
                 If n = -1 Then
                     sqlStr = "ALTER TABLE Schedule ADD IsDefaultSch bit"
                     Dim un As Integer = DataExecute(sqlStr)
-                    ShiftsTable = GetTable("Schedule", "SchID")
                     ' Only the fourth row, in the order returned (no Order By is given), becomes
                     ' True; every other row becomes False. With fewer than four rows, no schedule
                     ' is marked True.
                     Dim I As Integer = 0
-                    For Each rs As DataRow In ShiftsTable.Rows
+                    For Each rs As DataRow In GetTable("Schedule", "SchID").Rows
                         I = I + 1
                         If I = 4 Then
                             Update("Schedule", "IsDefaultSch", True, "SchID", rs("SchID"))

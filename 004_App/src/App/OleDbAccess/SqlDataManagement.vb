@@ -1153,8 +1153,7 @@ Namespace App.OleDbAccess
                         ' A column added with ALTER starts as NULL in existing rows. Every
                         ' existing shift is therefore given the default (100 here), with one
                         ' Update per row.
-                        LinkedTable = GetTable("Shifts", "ShiftID")
-                        For Each DRow As DataRow In LinkedTable.Rows
+                        For Each DRow As DataRow In GetTable("Shifts", "ShiftID").Rows
                             Update("Shifts", "SpecialOTPoint", 100, "ShiftID", DRow("ShiftID"), "=")
                         Next
                     End If
@@ -1162,8 +1161,7 @@ Namespace App.OleDbAccess
                     If (-1 = Column) Then
                         ExecuteStr = "ALTER TABLE Shifts ADD SpecialWD real"
                         DataExecute(ExecuteStr)
-                        LinkedTable = GetTable("Shifts", "ShiftID")
-                        For Each DRow As DataRow In LinkedTable.Rows
+                        For Each DRow As DataRow In GetTable("Shifts", "ShiftID").Rows
                             Update("Shifts", "SpecialWD", 1, "ShiftID", DRow("ShiftID"), "=")
                         Next
                     End If
@@ -1171,8 +1169,7 @@ Namespace App.OleDbAccess
                     If (-1 = Column) Then
                         ExecuteStr = "ALTER TABLE Shifts ADD SpecialMaxOT int"
                         DataExecute(ExecuteStr)
-                        LinkedTable = GetTable("Shifts", "ShiftID")
-                        For Each DRow As DataRow In LinkedTable.Rows
+                        For Each DRow As DataRow In GetTable("Shifts", "ShiftID").Rows
                             ' Date.MaxValue.TimeOfDay is 23:59:59.9999999, so this default is just
                             ' under 1440 minutes (about 1439.9999998), i.e. a full day.
                             Update("Shifts", "SpecialMaxOT", Date.MaxValue.TimeOfDay.TotalMinutes, "ShiftID", DRow("ShiftID"), "=")
@@ -1182,8 +1179,7 @@ Namespace App.OleDbAccess
                     If (-1 = Column) Then
                         ExecuteStr = "ALTER TABLE Shifts ADD SpecialLevelOT1 int"
                         DataExecute(ExecuteStr)
-                        LinkedTable = GetTable("Shifts", "ShiftID")
-                        For Each DRow As DataRow In LinkedTable.Rows
+                        For Each DRow As DataRow In GetTable("Shifts", "ShiftID").Rows
                             Update("Shifts", "SpecialLevelOT1", 0, "ShiftID", DRow("ShiftID"), "=")
                         Next
                     End If
@@ -1191,8 +1187,7 @@ Namespace App.OleDbAccess
                     If (-1 = Column) Then
                         ExecuteStr = "ALTER TABLE Shifts ADD SpecialLevelOT2 int"
                         DataExecute(ExecuteStr)
-                        LinkedTable = GetTable("Shifts", "ShiftID")
-                        For Each drow As DataRow In LinkedTable.Rows
+                        For Each drow As DataRow In GetTable("Shifts", "ShiftID").Rows
                             Update("Shifts", "SpecialLevelOT2", 0, "ShiftID", drow("ShiftID"), "=")
                         Next
                     End If
@@ -1200,8 +1195,7 @@ Namespace App.OleDbAccess
                     If (-1 = Column) Then
                         ExecuteStr = "ALTER TABLE Shifts ADD BFOTLevel int"
                         DataExecute(ExecuteStr)
-                        LinkedTable = GetTable("Shifts", "ShiftID")
-                        For Each drow As DataRow In LinkedTable.Rows
+                        For Each drow As DataRow In GetTable("Shifts", "ShiftID").Rows
                             Update("Shifts", "BFOTLevel", 100, "ShiftID", drow("ShiftID"), "=")
                         Next
                     End If
@@ -1214,8 +1208,7 @@ Namespace App.OleDbAccess
                     If (-1 = Column) Then
                         ExecuteStr = "ALTER TABLE Schedule ADD MaxOT int"
                         DataExecute(ExecuteStr)
-                        LinkedTable = GetTable("Schedule", "SchID")
-                        For Each drow As DataRow In LinkedTable.Rows
+                        For Each drow As DataRow In GetTable("Schedule", "SchID").Rows
                             ' Uses the same just-under-1440-minute default as SpecialMaxOT.
                             Update("Schedule", "MaxOT", Date.MaxValue.TimeOfDay.TotalMinutes, "SchID", drow("SchID"), "=")
                         Next
@@ -1224,12 +1217,11 @@ Namespace App.OleDbAccess
                     If (-1 = Column) Then
                         ExecuteStr = "ALTER TABLE Schedule ADD IsDefaultSch bit"
                         DataExecute(ExecuteStr)
-                        LinkedTable = GetTable("Schedule", "SchID")
                         ' The first row returned becomes the default schedule and all others get
                         ' 0. GetTable is called without Order, so which schedule comes first is
                         ' left to the server.
                         Dim count As Int32 = 0
-                        For Each drow As DataRow In LinkedTable.Rows
+                        For Each drow As DataRow In GetTable("Schedule", "SchID").Rows
                             count += 1
                             If (count = 1) Then
                                 Update("Schedule", "IsDefaultSch", 1, "SchID", drow("SchID"), "=")
