@@ -62,8 +62,8 @@ Public Class DeviceListForm
     End Sub
 
     ''' <summary>
-    ''' Scans the range in txtNetAddress ("first-last", or one address for its whole network) for
-    ''' terminals that answer, and lists them.
+    ''' Scans the range in txtNetAddress ("first-last", or one address for its /24) for terminals
+    ''' that answer, and lists them.
     ''' </summary>
     Private Async Sub btScan_Click(sender As Object, e As EventArgs)
         Dim ends = txtNetAddress.Text.Trim().Split("-"c)

@@ -65,12 +65,18 @@ Partial Public Class Coder
         Dim plainTextBytes = New Byte(cipherTextBytes.Length - 1) {}
         Dim decryptedByteCount As Integer = 0
 
-        decryptedByteCount = cryptoStream.Read(plainTextBytes, 0, plainTextBytes.Length)
+        ' Read may return part of the data; it is called until it returns nothing more.
+        Dim readCount As Integer
+        Do
+            readCount = cryptoStream.Read(plainTextBytes, decryptedByteCount, plainTextBytes.Length - decryptedByteCount)
+            decryptedByteCount += readCount
+        Loop While readCount > 0
 
         memoryStream.Close()
         cryptoStream.Close()
 
-        Dim plainText As String = Encoding.UTF8.GetString(plainTextBytes, 0, decryptedByteCount)
+        ' PaddingMode.Zeros leaves its padding on the last block: the NUL characters are dropped.
+        Dim plainText As String = Encoding.UTF8.GetString(plainTextBytes, 0, decryptedByteCount).TrimEnd(ChrW(0))
 
         symmetricKey.Dispose()
 

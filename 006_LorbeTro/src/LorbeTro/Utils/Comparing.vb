@@ -4,8 +4,9 @@ Namespace LorbeTro.Utils
 Public Module Comparing
 
     ''' <summary>
-    ''' Returns True as soon as a non-list property differs, otherwise False. Properties come from
-    ''' e1's runtime type and are matched by name on e2.
+    ''' Returns True as soon as a property differs, otherwise False. Two lists differ when their
+    ''' counts differ or an element of e1's matches none of e2's. Properties come from e1's
+    ''' runtime type and are matched by name on e2.
     ''' </summary>
     Public Function Compare2Objects(Of T)(ByVal e1 As T, ByVal e2 As T) As Boolean
 
@@ -22,36 +23,36 @@ Public Module Comparing
             If [property].PropertyType.Name.Equals("List`1") Then
                 ''  リスト
                 Dim left = [property].GetValue(e1, Nothing)
-                Dim right = propertyvalue.GetValue(e2, Nothing)
+                Dim right = New ArrayList(CType(propertyvalue.GetValue(e2, Nothing), ICollection))
                 ' left and right are Object, so Count and indexing bind late.
                 counts = left.Count
                 countst = right.Count
                 If counts = countst Then
                     counts = left.Count - 1
-                    While counts > 0
+                    While counts >= 0
                         retInList = False
                         countst = right.Count - 1
-                        While countst > 0
+                        While countst >= 0
                             retInList = Compare2Objects(left(counts), right(countst))
-                            If retInList Then
-                                ' This removes from e2's own list, so the caller's object changes.
+                            If Not retInList Then
+                                ' A match is taken out of the copy of e2's list, so that it pairs
+                                ' with one element only; e2 itself is left as it is.
                                 right.Remove(right(countst))
                                 countst = 0
-                                retInList = True
                             End If
-                            If retInList OrElse countst = 0 Then
-                                Return False
+                            If retInList AndAlso countst = 0 Then
+                                Return True
                             End If
                             countst -= 1
                         End While
                         counts -= 1
                     End While
                 Else
-                    Return False
+                    Return True
                 End If
             Else
                 ''  リスト以外
-                If Not [property].GetValue(e1, Nothing).Equals(propertyvalue.GetValue(e2, Nothing)) Then
+                If Not Object.Equals([property].GetValue(e1, Nothing), propertyvalue.GetValue(e2, Nothing)) Then
                     ret = True
                     Return ret
                 End If

@@ -28,15 +28,16 @@ Public Class JWT_AES_CBC
                 End Using
             End Using
 
-            ' Create PayLoadJson
-            Dim json As String = "{""Data"":""" & encryptedContent & """,""Key"":""" & Convert.ToBase64String(Key) & """,""IV"":""" & Convert.ToBase64String(IV) & """}"
+            ' Create PayLoadJson: the data alone, as the reader holds Key and IV itself.
+            Dim json As String = "{""Data"":""" & encryptedContent & """}"
 
 
             Dim algorithm As JWT.Algorithms.IJwtAlgorithm = New HMACSHA256Algorithm()
             Dim serializer As JWT.IJsonSerializer = New JsonNetSerializer()
             Dim urlEncoder As JWT.IBase64UrlEncoder = New JwtBase64UrlEncoder()
             Dim encoder As IJwtEncoder = New JwtEncoder(algorithm, serializer, urlEncoder)
-            Return encoder.Encode(json, "supersecretkey")
+            ' The payload goes as a JSON object, signed with Key.
+            Return encoder.Encode(JsonConvert.DeserializeObject(json), Key)
         End Using
 
     End Function
@@ -49,10 +50,10 @@ Public Class JWT_AES_CBC
         Dim urlEncoder As IBase64UrlEncoder = New JwtBase64UrlEncoder()
         Dim algorithm As IJwtAlgorithm = New HMACSHA256Algorithm()
         Dim decoder As IJwtDecoder = New JwtDecoder(serializer, validator, urlEncoder, algorithm)
-        Dim json = Newtonsoft.Json.JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(decoder.Decode(jwt, "supersecretkey", True))
+        Dim json = Newtonsoft.Json.JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(decoder.Decode(jwt, Key, True))
 
-        Dim keyB64 = json("Key")
-        Dim iconb64 = json("IV")
+        Dim keyB64 = Convert.ToBase64String(Key)
+        Dim iconb64 = Convert.ToBase64String(IV)
 
         Dim encryptedData = json("Data")
 

@@ -109,6 +109,7 @@ Namespace LorbeTro.Utils
                             ' Each ping blocks, so the run time grows with the number of entries.
                             Dim pingSender = New System.Net.NetworkInformation.Ping()
                             Dim reply As PingReply = pingSender.Send(ip)
+                            pingSender.Dispose()
 
                             If reply.Status = System.Net.NetworkInformation.IPStatus.Success Then
                                 result.Add(ip, physicalAddress)
@@ -128,7 +129,9 @@ Namespace LorbeTro.Utils
 
             If ip.IsIPv6Multicast = False Then
                 Dim firstByte As Byte = ip.GetAddressBytes()(0)
-                If Not (firstByte = 10 OrElse firstByte = 172 OrElse firstByte = 192) Then
+                Dim secondByte As Byte = ip.GetAddressBytes()(1)
+                ' The private ranges: 10.0.0.0/8, 172.16.0.0/12 and 192.168.0.0/16.
+                If Not (firstByte = 10 OrElse (firstByte = 172 AndAlso secondByte >= 16 AndAlso secondByte <= 31) OrElse (firstByte = 192 AndAlso secondByte = 168)) Then
 
                 Else
                     isPrivate = True
@@ -169,7 +172,9 @@ Namespace LorbeTro.Utils
                             tcpClient.EndConnect(retValAsync)
                             Return True
                         End If
-                        tcpClient.EndConnect(retValAsync)
+                        ' No answer within timeout: the connect still pending is dropped with the
+                        ' client, so this attempt takes timeout ms and no longer.
+                        tcpClient.Close()
                     End Using
                 Catch
                 Finally
@@ -298,6 +303,7 @@ Namespace LorbeTro.Utils
             Dim pingSender = New Ping()
             Dim timeout As Integer = 100
             Dim reply As PingReply = pingSender.Send(addr, timeout)
+            pingSender.Dispose()
 
             If reply.Status = IPStatus.Success Then
                 Dim macAddress As PhysicalAddress = ArpLookup.Arp.Lookup(addr)
@@ -317,10 +323,12 @@ Namespace LorbeTro.Utils
 
         Private Function GetNetMaskAddress(IP As String) As String
             Dim FirstOctet = GetFirstOctet(IP)
+            ' Classes A and B take a /24 too: their whole /8 or /16, pinged one address after
+            ' another, would take days or hours to scan.
             If FirstOctet >= 0 AndAlso FirstOctet <= 127 Then
-                Return "255.0.0.0"
+                Return "255.255.255.0"
             ElseIf FirstOctet >= 128 AndAlso FirstOctet <= 191 Then
-                Return "255.255.0.0"
+                Return "255.255.255.0"
             ElseIf FirstOctet >= 192 AndAlso FirstOctet <= 223 Then
                 Return "255.255.255.0"
             Else

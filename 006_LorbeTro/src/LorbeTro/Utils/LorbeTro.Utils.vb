@@ -73,8 +73,10 @@ Public Module Check
         If (IsNullOrEmpty(obj.ToString) = True) Then
             Return False
         Else
-            If (ParseByte(obj.ToString) = 0) Then
-                Return False
+            ' Numeric text that is not 0 is True, as in ParserBool(String); other text goes to
+            ' Boolean.TryParse.
+            If (ParseByte(obj.ToString) > 0) Then
+                Return True
             End If
             Dim str As Boolean = False
             Boolean.TryParse(obj.ToString, str)
