@@ -24,6 +24,7 @@ Public Class ProxyFixture
         AppState._databasePath = DataFolder
         AppState._serverHost = DataFolder
         Dim store As New ProxyDataRepository(DataFolder)
+        store.SetServerParameter("IPAddress", "127.0.0.1")
         store.SetServerParameter("TCPPort", "18092")
         store.SetServerParameter("LimitedCPU", "100")
         _host.Start()

@@ -9,7 +9,7 @@ Imports Xunit
 Public Class ServerTests
 
     Private Shared Function Settings(port As Integer) As ServerInfomation
-        Return New ServerInfomation With {.Port = port, .BufferSize = 8192, .ReceiveTimeout = 5000, .SendTimeout = 5000}
+        Return New ServerInfomation With {.IPAddress = "127.0.0.1", .Port = port, .BufferSize = 8192, .ReceiveTimeout = 5000, .SendTimeout = 5000}
     End Function
 
     ''' <summary>
@@ -110,6 +110,26 @@ Public Class ServerTests
             Assert.EndsWith("served", Exchange(18082, Post("/c", "second"), "second"))
             Assert.Equal({"first", "second"}, bodies)
             Assert.Contains("WiseListener.ProcessContext:handler failed", errors)
+        Finally
+            listener.Stop1()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ListenerBindsTheConfiguredAddressOnly()
+        Dim settings = ServerTests.Settings(18084)
+        ' A documentation address that no machine holds: the bind is refused and reported.
+        settings.IPAddress = "192.0.2.1"
+        Dim listener As New WiseListener(settings)
+        Dim errors As New Concurrent.ConcurrentQueue(Of String)
+        AddHandler listener.OnError, Sub(sender, e) errors.Enqueue(e.Message)
+        Try
+            Dim deadline = DateTime.Now.AddSeconds(5)
+            Do Until errors.Any() OrElse DateTime.Now > deadline
+                Thread.Sleep(100)
+            Loop
+            Assert.Contains("Listen:error port:[18084]", errors.FirstOrDefault())
+            Assert.Throws(Of SocketException)(Sub() Call New TcpClient("127.0.0.1", 18084).Close())
         Finally
             listener.Stop1()
         End Try

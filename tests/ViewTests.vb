@@ -55,7 +55,7 @@ Public Class ViewTests
             ' No proxy yet: the status says so at once.
             Assert.Contains("Stopped", home.lbServerStatus.Text)
             Dim proxy As ProxySocket = Nothing
-            Dim listener As New WiseListener(New ServerInfomation With {.Port = 18104, .BufferSize = 8192, .ReceiveTimeout = 5000, .SendTimeout = 5000})
+            Dim listener As New WiseListener(New ServerInfomation With {.IPAddress = "127.0.0.1", .Port = 18104, .BufferSize = 8192, .ReceiveTimeout = 5000, .SendTimeout = 5000})
             AddHandler listener.OnContext, Sub(sender, e) proxy = New ProxySocket(e.Context.Request)
             Try
                 PumpUntil(Function() home.lbServerStatus.Text.Contains("Running"))
@@ -135,6 +135,7 @@ Friend Module ViewTestSupport
     Friend Function NewDataFolder(port As Integer) As ProxyDataRepository
         AppState.DataDirectory = Path.Combine(Path.GetTempPath(), "viewtests-" & Guid.NewGuid().ToString("N"))
         Dim store As New ProxyDataRepository(AppState.DataDirectory)
+        store.SetServerParameter("IPAddress", "127.0.0.1")
         store.SetServerParameter("TCPPort", port.ToString())
         Return store
     End Function

@@ -22,6 +22,7 @@ Public Class WorkerFixture
         AppState._databasePath = DataFolder
         AppState._serverHost = DataFolder
         Dim store As New ProxyDataRepository(DataFolder)
+        store.SetServerParameter("IPAddress", "127.0.0.1")
         store.SetServerParameter("TCPPort", "18143")
         store.SetServerParameter("LimitedCPU", "100")
         For Each p In New String()() {({"DataType", "1"}), ({"ConnSQLType", "1"}), ({"SQLServer", "127.0.0.1,18149;Connect Timeout=1"})}

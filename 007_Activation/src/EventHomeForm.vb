@@ -76,9 +76,9 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
     End Sub
 
     ''' <summary>
-    ''' Reads the proxy's port and event colours from its store, shows whether the live feed from
-    ''' the proxy on this machine is connected, and opens it (again) when it is not: opening does
-    ''' not wait.
+    ''' Reads the proxy's address, port and event colours from its store, shows whether the live
+    ''' feed from the proxy is connected, and opens it (again) when it is not: opening does not
+    ''' wait.
     ''' </summary>
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         Dim parameters = New ProxyDataRepository(AppState.DataDirectory).GetServerParameters().ToDictionary(Function(p) p.ParamName, Function(p) p.ParamValue)
@@ -92,7 +92,7 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
         If socketserver IsNot Nothing AndAlso socketserver.State = WebSocket4Net.WebSocketState.Connecting Then Return
         socketserver?.Dispose()
         ServerPort = port
-        socketserver = New WebSocket4Net.WebSocket($"ws://127.0.0.1:{ServerPort}/")
+        socketserver = New WebSocket4Net.WebSocket($"ws://{parameters("IPAddress")}:{ServerPort}/")
         AddHandler socketserver.MessageReceived, Sub(s, m) If IsHandleCreated Then BeginInvoke(Sub() ShowMessage(m.Message))
         socketserver.Open()
     End Sub

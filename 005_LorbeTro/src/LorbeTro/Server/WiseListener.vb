@@ -76,7 +76,7 @@ Namespace LorbeTro.Server
         End Sub
 
         Private Sub Accept()
-            Dim ip As IPAddress = IPAddress.Parse("127.0.0.1")
+            Dim ip As IPAddress = IPAddress.Parse(Me.ServerInfo.IPAddress)
             Dim ipe As IPEndPoint = New IPEndPoint(ip, Me.ServerInfo.Port)
             '设置监听的默认参数（TCP协议，本地IP，本地端口默认值）
             Me._server = New SocketServer(Me.ServerInfo.BufferSize, Me.ServerInfo.ReceiveTimeout, Me.ServerInfo.SendTimeout)
@@ -98,7 +98,7 @@ Namespace LorbeTro.Server
             ' Retries the bind every 1000 ms until one BeginAccept is issued or IsListening turns
             ' False. After that, AcceptCallback keeps the accept chain going.
             While Me.IsListening
-                Dim ip As IPAddress = IPAddress.Parse("127.0.0.1")
+                Dim ip As IPAddress = IPAddress.Parse(Me.ServerInfo.IPAddress)
                 Dim ipe As IPEndPoint = New IPEndPoint(ip, Me.ServerInfo.Port)
                 '设置监听的默认参数（TCP协议，本地IP，本地端口默认值）
                 Me._server = New SocketServer(Me.ServerInfo.BufferSize, Me.ServerInfo.ReceiveTimeout, Me.ServerInfo.SendTimeout)
@@ -111,6 +111,7 @@ Namespace LorbeTro.Server
                     Exit While
                 Catch ex As Exception
                     Me.ErrorReporting("WiseServer Error:Listen:error port:[" & Me.ServerInfo.Port.ToString & "]:" & ex.Message)
+                    Me._server.Close()
                     Thread.Sleep(1000)
                 End Try
             End While
@@ -143,6 +144,8 @@ Namespace LorbeTro.Server
                 If Listener IsNot Nothing Then
                     Try
                         Listener.Close()
+                        ' Released, so that Finally builds a new server in Accept.
+                        Me._server = Nothing
                         Me.ErrorReporting("WiseServer Error:AcceptCallback1:" & Me.ServerInfo.Port.ToString & "]error:" & ex.Message & " NowCPU=" & WseShared.CpuUsageTotal & " LimitedCPU=" & WseShared.LimitedCPU)
                     Catch ex1 As Exception
                         Me.ErrorReporting("WiseServer Error:AcceptCallback2:" & Me.ServerInfo.Port.ToString & "]error:" & ex1.Message & " NowCPU=" & WseShared.CpuUsageTotal & " LimitedCPU=" & WseShared.LimitedCPU)
@@ -228,7 +231,7 @@ Namespace LorbeTro.Server
                 Try
                     While True
                         Dim context As ListenerContext = Nothing
-                        SyncLock Me._dispatchLock
+                        SyncLock Me._contextLock
                             ' A missing queue ends dispatch without clearing _isDispatching.
                             If Me._contextQueue Is Nothing Then Exit Sub
                             If Me._contextQueue.Count = 0 Then
