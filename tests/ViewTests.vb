@@ -131,7 +131,7 @@ End Class
 
 ''' <summary>What the manager's tests share.</summary>
 Friend Module ViewTestSupport
-    ''' <summary>A fresh data folder whose store names port as the proxy's.</summary>
+    ''' <summary>A fresh data folder whose store names 127.0.0.1 and port as the proxy's.</summary>
     Friend Function NewDataFolder(port As Integer) As ProxyDataRepository
         AppState.DataDirectory = Path.Combine(Path.GetTempPath(), "viewtests-" & Guid.NewGuid().ToString("N"))
         Dim store As New ProxyDataRepository(AppState.DataDirectory)
