@@ -82,7 +82,7 @@ Public Class ServerTests
             Assert.Equal("127.0.0.1", seen.Headers("host"))
             Assert.Equal(body, seen.EntityBody)
         Finally
-            listener.Stop1()
+            listener.Stop()
         End Try
     End Sub
 
@@ -111,7 +111,7 @@ Public Class ServerTests
             Assert.Equal({"first", "second"}, bodies)
             Assert.Contains("WiseListener.ProcessContext:handler failed", errors)
         Finally
-            listener.Stop1()
+            listener.Stop()
         End Try
     End Sub
 
@@ -131,7 +131,7 @@ Public Class ServerTests
             Assert.Contains("Listen:error port:[18084]", errors.FirstOrDefault())
             Assert.Throws(Of SocketException)(Sub() Call New TcpClient("127.0.0.1", 18084).Close())
         Finally
-            listener.Stop1()
+            listener.Stop()
         End Try
     End Sub
 
@@ -166,7 +166,7 @@ Public Class ServerTests
                 Assert.Equal(WebSocketState.Closed, client.State)
             End Using
         Finally
-            listener.Stop1()
+            listener.Stop()
         End Try
     End Sub
 

@@ -80,7 +80,7 @@ Public Class ViewTests
                 PumpUntil(Function() proxy.Received.Count = 1)
                 Assert.Equal("{""Action"":""Reboot"",""DeviceCoded"":""A1""}", proxy.Received(0))
             Finally
-                listener.Stop1()
+                listener.Stop()
             End Try
         End Using
     End Sub

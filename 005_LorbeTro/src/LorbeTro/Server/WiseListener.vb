@@ -156,11 +156,11 @@ Namespace LorbeTro.Server
                 Thread.Sleep(1000)
             Finally
                 ' Runs after every callback, whether it succeeded or failed. This is what keeps
-                ' accepting while IsListening is True. Stop1 clears IsListening first, so the
+                ' accepting while IsListening is True. Stop clears IsListening first, so the
                 ' chain ends there.
                 If Me.ServerInfo IsNot Nothing Then
                     If Me.IsListening Then
-                        ' If Stop1 has already released the server, Accept builds a new one.
+                        ' If Stop has already released the server, Accept builds a new one.
                         If Me._server Is Nothing Then
                             Me.Accept()
                         Else
@@ -257,7 +257,7 @@ Namespace LorbeTro.Server
         ''' Implements IWiseListener.Stop. Stop is a VB keyword, which is why the interface escapes
         ''' it as [Stop].
         ''' </summary>
-        Public Sub Stop1() Implements IWiseListener.Stop
+        Public Sub [Stop]() Implements IWiseListener.Stop
             ' A second call while already stopped does nothing.
             If Not Me.IsListening Then Exit Sub
             ' Cleared before the server is closed so AcceptCallback's Finally does not issue
