@@ -15,7 +15,7 @@ Namespace LorbeTro.Server
 #Region "WebSocket Inherit"
     Private Function CreateResponseKey(ByRef key As String) As String
       Dim buff = key & guid
-      Dim bytes = cs_SHA1Computer(buff)
+      Dim bytes = ComputeSHA1(buff)
       Return Convert.ToBase64String(bytes)
 
     End Function

@@ -39,7 +39,7 @@ Namespace LorbeTro.Server
             WriteFrame(Encoding.UTF8.GetBytes(data), opcode)
         End Sub
 
-        Private Shared Function cs_SHA1Computer(text As String) As Byte()
+        Private Shared Function ComputeSHA1(text As String) As Byte()
             Using sha = SHA1.Create()
                 Return sha.ComputeHash(Encoding.ASCII.GetBytes(text))
             End Using
