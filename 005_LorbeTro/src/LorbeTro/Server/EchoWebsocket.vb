@@ -2,9 +2,9 @@ Namespace LorbeTro.Server
     Public Class EchoWebsocket
         Inherits WebSocket
 
-        Public Sub New(rsq As IHttpRequest)
+        Public Sub New(request As IHttpRequest)
             ' pass the request object to base class for access
-            MyBase.New(rsq)
+            MyBase.New(request)
 
         End Sub
 
