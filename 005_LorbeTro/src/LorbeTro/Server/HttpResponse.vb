@@ -39,12 +39,12 @@ Namespace LorbeTro.Server
         ''' <summary>
         ''' Sends the text as UTF-8.
         ''' </summary>
-        Public Sub SendToBrowser(SendData As String, Optional channel As HttpStatusCode = HttpStatusCode.OK) Implements IHttpResponse.SendToBrowser
-            Me.SendToBrowser(Encoding.UTF8.GetBytes(SendData), channel)
+        Public Sub SendToBrowser(SendData As String, Optional statusCode As HttpStatusCode = HttpStatusCode.OK) Implements IHttpResponse.SendToBrowser
+            Me.SendToBrowser(Encoding.UTF8.GetBytes(SendData), statusCode)
         End Sub
 
-        Public Sub SendToBrowser(bSendData() As Byte, Optional channel As HttpStatusCode = HttpStatusCode.OK) Implements IHttpResponse.SendToBrowser
-            Dim head = Encoding.UTF8.GetBytes(Me.Request.HttpVersion & " " & CInt(channel) & " " & channel.ToString() & vbCrLf &
+        Public Sub SendToBrowser(bSendData() As Byte, Optional statusCode As HttpStatusCode = HttpStatusCode.OK) Implements IHttpResponse.SendToBrowser
+            Dim head = Encoding.UTF8.GetBytes(Me.Request.HttpVersion & " " & CInt(statusCode) & " " & statusCode.ToString() & vbCrLf &
                 "Content-Type: " & Me.MIMEHeader & vbCrLf & "Content-Length: " & bSendData.Length & vbCrLf &
                 "Connection: close" & vbCrLf & Me._headers.ToString() & vbCrLf)
             Dim output As IO.Stream = If(CType(Me.OutputSSLStream, IO.Stream), Me.OutputStream)

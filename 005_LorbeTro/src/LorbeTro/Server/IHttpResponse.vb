@@ -35,14 +35,14 @@ Namespace LorbeTro.Server
         ''' 输出给浏览器
         ''' </summary>
         ''' <param name="SendData"></param>
-        ''' <param name="channel"></param>
-        Sub SendToBrowser(ByVal SendData As String, Optional channel As HttpStatusCode = HttpStatusCode.OK)
+        ''' <param name="statusCode"></param>
+        Sub SendToBrowser(ByVal SendData As String, Optional statusCode As HttpStatusCode = HttpStatusCode.OK)
         ''' <summary>
         ''' 输出给浏览器
         ''' </summary>
         ''' <param name="bSendData"></param>
-        ''' <param name="channel"></param>
-        Sub SendToBrowser(ByVal bSendData() As Byte, Optional channel As HttpStatusCode = HttpStatusCode.OK)
+        ''' <param name="statusCode"></param>
+        Sub SendToBrowser(ByVal bSendData() As Byte, Optional statusCode As HttpStatusCode = HttpStatusCode.OK)
         ''' <summary>
         ''' 添加自定义头
         ''' </summary>
