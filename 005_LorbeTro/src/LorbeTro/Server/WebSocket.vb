@@ -14,9 +14,7 @@ Namespace LorbeTro.Server
 
 #Region "WebSocket Inherit"
     Private Function CreateResponseKey(ByRef key As String) As String
-      Dim buff = key & guid
-      Dim bytes = ComputeSHA1(buff)
-      Return Convert.ToBase64String(bytes)
+      Return Convert.ToBase64String(ComputeSHA1(key & guid))
 
     End Function
 #End Region
