@@ -19,7 +19,7 @@ Namespace My
     End Class
 End Namespace
 
-Namespace AppHost
+Namespace My
     
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
