@@ -1,4 +1,3 @@
-Imports LorbeTro.DeviceCommand
 Imports LorbeTro.Models
 
 Namespace LorbeTro.DeviceCommand
