@@ -22,7 +22,7 @@ Public Class ProxyFixture
 
     Public Sub New()
         AppState._databasePath = DataFolder
-        AppState._serverHost = DataFolder
+        AppState._proxyStorePath = DataFolder
         Dim store As New ProxyDataRepository(DataFolder)
         store.SetServerParameter("IPAddress", "127.0.0.1")
         store.SetServerParameter("TCPPort", "18092")

@@ -36,7 +36,7 @@ Public Class SettingsTests
             form.txtTCPPort.Text = "18112"
             ClickAndConfirm(form.btExecute)
         End Using
-        Attendance.Terminal.AppState._serverHost = Activation.AppState.DataDirectory
+        Attendance.Terminal.AppState._proxyStorePath = Activation.AppState.DataDirectory
         Dim host As New ServerHost()
         host.Start()
         Try

@@ -18,7 +18,7 @@ Public Class AppState
     ''' The folder of the proxy's own store (ProxyDataRepository): the data folder, where the
     ''' manager finds it too.
     ''' </summary>
-    Public Shared _serverHost As String = _databasePath
+    Public Shared _proxyStorePath As String = _databasePath
 
     Public Shared _mainDatabase As MainDatabaseModel
 

@@ -6,7 +6,7 @@ Partial Friend Class ProxyMainRepository
     Implements ICommandSource
 
     Public Sub New()
-        MyBase.New(AppState._serverHost)
+        MyBase.New(AppState._proxyStorePath)
         ' The order matters: the base class is built first, then the main database is resolved
         ' into shared state, and only then is _mainRepository created from it.
         AppState._mainDatabase = ResolveMainDatabase()
