@@ -145,22 +145,22 @@ Public Class WorkerTests
         Dim monitor As New ClientMonitor()
         monitor.NewThread.IsBackground = True
         monitor.NewThread.Start()
-        Dim others = PendingItemRegistry.PendingItems.ToArray()
-        Dim mine As IWorkerSocket
+        Dim others = ManagerRegistry.Managers.ToArray()
+        Dim mine As IManagerSocket
         Using manager As New Sockets.TcpClient("127.0.0.1", 18143)
             Dim upgrade = Text.Encoding.ASCII.GetBytes("GET / HTTP/1.1" & vbCrLf & "Host: 127.0.0.1" & vbCrLf & "Upgrade: websocket" & vbCrLf & "Connection: Upgrade" & vbCrLf &
                                                       "Sec-WebSocket-Key: dGhlIHNhbXBsZSBub25jZQ==" & vbCrLf & "Sec-WebSocket-Version: 13" & vbCrLf & vbCrLf)
             manager.GetStream().Write(upgrade, 0, upgrade.Length)
             _proxy.WaitForLog("^Manager connected from ")
-            mine = PendingItemRegistry.PendingItems.ToArray().Except(others).Single()
+            mine = ManagerRegistry.Managers.ToArray().Except(others).Single()
             Thread.Sleep(1500)
-            Assert.Contains(mine, PendingItemRegistry.PendingItems.ToArray())
+            Assert.Contains(mine, ManagerRegistry.Managers.ToArray())
         End Using
         For i = 1 To 50
-            If Not PendingItemRegistry.PendingItems.ToArray().Contains(mine) Then Return
+            If Not ManagerRegistry.Managers.ToArray().Contains(mine) Then Return
             Thread.Sleep(100)
         Next
-        Assert.DoesNotContain(mine, PendingItemRegistry.PendingItems.ToArray())
+        Assert.DoesNotContain(mine, ManagerRegistry.Managers.ToArray())
     End Sub
 
 End Class

@@ -17,18 +17,18 @@ Partial Friend Class ClientMonitor
     ''' </summary>
     Private Sub WatchClients()
         Do
-            PendingItemRegistry.DropGone()
+            ManagerRegistry.DropGone()
             Thread.Sleep(1000)
         Loop
     End Sub
 
 End Class
 
-Partial Friend Module PendingItemRegistry
+Partial Friend Module ManagerRegistry
 
     Friend Sub DropGone()
         SyncLock _syncRoot
-            PendingItems.RemoveAll(Function(item) Not item.Connected)
+            Managers.RemoveAll(Function(item) Not item.Connected)
         End SyncLock
     End Sub
 

@@ -138,7 +138,7 @@ Partial Friend Class HttpRequestHandler
             count += 1
             Host.Report(layout(1), $"{device.SerialNumber} {record(0)}: {String.Join(" ", values.Take(2))}")
             ' A picture also goes to the managers as BinaryPayload: {"type":"<PIN>","data":"<Base64>"}.
-            If columns.Last().EndsWith("Content") Then PendingItemRegistry.SendToAll(JsonConvert.SerializeObject(New With {.type = values(0), .data = values.Last()}))
+            If columns.Last().EndsWith("Content") Then ManagerRegistry.SendToAll(JsonConvert.SerializeObject(New With {.type = values(0), .data = values.Last()}))
         Next
         PushStored(device.SerialNumber)
         Dim stamp As String = Nothing

@@ -46,10 +46,10 @@ Friend Interface IResetAction
 End Interface
 
 ''' <summary>
-''' A manager connected over WebSocket (PendingItemRegistry.PendingItems): ServerHost sends it each
+''' A manager connected over WebSocket (ManagerRegistry.Managers): ServerHost sends it each
 ''' event that it logs.
 ''' </summary>
-Friend Interface IWorkerSocket
+Friend Interface IManagerSocket
     Sub Send(message As String)
     ReadOnly Property Connected As Boolean
 End Interface

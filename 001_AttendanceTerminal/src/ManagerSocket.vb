@@ -10,7 +10,7 @@ Imports Newtonsoft.Json
 ''' </summary>
 Friend Class ManagerSocket
     Inherits WebSocket
-    Implements IWorkerSocket
+    Implements IManagerSocket
 
     Private ReadOnly _host As ServerHost
 
@@ -19,14 +19,14 @@ Friend Class ManagerSocket
         _host = host
     End Sub
 
-    Public Sub SendText(message As String) Implements IWorkerSocket.Send
+    Public Sub SendText(message As String) Implements IManagerSocket.Send
         Send(message, 1)
     End Sub
 
     ''' <summary>
     ''' False once the connection is closed, by either side, or a send has failed.
     ''' </summary>
-    Public ReadOnly Property Connected As Boolean Implements IWorkerSocket.Connected
+    Public ReadOnly Property Connected As Boolean Implements IManagerSocket.Connected
         Get
             Return Request.SocketClient.Connected
         End Get
@@ -44,11 +44,11 @@ Friend Class ManagerSocket
     End Sub
 End Class
 
-Partial Friend Module PendingItemRegistry
+Partial Friend Module ManagerRegistry
 
-    Friend Sub Add(item As IWorkerSocket)
+    Friend Sub Add(item As IManagerSocket)
         SyncLock _syncRoot
-            PendingItems.Add(item)
+            Managers.Add(item)
         End SyncLock
     End Sub
 
@@ -58,7 +58,7 @@ Partial Friend Module PendingItemRegistry
     ''' </summary>
     Friend Sub SendToAll(message As String)
         SyncLock _syncRoot
-            For Each item In PendingItems
+            For Each item In Managers
                 Try
                     item.Send(message)
                 Catch ex As Exception

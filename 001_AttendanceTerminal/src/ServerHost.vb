@@ -62,7 +62,7 @@ Partial Public Class ServerHost
     Private Sub OnContext(sender As Object, e As ContextEventArgs)
         Dim request = e.Context.Request
         If request.IsWebSocketRequest Then
-            PendingItemRegistry.Add(New ManagerSocket(request, Me))
+            ManagerRegistry.Add(New ManagerSocket(request, Me))
             Report("RequestColor", $"Manager connected from {request.RemoteEndPoint}")
             Return
         End If
@@ -86,7 +86,7 @@ Partial Public Class ServerHost
         RaiseEvent Logged(colour, text)
         ' To the managers as TextPayload: {"type":"Buffer","data":"<kind>|<text>"}, kind being the
         ' name of the event's colour parameter, e.g. "AttlogColor|A1 ATTLOG: 1 2024-05-01 08:00:00".
-        PendingItemRegistry.SendToAll(JsonConvert.SerializeObject(New With {.type = "Buffer", .data = kind & "|" & text}))
+        ManagerRegistry.SendToAll(JsonConvert.SerializeObject(New With {.type = "Buffer", .data = kind & "|" & text}))
     End Sub
 
     ''' <summary>
