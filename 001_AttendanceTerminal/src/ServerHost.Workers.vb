@@ -34,8 +34,8 @@ Partial Public Class ServerHost
     Private Sub StartWorkers()
         AttLogQueue = New AttLogQueueRepository With {.Host = Me}
         UserQueue = New UserQueueRepository With {.Host = Me}
-        FingerprintQueue = New TemplateQueueRepository With {.Host = Me}
-        FaceQueue = New TemplateBackupQueueRepository With {.Host = Me}
+        FingerprintQueue = New FingerprintQueueRepository With {.Host = Me}
+        FaceQueue = New FaceQueueRepository With {.Host = Me}
         BioDataQueue = New UnifiedTemplateQueueRepository With {.Host = Me}
         BioPhotoQueue = New BioPhotoQueueRepository With {.Host = Me}
         _pollingWorker = New PollingWorker With {.Host = Me}

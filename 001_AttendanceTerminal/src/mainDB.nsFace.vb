@@ -1,7 +1,7 @@
 Imports LorbeTro.MainDatabase
 Imports LorbeTro.Models
 
-Partial Friend Class TemplateQueueRepository
+Partial Friend Class FingerprintQueueRepository
     Inherits MainDatabaseRepository
     Implements IFpPush
 

@@ -1,7 +1,7 @@
 Imports LorbeTro.MainDatabase
 Imports LorbeTro.Models
 
-Partial Friend Class TemplateBackupQueueRepository
+Partial Friend Class FaceQueueRepository
     Inherits MainDatabaseRepository
     Implements IFpPush
 
