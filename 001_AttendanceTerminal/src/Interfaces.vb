@@ -39,7 +39,7 @@ Friend Interface IMachineOptions
 End Interface
 
 Friend Interface IDeviceEntry
-    Property aqx As IMachineSettings
+    Property Session As IMachineSettings
 End Interface
 
 Friend Interface IResetAction

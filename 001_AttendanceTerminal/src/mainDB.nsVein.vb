@@ -14,10 +14,10 @@ Partial Friend Class CoreRepository
     End Sub
 
     ''' <summary>
-    ''' This property implements IDeviceEntry.aqx, so callers going through the interface use that
+    ''' This property implements IDeviceEntry.Session, so callers going through the interface use that
     ''' name. It stays Nothing until it is set.
     ''' </summary>
-    Public Property Session As IMachineSettings Implements IDeviceEntry.aqx
+    Public Property Session As IMachineSettings Implements IDeviceEntry.Session
         Get
             Return _session
         End Get
