@@ -9,17 +9,17 @@ Partial Friend Class MachineOptionsRepository
     Private _command As LorbeTro.DeviceCommand.ICommand
 
     ''' <inheritdoc />
-    Public Sub New(dbPath As String)
-        ' The terminal's serial number (dbPath) and the data folder go to the base class;
+    Public Sub New(serialNumber As String)
+        ' The terminal's serial number and the data folder go to the base class;
         ' AppState._databasePath must already be set when this runs.
-        MyBase.New(dbPath, AppState._databasePath)
+        MyBase.New(serialNumber, AppState._databasePath)
 
         ' Options are read once, here; later changes to the MachineOptions table are not seen by
         ' this instance.
         Dim table As DataTable = GetTable("MachineOptions", "*", "")
         _options = Tranfer.ConvertDataTable(Of OptionModel)(table)
 
-        _command = New LorbeTro.DeviceCommand.Command(dbPath, AppState._databasePath)
+        _command = New LorbeTro.DeviceCommand.Command(serialNumber, AppState._databasePath)
     End Sub
 
 
@@ -42,13 +42,13 @@ Partial Friend Class MachineOptionsRepository
     ReadOnly Property LastEventTime As Date
         Get
             ' Read again on every access, so each call goes back to the stored option.
-            Dim date01 As String = GetOptionValue("LastEventTime", EmbeddedPayload.mg(30632) <> 0)
-            If Check.IsNullOrEmpty(date01) Then
+            Dim storedTime As String = GetOptionValue("LastEventTime", EmbeddedPayload.mg(30632) <> 0)
+            If Check.IsNullOrEmpty(storedTime) Then
                 ' An empty or missing stored value falls back to a time relative to the current
                 ' clock.
-                date01 = DateSupport.GetDateTimeString(Now.AddDays(EmbeddedPayload.atn(30636)))
+                storedTime = DateSupport.GetDateTimeString(Now.AddDays(EmbeddedPayload.atn(30636)))
             End If
-            Return DateSupport.ParserDateTime(date01)
+            Return DateSupport.ParserDateTime(storedTime)
         End Get
     End Property
 
