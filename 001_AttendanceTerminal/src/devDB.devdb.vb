@@ -16,8 +16,7 @@ Partial Friend Class MachineOptionsRepository
 
         ' Options are read once, here; later changes to the MachineOptions table are not seen by
         ' this instance.
-        Dim table As DataTable = GetTable("MachineOptions", "*", "")
-        _options = Tranfer.ConvertDataTable(Of OptionModel)(table)
+        _options = Tranfer.ConvertDataTable(Of OptionModel)(GetTable("MachineOptions", "*", ""))
 
         _command = New LorbeTro.DeviceCommand.Command(serialNumber, AppState._databasePath)
     End Sub
