@@ -33,8 +33,8 @@ Partial Friend Class PeriodicSyncRepository
         ' uses it.
         _interval = EmbeddedPayload.mg(36784)
         _enabled = EmbeddedPayload.mg(36788) <> 0
-        ' The thread is created but not started, so the owner must call Start. As a foreground
-        ' thread it keeps the process alive until PeriodicLoop returns.
+        ' The thread is created but not started, so the owner must call Start. ServerHost starts
+        ' it as a background thread, so it does not keep the process alive.
         NewThread = New Thread(AddressOf PeriodicLoop)
     End Sub
 

@@ -9,8 +9,8 @@ Partial Public Class PollingWorker
     Public Sub New()
         _enabled = EmbeddedPayload.mg(36964) <> 0
         _syncRoot = New Object
-        ' The thread is created but not started. As a foreground thread it keeps the process
-        ' alive until PollLoop returns.
+        ' The thread is created but not started; ServerHost starts it as a background thread, so
+        ' it does not keep the process alive.
         NewThread = New Thread(AddressOf PollLoop)
     End Sub
 
