@@ -53,7 +53,7 @@ Namespace LorbeTro.LocalDatabase
 								Dim adap As New SQLiteDataAdapter() With {
 									.SelectCommand = cmd
 								}
-								Dim cNum As Integer = adap.Fill(ReTable, tableName)
+								adap.Fill(ReTable, tableName)
 
 								tran.Commit()
 								conn.Close()
@@ -149,7 +149,7 @@ Namespace LorbeTro.LocalDatabase
 								.CommandText = SelectStr
 							}
 
-							Dim param As SQLiteParameter = cmd.Parameters.AddWithValue("@" & ColCondName, ColCondValue)
+							cmd.Parameters.AddWithValue("@" & ColCondName, ColCondValue)
 							cmd.Transaction = tran
 
 							Dim adap As New SQLiteDataAdapter() With {
@@ -237,13 +237,13 @@ Namespace LorbeTro.LocalDatabase
 								' Binding runs over ColCondValue's length, so that length must
 								' match ColCondName.
 								For i As Integer = 0 To ColCondValue.Length - 1
-									Dim param As SQLiteParameter = cmd.Parameters.AddWithValue("@" & i.ToString, ColCondValue(i))
+									cmd.Parameters.AddWithValue("@" & i.ToString, ColCondValue(i))
 								Next
 								cmd.Transaction = tran
 								Dim adap As New SQLiteDataAdapter() With {
 									.SelectCommand = cmd
 								}
-								Dim cNum As Integer = adap.Fill(ReTable, tableName)
+								adap.Fill(ReTable, tableName)
 
 								tran.Commit()
 								conn.Close()
@@ -377,13 +377,13 @@ Namespace LorbeTro.LocalDatabase
 								}
 								' Named after the column to match the @ColName placeholder above,
 								' so ColName must be a plain identifier.
-								Dim param As SQLiteParameter = cmd.Parameters.AddWithValue("@" & ColName, ColValue)
+								cmd.Parameters.AddWithValue("@" & ColName, ColValue)
 
 								cmd.Transaction = tran
 								Dim adap As New SQLiteDataAdapter() With {
 									.SelectCommand = cmd
 								}
-								Dim cNum As Integer = adap.Fill(ReTable, tableName)
+								adap.Fill(ReTable, tableName)
 
 								tran.Commit()
 							Catch ex As Exception
@@ -453,14 +453,14 @@ Namespace LorbeTro.LocalDatabase
 									.CommandText = SelectStr
 								}
 								For i As Integer = 0 To ColValue.Length - 1
-									Dim param As SQLiteParameter = cmd.Parameters.AddWithValue("@" & i.ToString, ColValue(i))
+									cmd.Parameters.AddWithValue("@" & i.ToString, ColValue(i))
 								Next
 
 								cmd.Transaction = tran
 								Dim adap As New SQLiteDataAdapter() With {
 									.SelectCommand = cmd
 								}
-								Dim cNum As Integer = adap.Fill(ReTable, tableName)
+								adap.Fill(ReTable, tableName)
 
 								tran.Commit()
 								conn.Close()
@@ -584,7 +584,7 @@ Namespace LorbeTro.LocalDatabase
 									.Connection = conn,
 									.CommandText = SelectStr
 								}
-								Dim param As SQLiteParameter = cmd.Parameters.AddWithValue("@" & ColName, ColValue)
+								cmd.Parameters.AddWithValue("@" & ColName, ColValue)
 								cmd.Transaction = tran
 
 								ReTable = cmd.ExecuteScalar()
@@ -766,7 +766,7 @@ Namespace LorbeTro.LocalDatabase
 									.Connection = conn,
 									.CommandText = SelectStr
 								}
-								Dim param As SQLiteParameter = cmd.Parameters.AddWithValue("@" & ColName, ColValue)
+								cmd.Parameters.AddWithValue("@" & ColName, ColValue)
 								cmd.Transaction = tran
 								ReTable = cmd.ExecuteScalar()
 
@@ -836,7 +836,7 @@ Namespace LorbeTro.LocalDatabase
 									.CommandText = SelectStr
 								}
 								For i As Integer = 0 To ColValue.Length - 1
-									Dim param As SQLiteParameter = cmd.Parameters.AddWithValue("@" & ColName(i), ColValue(i))
+									cmd.Parameters.AddWithValue("@" & ColName(i), ColValue(i))
 								Next
 								cmd.Transaction = tran
 								ReTable = cmd.ExecuteScalar()
@@ -1082,7 +1082,7 @@ Namespace LorbeTro.LocalDatabase
 
 								' The condition value is bound by the column's name after the SET
 								' values, so updateStr has to contain @ColCondName for it.
-								Dim param As SQLiteParameter = cmd.Parameters.AddWithValue("@" & ColCondName, ColCondValue)
+								cmd.Parameters.AddWithValue("@" & ColCondName, ColCondValue)
 								cmd.Transaction = tran
 								ReVar = cmd.ExecuteNonQuery()
 
@@ -1380,7 +1380,7 @@ Namespace LorbeTro.LocalDatabase
 									.Connection = conn,
 									.CommandText = deleteStr
 								}
-								Dim param As SQLiteParameter = cmd.Parameters.AddWithValue("@" & ColCondName, ColCondValue)
+								cmd.Parameters.AddWithValue("@" & ColCondName, ColCondValue)
 								cmd.Transaction = tran
 								ReVar = cmd.ExecuteNonQuery()
 
@@ -1740,7 +1740,7 @@ Namespace LorbeTro.LocalDatabase
 									.Connection = conn,
 									.CommandText = CountStr
 								}
-								Dim param As SQLiteParameter = cmd.Parameters.AddWithValue("@" & ColCondName, ColCondValue)
+								cmd.Parameters.AddWithValue("@" & ColCondName, ColCondValue)
 								cmd.Transaction = tran
 								ReVar = cmd.ExecuteScalar()
 								tran.Commit()
@@ -1810,7 +1810,7 @@ Namespace LorbeTro.LocalDatabase
 									.CommandText = CountStr
 								}
 								For i As Integer = 0 To ColCondValue.Length - 1
-									Dim param As SQLiteParameter = cmd.Parameters.AddWithValue("@" & ColCondName(i), ColCondValue(i))
+									cmd.Parameters.AddWithValue("@" & ColCondName(i), ColCondValue(i))
 								Next
 								cmd.Transaction = tran
 								ReVar = cmd.ExecuteScalar()
@@ -1926,7 +1926,7 @@ Namespace LorbeTro.LocalDatabase
 									.Connection = conn,
 									.CommandText = CountStr
 								}
-								Dim param As SQLiteParameter = cmd.Parameters.AddWithValue("@" & ColCondName, ColCondValue)
+								cmd.Parameters.AddWithValue("@" & ColCondName, ColCondValue)
 								cmd.Transaction = tran
 								ReVar = cmd.ExecuteScalar()
 
