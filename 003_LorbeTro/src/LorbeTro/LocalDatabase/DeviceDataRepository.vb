@@ -31,7 +31,7 @@ Namespace LorbeTro.LocalDatabase
             ' SQLite creates a missing database file when it opens, but it does not create a
             ' missing folder, so the folder has to exist first.
             If Not Directory.Exists(m_DeviceDataDirectory) Then
-                Dim dirInfo = Directory.CreateDirectory(m_DeviceDataDirectory)
+                Directory.CreateDirectory(m_DeviceDataDirectory)
             End If
             m_DatabaseFilePath = $"{m_DeviceDataDirectory}{Path.DirectorySeparatorChar}SN{m_SN}.db"
             m_DatabaseConnectionString = $"Data Source={m_DatabaseFilePath}"
@@ -110,7 +110,7 @@ Namespace LorbeTro.LocalDatabase
                             connection.Open()
                             Dim command = connection.CreateCommand()
                             command.CommandText = $" DROP Table 'MachineOptions'"
-                            Dim dropResult = command.ExecuteNonQuery()
+                            command.ExecuteNonQuery()
                             ' MachineOptions
                             Me.CreateMachineOptions(connection)
                         Catch ex As Exception
@@ -212,11 +212,10 @@ Namespace LorbeTro.LocalDatabase
             End If
 
 
-            Dim exist = Me.IsData("MachineOptions", "OptionName", "OptionName", OptionName)
-            If exist Then
+            If Me.IsData("MachineOptions", "OptionName", "OptionName", OptionName) Then
                 ' An existing row also gets its Encrypted flag overwritten. The flag always
                 ' describes how the value that was just written is stored.
-                Dim r = Me.Update("MachineOptions", {"OptionValue", "Encrypted"}, {Optionvalue, Encrypted}, "OptionName", OptionName)
+                Me.Update("MachineOptions", {"OptionValue", "Encrypted"}, {Optionvalue, Encrypted}, "OptionName", OptionName)
             Else
                 Me.AddNew("MachineOptions", {"OptionName", "OptionValue", "Encrypted"}, {OptionName, Optionvalue, Encrypted})
             End If
@@ -240,11 +239,10 @@ Namespace LorbeTro.LocalDatabase
                 value = opt.OptionValue
             End If
 
-            Dim exist = Me.IsData("MachineOptions", "OptionName", "OptionName", name)
-            If exist Then
-                Dim r = Me.Update("MachineOptions", {"OptionValue", "Encrypted"}, {value, opt.Encrypted}, "OptionName", name)
+            If Me.IsData("MachineOptions", "OptionName", "OptionName", name) Then
+                Me.Update("MachineOptions", {"OptionValue", "Encrypted"}, {value, opt.Encrypted}, "OptionName", name)
             Else
-                Dim r = Me.AddNew("MachineOptions", {"OptionName", "OptionValue", "Encrypted"}, {name, value, opt.Encrypted})
+                Me.AddNew("MachineOptions", {"OptionName", "OptionValue", "Encrypted"}, {name, value, opt.Encrypted})
             End If
 
         End Sub
@@ -272,8 +270,7 @@ Namespace LorbeTro.LocalDatabase
                     End If
                     Return tempValue
                 Else
-                    Dim value = Me.GetData("MachineOptions", "OptionValue", "OptionName", OptionName, "").ToString
-                    Return value
+                    Return Me.GetData("MachineOptions", "OptionValue", "OptionName", OptionName, "").ToString
                 End If
             End If
         End Function
@@ -352,10 +349,10 @@ Namespace LorbeTro.LocalDatabase
                 command = connection.CreateCommand()
                 Dim strSQL = "Insert Into MachineOptions (OptionName,OptionValue,Encrypted) Values(@OptionName,@OptionValue,@Encrypted)"
                 command.CommandText = strSQL
-                Dim parGH = command.Parameters.AddWithValue("@OptionName", name)
+                command.Parameters.AddWithValue("@OptionName", name)
                 command.Parameters.AddWithValue("@OptionValue", value)
-                Dim parEncrypted = command.Parameters.AddWithValue("@Encrypted", opt.Encrypted)
-                Dim resultGH = command.ExecuteNonQuery()
+                command.Parameters.AddWithValue("@Encrypted", opt.Encrypted)
+                command.ExecuteNonQuery()
             Next
         End Sub
         Private Sub CreateUserInfo(connection As SQLiteConnection)
@@ -400,7 +397,7 @@ Namespace LorbeTro.LocalDatabase
         )"
             Dim command = connection.CreateCommand()
             command.CommandText = sql
-            Dim sqlResult = command.ExecuteNonQuery()
+            command.ExecuteNonQuery()
         End Sub
         Private Sub CreateAttLog(connection As SQLiteConnection)
             ' Flag DEFAULT 0 here matches the column the constructor adds to older files, so new
@@ -423,7 +420,7 @@ Namespace LorbeTro.LocalDatabase
         )"
             Dim command = connection.CreateCommand()
             command.CommandText = sql
-            Dim result = command.ExecuteNonQuery()
+            command.ExecuteNonQuery()
         End Sub
 
         Private Sub CreateOperLog(connection As SQLiteConnection)
@@ -440,7 +437,7 @@ Namespace LorbeTro.LocalDatabase
             )"
             Dim command = connection.CreateCommand()
             command.CommandText = sql
-            Dim result = command.ExecuteNonQuery()
+            command.ExecuteNonQuery()
 
         End Sub
 
@@ -457,7 +454,7 @@ Namespace LorbeTro.LocalDatabase
         )"
             Dim command = connection.CreateCommand()
             command.CommandText = sql
-            Dim result = command.ExecuteNonQuery()
+            command.ExecuteNonQuery()
 
         End Sub
 
@@ -487,7 +484,7 @@ Namespace LorbeTro.LocalDatabase
         );"
             Dim command = connection.CreateCommand()
             command.CommandText = sql
-            Dim sqlResult = command.ExecuteNonQuery()
+            command.ExecuteNonQuery()
         End Sub
 
         Private Sub CreateFingerprint(connection As SQLiteConnection)
@@ -535,7 +532,7 @@ Namespace LorbeTro.LocalDatabase
         );"
             Dim command = connection.CreateCommand()
             command.CommandText = sql
-            Dim sqlResult = command.ExecuteNonQuery()
+            command.ExecuteNonQuery()
 
         End Sub
         Private Sub CreateRealTimeLog(connection As SQLiteConnection)
@@ -557,7 +554,7 @@ Namespace LorbeTro.LocalDatabase
         );"
             Dim command = connection.CreateCommand()
             command.CommandText = sql
-            Dim sqlResult = command.ExecuteNonQuery()
+            command.ExecuteNonQuery()
 
         End Sub
 
@@ -580,7 +577,7 @@ Namespace LorbeTro.LocalDatabase
         );"
             Dim command = connection.CreateCommand()
             command.CommandText = sql
-            Dim sqlResult = command.ExecuteNonQuery()
+            command.ExecuteNonQuery()
         End Sub
 
         Private Sub CreateTemplateV10(connection As SQLiteConnection)
@@ -598,7 +595,7 @@ Namespace LorbeTro.LocalDatabase
         );"
             Dim command = connection.CreateCommand()
             command.CommandText = sql
-            Dim sqlResult = command.ExecuteNonQuery()
+            command.ExecuteNonQuery()
         End Sub
 
         Private Sub CreateRealTimeState(connection As SQLiteConnection)
@@ -613,7 +610,7 @@ Namespace LorbeTro.LocalDatabase
         );"
             Dim command = connection.CreateCommand()
             command.CommandText = sql
-            Dim sqlResult = command.ExecuteNonQuery()
+            command.ExecuteNonQuery()
         End Sub
 
         Private Sub CreateActivation(connection As SQLiteConnection)
@@ -625,7 +622,7 @@ Namespace LorbeTro.LocalDatabase
                 );"
             Dim command = connection.CreateCommand()
             command.CommandText = sql
-            Dim sqlResult = command.ExecuteNonQuery()
+            command.ExecuteNonQuery()
 
         End Sub
 
