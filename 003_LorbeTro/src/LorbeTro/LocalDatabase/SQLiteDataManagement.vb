@@ -508,7 +508,7 @@ Namespace LorbeTro.LocalDatabase
 		''' </summary>
 		Public Function GetData(ByVal GetTable As String, ByVal GetArea As String, Optional ByVal DefaultValue As Object = Nothing) As Object Implements ISQLiteDataManagement.GetData
 			Dim SelectStr As String = "Select " & GetArea & " from " & GetTable
-			Dim ReTable As Object = Nothing
+			Dim ReVar As Object = Nothing
 
 			Dim Finished As Boolean
 			Dim WhileCount As Integer = 0
@@ -524,7 +524,7 @@ Namespace LorbeTro.LocalDatabase
 									.CommandText = SelectStr
 								}
 								cmd.Transaction = tran
-								ReTable = cmd.ExecuteScalar()
+								ReVar = cmd.ExecuteScalar()
 
 								tran.Commit()
 								conn.Close()
@@ -560,16 +560,16 @@ Namespace LorbeTro.LocalDatabase
 			' No row gives Nothing, which falls back to DefaultValue. Check.IsNullOrEmpty decides
 			' whether a NULL or empty column value also falls back. A lock that outlasts the
 			' retries throws TimeoutException instead.
-			If Check.IsNullOrEmpty(ReTable) Then
+			If Check.IsNullOrEmpty(ReVar) Then
 				Return DefaultValue
 			Else
-				Return ReTable
+				Return ReVar
 			End If
 		End Function
 
 		Public Function GetData(ByVal GetTable As String, ByVal GetArea As String, ByVal ColName As String, ByVal ColValue As Object, Optional ByVal DefaultValue As Object = Nothing, Optional ByVal Operation As String = "=") As Object Implements ISQLiteDataManagement.GetData
 			Dim SelectStr As String = "Select " & GetArea & " from " & GetTable & " Where (" & ColName & Operation & "@" & ColName & ")"
-			Dim ReTable As Object = Nothing
+			Dim ReVar As Object = Nothing
 
 			Dim Finished As Boolean
 			Dim WhileCount As Integer = 0
@@ -587,7 +587,7 @@ Namespace LorbeTro.LocalDatabase
 								cmd.Parameters.AddWithValue("@" & ColName, ColValue)
 								cmd.Transaction = tran
 
-								ReTable = cmd.ExecuteScalar()
+								ReVar = cmd.ExecuteScalar()
 								tran.Commit()
 							Catch ex As Exception
 								Try
@@ -618,10 +618,10 @@ Namespace LorbeTro.LocalDatabase
 				End Using
 			Loop Until Finished = True
 
-			If Check.IsNullOrEmpty(ReTable) Then
+			If Check.IsNullOrEmpty(ReVar) Then
 				Return DefaultValue
 			Else
-				Return ReTable
+				Return ReVar
 			End If
 		End Function
 
@@ -633,7 +633,7 @@ Namespace LorbeTro.LocalDatabase
 			For i As Integer = 0 To ColName.Length - 1
 				SelectStr &= ColName(i) & Operation(i) & "@" & i.ToString & If(i < ColName.Length - 1, " And ", ")")
 			Next
-			Dim ReTable As Object = Nothing
+			Dim ReVar As Object = Nothing
 
 			Dim Finished As Boolean
 			Dim WhileCount As Integer = 0
@@ -652,7 +652,7 @@ Namespace LorbeTro.LocalDatabase
 									cmd.Parameters.AddWithValue("@" & i.ToString, ColValue(i))
 								Next
 								cmd.Transaction = tran
-								ReTable = cmd.ExecuteScalar()
+								ReVar = cmd.ExecuteScalar()
 
 								tran.Commit()
 							Catch ex As Exception
@@ -684,10 +684,10 @@ Namespace LorbeTro.LocalDatabase
 				End Using
 			Loop Until Finished = True
 
-			If Check.IsNullOrEmpty(ReTable) Then
+			If Check.IsNullOrEmpty(ReVar) Then
 				Return DefaultValue
 			Else
-				Return ReTable
+				Return ReVar
 			End If
 		End Function
 
@@ -697,7 +697,7 @@ Namespace LorbeTro.LocalDatabase
 		''' </summary>
 		Public Function IsData(ByVal GetTable As String, ByVal GetArea As String) As Boolean Implements ISQLiteDataManagement.IsData
 			Dim SelectStr As String = "Select " & GetArea & " from " & GetTable
-			Dim ReTable As Object = Nothing
+			Dim ReVar As Object = Nothing
 
 			Dim Finished As Boolean
 			Dim WhileCount As Integer = 0
@@ -713,7 +713,7 @@ Namespace LorbeTro.LocalDatabase
 									.CommandText = SelectStr
 								}
 								cmd.Transaction = tran
-								ReTable = cmd.ExecuteScalar()
+								ReVar = cmd.ExecuteScalar()
 
 								tran.Commit()
 							Catch ex As Exception
@@ -746,12 +746,12 @@ Namespace LorbeTro.LocalDatabase
 			Loop Until Finished = True
 
 			' A lock that outlasts the retries throws TimeoutException, so False means no row.
-			Return Check.IsNullOrEmpty(ReTable) = False
+			Return Check.IsNullOrEmpty(ReVar) = False
 		End Function
 
 		Public Function IsData(ByVal GetTable As String, ByVal GetArea As String, ByVal ColName As String, ByVal ColValue As Object, Optional ByVal Operation As String = "=") As Boolean Implements ISQLiteDataManagement.IsData
 			Dim SelectStr As String = "Select " & GetArea & " from " & GetTable & " Where (" & ColName & Operation & "@" & ColName & ")"
-			Dim ReTable As Object = Nothing
+			Dim ReVar As Object = Nothing
 
 			Dim Finished As Boolean
 			Dim WhileCount As Integer = 0
@@ -768,7 +768,7 @@ Namespace LorbeTro.LocalDatabase
 								}
 								cmd.Parameters.AddWithValue("@" & ColName, ColValue)
 								cmd.Transaction = tran
-								ReTable = cmd.ExecuteScalar()
+								ReVar = cmd.ExecuteScalar()
 
 								tran.Commit()
 							Catch ex As Exception
@@ -800,7 +800,7 @@ Namespace LorbeTro.LocalDatabase
 				End Using
 			Loop Until Finished = True
 
-			Return Check.IsNullOrEmpty(ReTable) = False
+			Return Check.IsNullOrEmpty(ReVar) = False
 		End Function
 
 		''' <summary>
@@ -820,7 +820,7 @@ Namespace LorbeTro.LocalDatabase
 				End If
 			Next
 
-			Dim ReTable As Object = Nothing
+			Dim ReVar As Object = Nothing
 
 			Dim Finished As Boolean
 			Dim WhileCount As Integer = 0
@@ -839,7 +839,7 @@ Namespace LorbeTro.LocalDatabase
 									cmd.Parameters.AddWithValue("@" & ColName(i), ColValue(i))
 								Next
 								cmd.Transaction = tran
-								ReTable = cmd.ExecuteScalar()
+								ReVar = cmd.ExecuteScalar()
 
 								tran.Commit()
 							Catch ex As Exception
@@ -871,7 +871,7 @@ Namespace LorbeTro.LocalDatabase
 				End Using
 			Loop Until Finished = True
 
-			Return Check.IsNullOrEmpty(ReTable) = False
+			Return Check.IsNullOrEmpty(ReVar) = False
 		End Function
 
 		''' <summary>
