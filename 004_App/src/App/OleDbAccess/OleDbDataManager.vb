@@ -29,7 +29,7 @@ Namespace App.OleDbAccess
                             Dim DataComm As New OleDbCommand() With {.Connection = DataConnection, .CommandType = CommandType.Text, .CommandText = SelectStr}
                             DataComm.Transaction = DataTran
                             Dim DataAdp As New OleDbDataAdapter With {.SelectCommand = DataComm}
-                            Dim ret As Integer = DataAdp.Fill(dsDataCommit, tableName)
+                            DataAdp.Fill(dsDataCommit, tableName)
                             DataTran.Commit()
                             Return dsDataCommit.Tables(0)
                         Catch ex As Exception
@@ -72,7 +72,7 @@ Namespace App.OleDbAccess
                                 Dim DataAdp As New OleDbDataAdapter
                                 With DataAdp
                                     .SelectCommand = DataComm
-                                    Dim ret As Integer = .Fill(dsDataCommit, tableName)
+                                    .Fill(dsDataCommit, tableName)
                                     DataTran.Commit()
                                     DataConnection.Close()
                                     Return dsDataCommit.Tables(0)
@@ -117,11 +117,11 @@ Namespace App.OleDbAccess
                                 ' Values are bound in array order, so ColCondValue(i) fills the
                                 ' i-th placeholder by position.
                                 For i = 0 To ColCondValue.Length - 1
-                                    Dim Para As OleDbParameter = .Parameters.AddWithValue("@" & i.ToString, ColCondValue(i))
+                                    .Parameters.AddWithValue("@" & i.ToString, ColCondValue(i))
                                 Next
                                 Dim DataAdp As New OleDbDataAdapter
                                 DataAdp.SelectCommand = DataComm
-                                Dim ret As Integer = DataAdp.Fill(dsDataCommit, tableName)
+                                DataAdp.Fill(dsDataCommit, tableName)
                                 DataTran.Commit()
                                 DataConnection.Close()
                                 Return dsDataCommit.Tables(0)
@@ -161,7 +161,7 @@ Namespace App.OleDbAccess
                                 Dim DataAdp As New OleDbDataAdapter
                                 With DataAdp
                                     .SelectCommand = DataComm
-                                    Dim ret As Integer = .Fill(dsDataCommit, tableName)
+                                    .Fill(dsDataCommit, tableName)
                                     DataTran.Commit()
                                     DataConnection.Close()
                                     Return dsDataCommit.Tables(0)
@@ -204,7 +204,7 @@ Namespace App.OleDbAccess
                                 Dim DataAdp As New OleDbDataAdapter
                                 With DataAdp
                                     .SelectCommand = DataComm
-                                    Dim ret As Integer = .Fill(dsDataCommit, tableName)
+                                    .Fill(dsDataCommit, tableName)
                                     DataTran.Commit()
                                     DataConnection.Close()
                                     Return dsDataCommit.Tables(0)
@@ -245,13 +245,13 @@ Namespace App.OleDbAccess
                                 .Connection = DataConnection
                                 .CommandText = cmm
                                 For i = 0 To ColValue.Length - 1
-                                    Dim Para As OleDbParameter = .Parameters.AddWithValue("@" & i.ToString, ColValue(i))
+                                    .Parameters.AddWithValue("@" & i.ToString, ColValue(i))
                                 Next
                                 .Transaction = DataTran
                                 Dim DataAdp As New OleDbDataAdapter
                                 With DataAdp
                                     .SelectCommand = DataComm
-                                    Dim ret As Integer = .Fill(dsDataCommit, tableName)
+                                    .Fill(dsDataCommit, tableName)
                                     DataTran.Commit()
                                     DataConnection.Close()
                                     Return dsDataCommit.Tables(0)
@@ -321,7 +321,7 @@ Namespace App.OleDbAccess
                             With DataComm
                                 .Connection = DataConnection
                                 .CommandText = cmm
-                                Dim Para As OleDbParameter = .Parameters.AddWithValue("@" & ColName, ColValue)
+                                .Parameters.AddWithValue("@" & ColName, ColValue)
                                 .Transaction = DataTran
                                 Dim ret As Object = .ExecuteScalar()
                                 DataTran.Commit()
@@ -365,7 +365,7 @@ Namespace App.OleDbAccess
                                 .Connection = DataConnection
                                 .CommandText = cmm
                                 For i = 0 To ColValue.Length - 1
-                                    Dim Para As OleDbParameter = .Parameters.AddWithValue("@" & ColName(i), ColValue(i))
+                                    .Parameters.AddWithValue("@" & ColName(i), ColValue(i))
                                 Next
                                 .Transaction = DataTran
                                 Dim ret As Object = .ExecuteScalar()
@@ -904,7 +904,7 @@ Namespace App.OleDbAccess
                             With DataComm
                                 .Connection = DataConnection
                                 .CommandText = cmm
-                                Dim Para As OleDbParameter = .Parameters.AddWithValue("@" & ColCondName, ColCondValue)
+                                .Parameters.AddWithValue("@" & ColCondName, ColCondValue)
                                 .Transaction = DataTran
                                 Dim Flag As Integer = DataComm.ExecuteNonQuery()
                                 DataTran.Commit()
@@ -1035,7 +1035,7 @@ Namespace App.OleDbAccess
                             With DataComm
                                 .Connection = DataConnection
                                 .CommandText = cmm
-                                Dim Para As OleDbParameter = .Parameters.AddWithValue("@" & ColCondName, ColCondValue)
+                                .Parameters.AddWithValue("@" & ColCondName, ColCondValue)
                                 .Transaction = DataTran
                                 Dim ret As Object = .ExecuteScalar()
                                 DataTran.Commit()
@@ -1152,7 +1152,7 @@ Namespace App.OleDbAccess
                                 .Connection = DataConnection
                                 .CommandText = cmm
                                 For i = 0 To ColCondValue.Length - 1
-                                    Dim Para As OleDbParameter = .Parameters.AddWithValue("@" & ColCondName(i), ColCondValue(i))
+                                    .Parameters.AddWithValue("@" & ColCondName(i), ColCondValue(i))
                                 Next
                                 .Transaction = DataTran
                                 Dim ret As Object = .ExecuteScalar()
@@ -1275,7 +1275,7 @@ Namespace App.OleDbAccess
                     DataComm.CommandText = sqlSelect
                     DataAdp.SelectCommand = DataComm
                     Dim ds As New DataSet("Pubs")
-                    Dim newtable As DataTable() = DataAdp.FillSchema(ds, SchemaType.Source, TableName)
+                    DataAdp.FillSchema(ds, SchemaType.Source, TableName)
                     Dim dt As DataTable = ds.Tables(TableName)
                     DataComm.Dispose()
                     Return dt
@@ -1331,7 +1331,7 @@ Namespace App.OleDbAccess
                     DataComm.CommandText = sqlSelect
                     DataAdp.SelectCommand = DataComm
                     Dim ds As New DataSet("Pubs")
-                    Dim newtable As DataTable() = DataAdp.FillSchema(ds, SchemaType.Source, TableName)
+                    DataAdp.FillSchema(ds, SchemaType.Source, TableName)
                     Dim dt As DataTable = ds.Tables(TableName)
                     DataComm.Dispose()
                     Return dt
