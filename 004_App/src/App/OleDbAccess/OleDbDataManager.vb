@@ -1358,7 +1358,7 @@ Namespace App.OleDbAccess
                 Dim n As Integer = ShiftsTable.Columns.IndexOf("SpecialOTPoint")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE Shifts ADD SpecialOTPoint Int"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                     ' A newly added column is NULL in all existing rows, so each row is filled one
                     ' by one through its key. ShiftsTable keeps the columns read above for the
                     ' checks that follow.
@@ -1369,15 +1369,15 @@ Namespace App.OleDbAccess
                 n = ShiftsTable.Columns.IndexOf("SpecialWD")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE Shifts ADD SpecialWD real"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                     For Each rs As DataRow In GetTable("Shifts", "ShiftID").Rows
-                        Dim fl As Integer = Update("Shifts", "SpecialWD", 1, "ShiftID", rs("ShiftID"))
+                        Update("Shifts", "SpecialWD", 1, "ShiftID", rs("ShiftID"))
                     Next
                 End If
                 n = ShiftsTable.Columns.IndexOf("SpecialMaxOT")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE Shifts ADD SpecialMaxOT int"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                     For Each rs As DataRow In GetTable("Shifts", "ShiftID").Rows
                         Update("Shifts", "SpecialMaxOT", 12, "ShiftID", rs("ShiftID"))
                     Next
@@ -1385,26 +1385,26 @@ Namespace App.OleDbAccess
                 n = ShiftsTable.Columns.IndexOf("SpecialLevelOT1")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE Shifts ADD SpecialLevelOT1 int"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                     For Each rs As DataRow In GetTable("Shifts", "ShiftID").Rows
-                        Dim fl As Integer = Update("Shifts", "SpecialLevelOT1", 1, "ShiftID", rs("ShiftID"))
+                        Update("Shifts", "SpecialLevelOT1", 1, "ShiftID", rs("ShiftID"))
                     Next
                 End If
                 n = ShiftsTable.Columns.IndexOf("SpecialLevelOT2")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE Shifts ADD SpecialLevelOT2 int"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                     For Each rs As DataRow In GetTable("Shifts", "ShiftID").Rows
-                        Dim fl As Integer = Update("Shifts", "SpecialLevelOT2", 1, "ShiftID", rs("ShiftID"))
+                        Update("Shifts", "SpecialLevelOT2", 1, "ShiftID", rs("ShiftID"))
                     Next
                 End If
 
                 n = ShiftsTable.Columns.IndexOf("BFOTLevel")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE Shifts ADD BFOTLevel int"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                     For Each rs As DataRow In GetTable("Shifts", "ShiftID").Rows
-                        Dim fl As Integer = Update("Shifts", "BFOTLevel", 1, "ShiftID", rs("ShiftID"))
+                        Update("Shifts", "BFOTLevel", 1, "ShiftID", rs("ShiftID"))
                     Next
                 End If
 
@@ -1415,16 +1415,16 @@ Namespace App.OleDbAccess
                 n = ShiftsTable.Columns.IndexOf("MaxOT")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE Schedule ADD MaxOT int"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                     For Each rs As DataRow In GetTable("Schedule", "SchID").Rows
-                        Dim fl As Integer = Update("Schedule", "MaxOT", 360, "SchID", rs("SchID"))
+                        Update("Schedule", "MaxOT", 360, "SchID", rs("SchID"))
                     Next
                 End If
 
                 n = ShiftsTable.Columns.IndexOf("IsDefaultSch")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE Schedule ADD IsDefaultSch bit"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                     ' Only the fourth row, in the order returned (no Order By is given), becomes
                     ' True; every other row becomes False. With fewer than four rows, no schedule
                     ' is marked True.
@@ -1434,7 +1434,7 @@ Namespace App.OleDbAccess
                         If I = 4 Then
                             Update("Schedule", "IsDefaultSch", True, "SchID", rs("SchID"))
                         Else
-                            Dim fl As Integer = Update("Schedule", "IsDefaultSch", False, "SchID", rs("SchID"))
+                            Update("Schedule", "IsDefaultSch", False, "SchID", rs("SchID"))
                         End If
                     Next
                 End If
@@ -1446,7 +1446,7 @@ Namespace App.OleDbAccess
             Try
                 If IsTable("SyncPrivilege") = False Then
                     sqlStr = "CREATE TABLE SyncPrivilege (ID AUTOINCREMENT PRIMARY KEY,SyncGroupID Int,SyncType Int, SyncIndex Int,IsYes Bit,IsIndeterminate Bit)"
-                    Dim n As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
             Catch ex As Exception
             End Try
@@ -1456,14 +1456,14 @@ Namespace App.OleDbAccess
                 Dim n As Integer = TitleTable.Columns.IndexOf("TitleCode")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE Title ADD TitleCode NVARCHAR(50)"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                     TitleTable = GetTable("Title", "IDT,TitleName")
                     For Each rs As DataRow In TitleTable.Rows
                         ' TitleCode is TitleName passed through Check.RemoveVietnamSymbol, with
                         ' every space removed. Two titles that differ only in those characters end
                         ' up with the same code.
                         Dim cmm As String = Check.RemoveVietnamSymbol(rs("TitleName").ToString).Replace(" ", "")
-                        Dim fl As Integer = Update("Title", "TitleCode", cmm, "IDT", rs("IDT"))
+                        Update("Title", "TitleCode", cmm, "IDT", rs("IDT"))
                     Next
                 End If
             Catch ex As Exception
@@ -1478,63 +1478,63 @@ Namespace App.OleDbAccess
                 Dim n As Integer = UserTable.Columns.IndexOf("EmploymentStatus")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE UserInfo ADD EmploymentStatus Int"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
                 n = UserTable.Columns.IndexOf("UserMaritalStatus")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE UserInfo ADD UserMaritalStatus Int"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
                 n = UserTable.Columns.IndexOf("IDCardDateOfIssue")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE UserInfo ADD IDCardDateOfIssue Date"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
                 n = UserTable.Columns.IndexOf("UserTempAddress")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE UserInfo ADD UserTempAddress NVARCHAR(120)"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
 
                 n = UserTable.Columns.IndexOf("UserSocialNo")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE UserInfo ADD UserSocialNo NVARCHAR(50)"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
                 n = UserTable.Columns.IndexOf("UserTaxID")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE UserInfo ADD UserTaxID NVARCHAR(50)"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
                 n = UserTable.Columns.IndexOf("UserTaxInfo")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE UserInfo ADD UserTaxInfo NVARCHAR(100)"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
                 n = UserTable.Columns.IndexOf("UserBankAccountNo")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE UserInfo ADD UserBankAccountNo NVARCHAR(100)"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
                 n = UserTable.Columns.IndexOf("UserHighestEdu")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE UserInfo ADD UserHighestEdu NVARCHAR(50)"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
                 n = UserTable.Columns.IndexOf("UserEduLicense")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE UserInfo ADD UserEduLicense NVARCHAR(50)"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
                 n = UserTable.Columns.IndexOf("SalaryScaleID")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE UserInfo ADD SalaryScaleID Int"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
                 n = UserTable.Columns.IndexOf("PayScaleNo")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE UserInfo ADD PayScaleNo Int"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
             Catch ex As Exception
             End Try
@@ -1542,28 +1542,28 @@ Namespace App.OleDbAccess
             Try
                 If IsTable("RoundHour") = False Then
                     sqlStr = "CREATE TABLE RoundHour (ID AUTOINCREMENT PRIMARY KEY, StartH real,EndH real,RoundedH real,ShiftID int)"
-                    Dim n As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
             Catch ex As Exception
             End Try
             Try
                 If IsTable("OtherAbsent") = False Then
                     sqlStr = "CREATE TABLE OtherAbsent (UserEnrollNumber Int,TimeDate date,AbsentCode nvarchar(5),WorkingDay real,AddedTime date)"
-                    Dim n As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
             Catch ex As Exception
             End Try
             Try
                 If IsTable("AnnualLeave") = False Then
                     sqlStr = "CREATE TABLE AnnualLeave (UserEnrollNumber Int,BeginningDate date,BeginningValue real,PaidValue real,BalanceValue real,AbsentCode nvarchar(5))"
-                    Dim n As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
             Catch ex As Exception
             End Try
             Try
                 If IsTable("PaidLeave") = False Then
                     sqlStr = "CREATE TABLE PaidLeave (UserEnrollNumber Int,LeaveDate date,LeaveSymbol nvarchar(5),LeaveValue real,AbsentCode nvarchar(5))"
-                    Dim n As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
             Catch ex As Exception
             End Try
@@ -1573,7 +1573,7 @@ Namespace App.OleDbAccess
                 Dim n As Integer = AbsentTable.Columns.IndexOf("IsAnnualLeave")
                 If n = -1 Then
                     sqlStr = "ALTER TABLE AbsentSymbol ADD IsAnnualLeave Bit"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
             Catch ex As Exception
             End Try
@@ -1585,7 +1585,7 @@ Namespace App.OleDbAccess
                     ' One statement adds both columns, but only DeviceActive is checked. If
                     ' DeviceActive already exists, ActiveSource is not added here.
                     sqlStr = "ALTER TABLE Machines ADD DeviceActive ntext, ActiveSource Byte"
-                    Dim un As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
             Catch ex As Exception
             End Try
@@ -1595,7 +1595,7 @@ Namespace App.OleDbAccess
                     ' the SQL text, which the parser treats as whitespace.
                     sqlStr = "CREATE TABLE BasicSalary (ID AUTOINCREMENT PRIMARY KEY,UserEnrollNumber Int,SalaryValue real,DateAdded date,
                         IsCurrentUse Bit,SalaryDescription nvarchar(150))"
-                    Dim n As Integer = DataExecute(sqlStr)
+                    DataExecute(sqlStr)
                 End If
             Catch ex As Exception
             End Try
