@@ -40,7 +40,7 @@ Namespace App.OleDbAccess
                         SQLDA.SelectCommand = SQLcomd
                         ' Fill returns the number of rows loaded, but the count is not used. An
                         ' empty result still yields a table with the result's columns.
-                        Dim aInt As Integer = SQLDA.Fill(DS, tableName)
+                        SQLDA.Fill(DS, tableName)
                         Transact.Commit()
                         Connection.Close()
                         ' Only one table is filled into DS, so looking it up by tableName gives
@@ -154,7 +154,7 @@ Namespace App.OleDbAccess
 
                         Dim SQLDA As New SqlDataAdapter
                         SQLDA.SelectCommand = SQLcomd
-                        Dim AInt As Integer = SQLDA.Fill(DS, tableName)
+                        SQLDA.Fill(DS, tableName)
                         Transact.Commit()
                         Connection.Close()
                         Return (DS.Tables(0))
@@ -240,7 +240,7 @@ Namespace App.OleDbAccess
                         End With
                         Dim SQLDA As New SqlDataAdapter
                         SQLDA.SelectCommand = SQLcomd
-                        Dim aInt As Int32 = SQLDA.Fill(DS, tableName)
+                        SQLDA.Fill(DS, tableName)
                         Transact.Commit()
                         Connection.Close()
                         Dim DT As DataTable = DS.Tables(0)
@@ -283,11 +283,11 @@ Namespace App.OleDbAccess
                         Try
                             Dim SQLcomd As New SqlCommand With {.Connection = Connection, .CommandText = SelectStr}
                             For I As Integer = 0 To ColValue.Length - 1
-                                Dim RecPa As SqlParameter = SQLcomd.Parameters.AddWithValue("@" & I.ToString(), ColValue(I))
+                                SQLcomd.Parameters.AddWithValue("@" & I.ToString(), ColValue(I))
                             Next
                             SQLcomd.Transaction = Transact
                             Dim SQLDA As New SqlDataAdapter With {.SelectCommand = SQLcomd}
-                            Dim Aint As Int32 = SQLDA.Fill(DS, tableName)
+                            SQLDA.Fill(DS, tableName)
                             Transact.Commit()
                             Connection.Close()
                             Dim DT As DataTable = DS.Tables(0)
@@ -365,7 +365,7 @@ Namespace App.OleDbAccess
                         With SQLcomd
                             .Connection = Connection
                             .CommandText = SelectStr
-                            Dim RecPa As SqlParameter = .Parameters.AddWithValue("@" & ColName, ColValue)
+                            .Parameters.AddWithValue("@" & ColName, ColValue)
                             .Transaction = Transact
                         End With
                         Value = SQLcomd.ExecuteScalar()
@@ -405,14 +405,13 @@ Namespace App.OleDbAccess
                     SelectStr &= ")"
                     Dim Transact As SqlTransaction = Connection.BeginTransaction
                     Try
-                        Dim DS As New DataSet
                         Dim Value As Object
                         Dim SQLcomd As New SqlCommand
                         With SQLcomd
                             .Connection = Connection
                             .CommandText = SelectStr
                             For I As Integer = 0 To ColValue.Length - 1
-                                Dim RecPa As SqlParameter = .Parameters.AddWithValue("@" & ColName(I), ColValue(I))
+                                .Parameters.AddWithValue("@" & ColName(I), ColValue(I))
                             Next
                             .Transaction = Transact
 
@@ -450,7 +449,6 @@ Namespace App.OleDbAccess
                     Dim Value As Object
                     Dim Transact As SqlTransaction = Connection.BeginTransaction()
                     Try
-                        Dim DS As New DataSet
                         Dim SQLcomd As New SqlCommand
                         With SQLcomd
                             .Connection = Connection
@@ -486,7 +484,6 @@ Namespace App.OleDbAccess
                     Dim Value As Object
                     Dim Transact As SqlTransaction = Connection.BeginTransaction()
                     Try
-                        Dim DS As New DataSet
                         Dim SQLcomd As New SqlCommand
                         With SQLcomd
                             .Connection = Connection
@@ -539,7 +536,7 @@ Namespace App.OleDbAccess
                             .Connection = Connection
                             .CommandText = SelectStr
                             For I As Integer = 0 To ColValue.Length - 1
-                                Dim RecPa As SqlParameter = .Parameters.AddWithValue("@" & ColName(I), ColValue(I))
+                                .Parameters.AddWithValue("@" & ColName(I), ColValue(I))
                             Next
                             .Transaction = Transact
                             Dim Value As Object = .ExecuteScalar
@@ -612,7 +609,7 @@ Namespace App.OleDbAccess
                         With SQLcomd
                             .Connection = Connection
                             .CommandText = SelectStr
-                            Dim RecPa As SqlParameter = .Parameters.AddWithValue("@" & ColCondName, ColCondValue)
+                            .Parameters.AddWithValue("@" & ColCondName, ColCondValue)
                             .Transaction = Transact
                             Dim Returns As Integer = .ExecuteNonQuery()
                             Transact.Commit()
@@ -754,8 +751,7 @@ Namespace App.OleDbAccess
                             With SQLcomd
                                 .Connection = Connection
                                 .CommandText = SelectStr
-                                Dim RecPa As SqlParameter
-                                RecPa = .Parameters.AddWithValue("@" & ColCondName, ColCondValue)
+                                .Parameters.AddWithValue("@" & ColCondName, ColCondValue)
                                 .Transaction = Transact
                                 Dim Value As Object = .ExecuteScalar()
                                 Transact.Commit()
@@ -834,7 +830,7 @@ Namespace App.OleDbAccess
                             With SQLcomd
                                 .Connection = Connection
                                 .CommandText = SelectStr
-                                Dim RecPa As SqlParameter = .Parameters.AddWithValue("@" & ColCondName, ColCondValue)
+                                .Parameters.AddWithValue("@" & ColCondName, ColCondValue)
                                 .Transaction = Transact
                                 Dim Value As Object = .ExecuteScalar()
                                 Transact.Commit()
@@ -877,7 +873,7 @@ Namespace App.OleDbAccess
                                 .Connection = Connection
                                 .CommandText = SelectStr
                                 For i As Integer = 0 To ColCondValue.Length - 1
-                                    Dim RecPa As SqlParameter = .Parameters.AddWithValue("@" & ColCondName(i), ColCondValue(i))
+                                    .Parameters.AddWithValue("@" & ColCondName(i), ColCondValue(i))
                                 Next i
                                 .Transaction = Transact
                                 Dim Value As Object = .ExecuteScalar()
@@ -947,7 +943,7 @@ Namespace App.OleDbAccess
                             With SQLcomd
                                 .Connection = Connection
                                 .CommandText = SelectStr
-                                Dim RecPa As SqlParameter = .Parameters.AddWithValue("@" & ColCondName, ColCondValue)
+                                .Parameters.AddWithValue("@" & ColCondName, ColCondValue)
                                 .Transaction = Transact
                                 Dim Value As Object = .ExecuteScalar()
                                 Transact.Commit()
@@ -996,7 +992,7 @@ Namespace App.OleDbAccess
                     ' FillSchema with SchemaType.Source copies column types, keys and constraints
                     ' from the source into an empty table named TableName. That table can serve as
                     ' a row template for BulkInsertDataTable.
-                    Dim Item() As DataTable = SQLDA.FillSchema(Ds, SchemaType.Source, TableName)
+                    SQLDA.FillSchema(Ds, SchemaType.Source, TableName)
                     Dim Dt As DataTable = Ds.Tables(TableName)
                     Return (Dt)
                 Catch ex As Exception
