@@ -94,12 +94,10 @@ Namespace App.OleDbAccess
                         SQLDA.SelectCommand = SQLcomd
                         SQLDA.Fill(DS, tableName)
                         Transact.Commit()
-                        Dim DT As DataTable = DS.Tables(tableName)
-                        Return DT
+                        Return DS.Tables(tableName)
                     Catch ex As Exception
                         Transact.Rollback()
-                        Dim Err As String = ex.Message
-                        Throw New Exception(Err & vbCrLf & SelectStr)
+                        Throw New Exception(ex.Message & vbCrLf & SelectStr)
                     Finally
                         If Transact IsNot Nothing Then
                             Transact.Dispose()
@@ -160,8 +158,7 @@ Namespace App.OleDbAccess
                         Return (DS.Tables(0))
                     Catch ex As Exception
                         Transact.Rollback()
-                        Dim Err As String = ex.Message
-                        Throw New Exception(Err & vbCrLf & SelectStr)
+                        Throw New Exception(ex.Message & vbCrLf & SelectStr)
                     Finally
                         If Transact IsNot Nothing Then
                             Transact.Dispose()
@@ -243,8 +240,7 @@ Namespace App.OleDbAccess
                         SQLDA.Fill(DS, tableName)
                         Transact.Commit()
                         Connection.Close()
-                        Dim DT As DataTable = DS.Tables(0)
-                        Return DT
+                        Return DS.Tables(0)
                     Catch ex As Exception
                         Transact.Rollback()
                         Throw New Exception(ex.Message & vbCrLf & SelectStr)
@@ -290,12 +286,10 @@ Namespace App.OleDbAccess
                             SQLDA.Fill(DS, tableName)
                             Transact.Commit()
                             Connection.Close()
-                            Dim DT As DataTable = DS.Tables(0)
-                            Return DT
+                            Return DS.Tables(0)
                         Catch ex As Exception
                             Transact.Rollback()
-                            Dim Err As String = ex.Message
-                            Throw New Exception(Err & vbCrLf & SelectStr)
+                            Throw New Exception(ex.Message & vbCrLf & SelectStr)
                         End Try
                     End Using
                 Catch ex As Exception
@@ -993,8 +987,7 @@ Namespace App.OleDbAccess
                     ' from the source into an empty table named TableName. That table can serve as
                     ' a row template for BulkInsertDataTable.
                     SQLDA.FillSchema(Ds, SchemaType.Source, TableName)
-                    Dim Dt As DataTable = Ds.Tables(TableName)
-                    Return (Dt)
+                    Return Ds.Tables(TableName)
                 Catch ex As Exception
                     Throw ex
                 Finally
