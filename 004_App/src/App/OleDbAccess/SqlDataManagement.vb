@@ -76,7 +76,7 @@ Namespace App.OleDbAccess
                     ' be a bare identifier, and word operators such as Like need their own spaces
                     ' (" Like ").
                     SelectStr &= " Where (" & ColCondName & Operation & "@" & ColCondName & ")"
-                    If (Check.IsNullOrEmpty(Order) = 0) Then SelectStr &= " Order By " & Order
+                    If (Check.IsNullOrEmpty(Order) = False) Then SelectStr &= " Order By " & Order
                     Dim Transact As SqlTransaction = Connection.BeginTransaction
                     Try
                         Dim DS As New DataSet
@@ -133,7 +133,7 @@ Namespace App.OleDbAccess
                     ' An empty ColCondName leaves "Where ()", which the server rejects, and the
                     ' error comes back with the statement text.
                     SelectStr &= ")"
-                    If (Check.IsNullOrEmpty(Order) = 0) Then SelectStr &= " Order By " & Order
+                    If (Check.IsNullOrEmpty(Order) = False) Then SelectStr &= " Order By " & Order
                     Dim Transact As SqlTransaction = Connection.BeginTransaction
                     Try
                         Dim DS As New DataSet
@@ -271,9 +271,7 @@ Namespace App.OleDbAccess
                         End If
                     Next
                     SelectStr &= ")"
-                    ' This parses as (Order = "") = 0. A non-empty Order makes the inner test
-                    ' False, which equals 0, so Order By is appended only when Order has text.
-                    If (Order = "" = 0) Then SelectStr &= " Order By " & Order
+                    If (Order <> "") Then SelectStr &= " Order By " & Order
                     ' Using disposes the transaction, so no Finally is needed for it here.
                     Using Transact As SqlTransaction = Connection.BeginTransaction
                         Try
@@ -1225,7 +1223,7 @@ Namespace App.OleDbAccess
                 ' tạo bảng phân quyền đồng bộ
                 Try
                     ' The table is created only when IsTable reports it absent.
-                    If 0 = If(IsTable("SyncPrivilege"), 1, 0) Then
+                    If IsTable("SyncPrivilege") = False Then
                         ' ID is an identity primary key, and the other columns are created
                         ' nullable.
                         ExecuteStr = "CREATE TABLE SyncPrivilege (ID Int IDENTITY(1,1) PRIMARY KEY,SyncGroupID Int,SyncType Int,SyncIndex Int,IsYes Bit,IsIndeterminate Bit)"
@@ -1326,7 +1324,7 @@ Namespace App.OleDbAccess
                 Try
                     ' Same create-if-absent pattern. ShiftID is a plain int column with no foreign
                     ' key declared.
-                    If 0 = If(IsTable("RoundHour"), 1, 0) Then
+                    If IsTable("RoundHour") = False Then
                         ExecuteStr = "CREATE TABLE RoundHour (ID Int IDENTITY(1,1) PRIMARY KEY, StartH real,EndH real,RoundedH real,ShiftID int)"
                         DataExecute(ExecuteStr)
                     End If
@@ -1336,7 +1334,7 @@ Namespace App.OleDbAccess
 
                 ' tạo bảng khác (note)
                 Try
-                    If 0 = If(IsTable("OtherAbsent"), 1, 0) Then
+                    If IsTable("OtherAbsent") = False Then
                         ' OtherAbsent, AnnualLeave and PaidLeave are created without a primary key
                         ' or identity column.
                         ExecuteStr = "CREATE TABLE OtherAbsent (UserEnrollNumber nvarchar(24),TimeDate date,AbsentCode nvarchar(5),WorkingDay real,AddedTime datetime2(0))"
@@ -1347,7 +1345,7 @@ Namespace App.OleDbAccess
 
                 ' tạo bảng lưu lịch sử nghi ph
                 Try
-                    If 0 = If(IsTable("AnnualLeave"), 1, 0) Then
+                    If IsTable("AnnualLeave") = False Then
                         ExecuteStr = "CREATE TABLE AnnualLeave (UserEnrollNumber nvarchar(24),BeginningDate date,BeginningValue real,PaidValue real,BalanceValue real,AbsentCode nvarchar(5))"
                         DataExecute(ExecuteStr)
                     End If
@@ -1355,7 +1353,7 @@ Namespace App.OleDbAccess
                 End Try
 
                 Try
-                    If 0 = If(IsTable("PaidLeave"), 1, 0) Then
+                    If IsTable("PaidLeave") = False Then
                         ExecuteStr = "CREATE TABLE PaidLeave (UserEnrollNumber nvarchar(24),LeaveDate date,LeaveSymbol nvarchar(5),LeaveValue real,AbsentCode nvarchar(5))"
                         DataExecute(ExecuteStr)
                     End If
@@ -1393,7 +1391,7 @@ Namespace App.OleDbAccess
 
                 ' Thêm bảng lương cứng
                 Try
-                    If 0 = If(IsTable("BasicSalary"), 1, 0) Then
+                    If IsTable("BasicSalary") = False Then
                         ' The line break inside the string literal becomes part of the SQL text,
                         ' where it is plain whitespace.
                         ExecuteStr = "CREATE TABLE BasicSalary (ID Int IDENTITY(1,1) PRIMARY KEY,UserEnrollNumber Int,SalaryValue real,DateAdded datetime2(0),
