@@ -16,14 +16,14 @@ Public Module Comparing
 
         For Each [property] In e1.GetType().GetProperties()
 
-            Dim propertyvalue As PropertyInfo = e2.GetType().GetProperty([property].Name)
+            Dim e2Property As PropertyInfo = e2.GetType().GetProperty([property].Name)
 
             ' Only List(Of T) has this generic name; arrays and other collections use Equals
             ' below.
             If [property].PropertyType.Name.Equals("List`1") Then
                 ''  リスト
                 Dim left = [property].GetValue(e1, Nothing)
-                Dim right = New ArrayList(CType(propertyvalue.GetValue(e2, Nothing), ICollection))
+                Dim right = New ArrayList(CType(e2Property.GetValue(e2, Nothing), ICollection))
                 ' left and right are Object, so Count and indexing bind late.
                 counts = left.Count
                 countst = right.Count
@@ -52,7 +52,7 @@ Public Module Comparing
                 End If
             Else
                 ''  リスト以外
-                If Not Object.Equals([property].GetValue(e1, Nothing), propertyvalue.GetValue(e2, Nothing)) Then
+                If Not Object.Equals([property].GetValue(e1, Nothing), e2Property.GetValue(e2, Nothing)) Then
                     ret = True
                     Return ret
                 End If

@@ -53,17 +53,17 @@ Public Class JWT_AES_CBC
         Dim json = Newtonsoft.Json.JsonConvert.DeserializeObject(Of Dictionary(Of String, String))(decoder.Decode(jwt, Key, True))
 
         Dim keyB64 = Convert.ToBase64String(Key)
-        Dim iconb64 = Convert.ToBase64String(IV)
+        Dim ivB64 = Convert.ToBase64String(IV)
 
         Dim encryptedData = json("Data")
 
         Dim keyBytes() As Byte = Convert.FromBase64String(keyB64)
         Me.Key = keyBytes
-        Dim ivBytes() As Byte = Convert.FromBase64String(iconb64)
+        Dim ivBytes() As Byte = Convert.FromBase64String(ivB64)
         Me.IV = ivBytes
         Using aes As New AesManaged()
             aes.Key = Convert.FromBase64String(keyB64)
-            aes.IV = Convert.FromBase64String(iconb64)
+            aes.IV = Convert.FromBase64String(ivB64)
             Dim decryptor As ICryptoTransform = aes.CreateDecryptor(aes.Key, aes.IV)
 
             Using ms As New MemoryStream(Convert.FromBase64String(encryptedData))
