@@ -65,7 +65,7 @@ Public Module Check
         Else
             Dim result As Integer = 0
             ' A failed parse leaves result at 0, so text that is not an integer also returns 0.
-            Dim bResult As Boolean = Integer.TryParse(obj.ToString, result)
+            Integer.TryParse(obj.ToString, result)
             Return result
         End If
     End Function
@@ -88,7 +88,7 @@ Public Module Check
             Return 0
         Else
             Dim value As Integer = 0
-            Dim bResult As Boolean = Integer.TryParse(str, value)
+            Integer.TryParse(str, value)
             Return value
         End If
     End Function
@@ -126,7 +126,7 @@ Public Module Check
             Dim value As Double = 0
             ' This parses with the current culture, so whether "1,5" or "1.5" is read as one and a
             ' half depends on the machine's settings.
-            Dim bResult As Boolean = Double.TryParse(str, value)
+            Double.TryParse(str, value)
             Return value
         End If
     End Function
@@ -160,7 +160,7 @@ Public Module Check
         End If
 
         Dim value As Long = 0
-        Dim bResult As Boolean = Double.TryParse(CStr(obj), value)
+        Double.TryParse(CStr(obj), value)
         Return value
     End Function
 
@@ -169,14 +169,14 @@ Public Module Check
             Return 0
         Else
             Dim value As Single = 0
-            Dim bResult As Boolean = Double.TryParse(str, value)
+            Double.TryParse(str, value)
             Return value
         End If
     End Function
 
     Public Function ParserByte(ByVal str As String) As Byte
         Dim value As Byte = 0
-        Dim result As Boolean = Byte.TryParse(str, value)
+        Byte.TryParse(str, value)
         Return value
     End Function
     Public Function ParserInt16(ByVal str As String) As Int16
@@ -185,7 +185,7 @@ Public Module Check
         Else
             Dim value As Int16 = 0
             ' Values outside Int16, such as "40000", fail to parse and return 0.
-            Dim bResult As Boolean = Int16.TryParse(str, value)
+            Int16.TryParse(str, value)
             Return value
         End If
     End Function
@@ -209,7 +209,7 @@ Public Module Check
             Return 0
         Else
             Dim value As Decimal = New Decimal()
-            Dim result As Boolean = Decimal.TryParse(str, value)
+            Decimal.TryParse(str, value)
             Return value
         End If
     End Function
