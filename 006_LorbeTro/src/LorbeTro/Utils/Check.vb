@@ -191,11 +191,11 @@ Public Module Check
     End Function
 
     Public Function ValidateIPv4(ByVal ipString As String) As Boolean
-        If [String].IsNullOrWhiteSpace(ipString) Then
+        If String.IsNullOrWhiteSpace(ipString) Then
             Return False
         End If
 
-        Dim splitValues As String() = ipString.Split(ChrW(46))
+        Dim splitValues As String() = ipString.Split("."c)
         If splitValues.Length <> 4 Then
             Return False
         End If
