@@ -57,10 +57,8 @@ Public Class JWT_AES_CBC
 
         Dim encryptedData = json("Data")
 
-        Dim keyBytes() As Byte = Convert.FromBase64String(keyB64)
-        Me.Key = keyBytes
-        Dim ivBytes() As Byte = Convert.FromBase64String(ivB64)
-        Me.IV = ivBytes
+        Me.Key = Convert.FromBase64String(keyB64)
+        Me.IV = Convert.FromBase64String(ivB64)
         Using aes As New AesManaged()
             aes.Key = Convert.FromBase64String(keyB64)
             aes.IV = Convert.FromBase64String(ivB64)
@@ -69,8 +67,7 @@ Public Class JWT_AES_CBC
             Using ms As New MemoryStream(Convert.FromBase64String(encryptedData))
                 Using cryptoStream As New CryptoStream(ms, decryptor, CryptoStreamMode.Read)
                     Using srDecrypt As New StreamReader(cryptoStream)
-                        Dim decryptedData As String = srDecrypt.ReadToEnd()
-                        Return decryptedData
+                        Return srDecrypt.ReadToEnd()
                     End Using
                 End Using
             End Using

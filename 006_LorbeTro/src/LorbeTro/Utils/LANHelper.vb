@@ -306,8 +306,7 @@ Namespace LorbeTro.Utils
             pingSender.Dispose()
 
             If reply.Status = IPStatus.Success Then
-                Dim macAddress As PhysicalAddress = ArpLookup.Arp.Lookup(addr)
-                Return macAddress
+                Return ArpLookup.Arp.Lookup(addr)
             Else
                 Return Nothing
             End If
