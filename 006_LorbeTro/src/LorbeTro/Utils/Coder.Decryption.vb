@@ -14,7 +14,7 @@ Partial Public Class Coder
         Dim saltKeyBytes = useEncode.GetBytes(SaltKey)
         ' Convert Password
         Dim keyBytes As New Rfc2898DeriveBytes(Password, saltKeyBytes)
-        ' Convert Salt Keys
+        ' Convert Salt IV
         Dim saltIVBytes = useEncode.GetBytes(SaltIV)
 
         Dim cipherTextBytes As Byte() = Convert.FromBase64String(cipherText)

@@ -14,7 +14,7 @@ Partial Public Class Coder
         Dim saltKeyBytes = useEncode.GetBytes(SaltKey)
         ' Convert Password
         Dim keyBytes As New Rfc2898DeriveBytes(Password, saltKeyBytes)
-        ' Convert Salt Keys
+        ' Convert Salt IV
         Dim saltIVBytes = useEncode.GetBytes(SaltIV)
 
         Return Convert.ToBase64String(Encrypt(plainText, keyBytes.GetBytes(128 / 8), saltIVBytes))
