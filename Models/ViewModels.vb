@@ -1,6 +1,6 @@
 Namespace LorbeTro.Models
     ''' <summary>
-    ''' Named by 007's IEntityResolver (ed.vb), which nothing implements or calls.
+    ''' Named by 007's IEntityResolver (Interfaces.vb), which nothing implements or calls.
     ''' </summary>
     Public Class EntityKey
     End Class

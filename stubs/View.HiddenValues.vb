@@ -1,4 +1,4 @@
-' Stand-in for 007's hidden-value machinery: LocalDeviceRepository's shared constructor (ed.vb)
+' Stand-in for 007's hidden-value machinery: LocalDeviceRepository's shared constructor (Interfaces.vb)
 ' calls these, and the first commit does not hold them. They set nothing, so that the class can be
 ' used.
 Partial Class LocalDeviceRepository

@@ -18,7 +18,7 @@ Public Class ActivateAllDevicesForm
     Public Sub New()
         InitializeComponent()
         Me.Icon = System.Drawing.Icon.FromHandle(ResourceAccess.monitor.GetHicon())
-        Me.Text = Localizer.amw(932, "Activation all of devices")
+        Me.Text = Localizer.Localize(932, "Activation all of devices")
         ' Wired after InitializeComponent because btExit is created there.
         AddHandler btExit.Click, AddressOf btExit_Click
         AddHandler Shown, AddressOf ActivateAllDevicesForm_Shown

@@ -7,7 +7,7 @@ Public Class ActivationForm
         InitializeComponent()
         Icon = Icon.FromHandle(ResourceAccess.large_text.GetHicon)
 
-        Text = Localizer.amw(823, "Manual activation")
+        Text = Localizer.Localize(823, "Manual activation")
 
         ' Handlers are attached after InitializeComponent, because the buttons are only created
         ' there.

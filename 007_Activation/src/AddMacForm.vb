@@ -10,7 +10,7 @@ Public Class AddMacForm
     Public Sub New()
         InitializeComponent()
         Me.Icon = System.Drawing.Icon.FromHandle(ResourceAccess.service20.GetHicon())
-        Me.Text = Localizer.amw(892, "Add MAC")
+        Me.Text = Localizer.Localize(892, "Add MAC")
         ' ReadOnly, so the service is chosen once here for the form's lifetime.
         _deviceService = New ServerFormDefaults()
         ' Must follow InitializeComponent, which creates both buttons.

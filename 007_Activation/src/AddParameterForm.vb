@@ -11,7 +11,7 @@ Public Class AddParameterForm
     Public Sub New()
         InitializeComponent()
         Me.Icon = System.Drawing.Icon.FromHandle(ResourceAccess.service20.GetHicon())
-        Me.Text = Localizer.amw(944, "Add other parameter")
+        Me.Text = Localizer.Localize(944, "Add other parameter")
         ' Being ReadOnly, the service can only be set in this constructor.
         _deviceService = New ServerFormDefaults()
         ' Both buttons exist only once InitializeComponent has run.

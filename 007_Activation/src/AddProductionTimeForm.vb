@@ -11,7 +11,7 @@ Public Class AddProductionTimeForm
     Public Sub New()
         InitializeComponent()
         Me.Icon = System.Drawing.Icon.FromHandle(ResourceAccess.service20.GetHicon())
-        Me.Text = Localizer.amw(893, "Add production time")
+        Me.Text = Localizer.Localize(893, "Add production time")
         ' ReadOnly, so this constructor is the only place the service can be set.
         _deviceService = New ServerFormDefaults()
         ' Handlers go after InitializeComponent, which creates btCancel and btExecute.

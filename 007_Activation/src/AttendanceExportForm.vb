@@ -8,13 +8,13 @@ Partial Public Class AttendanceExportForm
         InitializeComponent()
         Dim e As Bitmap = ResourceAccess.cmd
         Me.Icon = Icon.FromHandle(e.GetHicon())
-        cbDataType.Items.Add(Localizer.amw(731, "Attlogs"))
-        cbDataType.Items.Add(Localizer.amw(732, "Attphotos"))
+        cbDataType.Items.Add(Localizer.Localize(731, "Attlogs"))
+        cbDataType.Items.Add(Localizer.Localize(732, "Attphotos"))
         ' Index 0 selects attendance logs, because indexes follow the order the items were added.
         cbDataType.SelectedIndex = 0
-        cbTime.Items.Add(Localizer.amw(25, "Today"))
-        cbTime.Items.Add(Localizer.amw(733, "Period of time"))
-        cbTime.Items.Add(Localizer.amw(734, "All"))
+        cbTime.Items.Add(Localizer.Localize(25, "Today"))
+        cbTime.Items.Add(Localizer.Localize(733, "Period of time"))
+        cbTime.Items.Add(Localizer.Localize(734, "All"))
         cbTime.SelectedIndex = 0
         ' Wired only after the defaults are set, so choosing Today above does not raise
         ' cbTime_SelectedIndexChanged.

@@ -7,7 +7,7 @@ Public Class AvailableIpForm
 
         ' Add any initialization after the InitializeComponent() call.
         Me.Icon = System.Drawing.Icon.FromHandle(ResourceAccess.Info.GetHicon())
-        Me.Text = Localizer.amw(951, "Available IP address")
+        Me.Text = Localizer.Localize(951, "Available IP address")
         AddHandler btCancel.Click, AddressOf btCancel_Click
         AddHandler btUpdate.Click, AddressOf btUpdate_Click
     End Sub

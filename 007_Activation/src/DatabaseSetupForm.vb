@@ -18,11 +18,11 @@ Public Class DatabaseSetupForm : Implements IDatabaseConnectionView
         btmIcon = ResourceAccess.db
         Me.Icon = System.Drawing.Icon.FromHandle(btmIcon.GetHicon)
         Me.Icon = System.Drawing.Icon.FromHandle(btmIcon.GetHicon)
-        Me.Text = Localizer.amw(805, "Main database")
+        Me.Text = Localizer.Localize(805, "Main database")
         ' Seeded from the designer's checked state so DatabaseType has a value before the caller
         ' sets it.
         _isAccess = rdAccess.Checked
-        groupDatabaseType.Values.Heading = Localizer.amw(806, "Connection database type")
+        groupDatabaseType.Values.Heading = Localizer.Localize(806, "Connection database type")
 
         AddHandler Me.Load, AddressOf DatabaseSetupForm_Load
         ' All three type buttons share one handler, so it has to work out from the sender or

@@ -8,7 +8,7 @@ Partial Public Class DeviceFilterPanel
     ''' </summary>
     Public Sub New()
         InitializeComponent()
-        FilterTextBox.WaterMarkText = Localizer.amw(24, "Filter")
+        FilterTextBox.WaterMarkText = Localizer.Localize(24, "Filter")
         _treeRenderer = New PalmDeviceAdapter()
         ' Runs after _treeRenderer is assigned, so the renderer is already set when the tree first
         ' loads.

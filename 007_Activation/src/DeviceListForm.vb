@@ -21,7 +21,7 @@ Public Class DeviceListForm
         ' Add any initialization after the InitializeComponent() call.
         Dim ico = ResourceAccess.dev16
         Me.Icon = Icon.FromHandle(ico.GetHicon)
-        Me.Text = Localizer.amw(957, "Devices in LAN")
+        Me.Text = Localizer.Localize(957, "Devices in LAN")
         _ProxyRepository = New ProxyServerRepository()
         ' Saved proxy server settings are loaded into the shared setting at construction, before
         ' Load runs.

@@ -233,18 +233,18 @@ Public Class DeviceSettingsForm
     Public Sub New()
         InitializeComponent()
         Me.Icon = Icon.FromHandle(ResourceAccess.dev16.GetHicon())
-        Me.Text = Localizer.amw(2, "Device")
+        Me.Text = Localizer.Localize(2, "Device")
         ' This fills the time zone list before any TimeZoneIndex call, so the binder has items
         ' to map against.
         ComboBoxBinder.awe(Me.cbTimeZone)
         ' The order of these Items.Add calls fixes what each StatusIndex value means.
         ' Reordering them changes the meaning of stored indexes.
-        Dim statusConnected As Integer = Me.cbStatus.Items.Add(Localizer.amw(78, "Connected"))
-        Me.cbStatus.Items.Add(Localizer.amw(79, "Disconnected"))
+        Dim statusConnected As Integer = Me.cbStatus.Items.Add(Localizer.Localize(78, "Connected"))
+        Me.cbStatus.Items.Add(Localizer.Localize(79, "Disconnected"))
         ' As with status, the add order here decides what each RegDataPriorityIndex value
         ' means.
-        Dim bssPrivateData As Integer = Me.cbRegDataPriority.Items.Add(Localizer.amw(819, "Private data"))
-        Dim bssGeneral As Integer = Me.cbRegDataPriority.Items.Add(Localizer.amw(820, "General main data"))
+        Dim bssPrivateData As Integer = Me.cbRegDataPriority.Items.Add(Localizer.Localize(819, "Private data"))
+        Dim bssGeneral As Integer = Me.cbRegDataPriority.Items.Add(Localizer.Localize(820, "General main data"))
         ' Every handler is attached only here. The controls are also declared WithEvents, so
         ' adding a Handles clause for the same event would make the handler run twice.
         AddHandler Me.Shown, AddressOf DeviceSettingsForm_Shown
@@ -336,7 +336,7 @@ Public Class DeviceSettingsForm
         TimeZoneIndex = Check.ParserInt(value("TimeZone"))
         StatusIndex = Check.ParserInt(value("Status"))
         RegDataPriorityIndex = Check.ParserInt(value("RegDataPriority"))
-        Dim optionsNode = tvInfo.Nodes.Add(Localizer.amw(2, "Device") & " " & sn)
+        Dim optionsNode = tvInfo.Nodes.Add(Localizer.Localize(2, "Device") & " " & sn)
         For Each opt In options
             optionsNode.Nodes.Add($"{opt.OptionName} = {opt.OptionValue}")
         Next

@@ -7,7 +7,7 @@ Public Class DeviceTreePanel
     ''' </summary>
     Public Sub New()
         InitializeComponent()
-        tvDev.WaterMarkText = Localizer.amw(24, "Filter")
+        tvDev.WaterMarkText = Localizer.Localize(24, "Filter")
         _treeBinder = New FingerprintDeviceAdapter()
         ' The handler is attached here, after tvDev exists.
         AddHandler tvDev.RefreshAction, AddressOf tvDev_RefreshAction

@@ -17,14 +17,14 @@ Partial Public Class EnrollUserForm : Inherits WseChildForm
         GridUser.AutoGenerateColumns = False
         GridBioData.AutoGenerateColumns = False
         Me.Icon = Icon.FromHandle(ResourceAccess.enrolluser.GetHicon)
-        Me.Text = Localizer.amw(750, "Enrollment user")
+        Me.Text = Localizer.Localize(750, "Enrollment user")
         TabUser.NavigatorMode = ComponentFactory.Krypton.Navigator.NavigatorMode.Panel
         TabUser.Pages.Remove(PageDetail)
         ' Fill the combo items before any rows bind, since a cell value missing from them raises
         ' DataError.
         ComboBoxBinder.FillBioType(clBioType)
         TabInfoRegister.SelectedPage = TabInfoRegister.Pages(0)
-        lbTotal.Text = Localizer.amw(775, "Total:") & " 0"
+        lbTotal.Text = Localizer.Localize(775, "Total:") & " 0"
         AddHandler Me.Load, AddressOf EnrollUserForm_Load
         AddHandler GridUser.DataError, AddressOf GridUser_DataError
         AddHandler GridBioData.DataError, AddressOf GridBioData_DataError
@@ -80,7 +80,7 @@ Partial Public Class EnrollUserForm : Inherits WseChildForm
     Private Sub FindUser_FindRequested(sender As Object, e As UsersEventArgs)
         TabUser.SelectedPage = PageList
         GridUser.DataSource = e.UserBindingSource
-        lbTotal.Text = Localizer.amw(775, "Total:") & " " & e.UserCount
+        lbTotal.Text = Localizer.Localize(775, "Total:") & " " & e.UserCount
         GridUser_SelectionChanged(sender, e)
     End Sub
 

@@ -15,16 +15,16 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
     Public Sub New()
         InitializeComponent()
         Me.Icon = Icon.FromHandle(ResourceAccess.home16.GetHicon)
-        Me.Text = Localizer.amw(824, "Events - Home page")
+        Me.Text = Localizer.Localize(824, "Events - Home page")
 
         ' Called after InitializeComponent so that the controls created by the designer already
         ' exist.
         BtnLanguage_Click()
 
 
-        lbServerStatus.Values.Text = Localizer.amw(234, "Server status:")
+        lbServerStatus.Values.Text = Localizer.Localize(234, "Server status:")
         ' The label always starts as stopped, because the constructor never queries the service.
-        lbServerStatus.Values.ExtraText = Localizer.amw(233, "Stopped")
+        lbServerStatus.Values.ExtraText = Localizer.Localize(233, "Stopped")
         ' CommandInterface is ReadOnly, so it can only be assigned here in the constructor or at
         ' its declaration.
         CommandInterface = New ScreenController()
@@ -86,7 +86,7 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
             EventColors(p.Key) = LorbeTro.Utils.Tranfer.ToDrawingColor(p.Value)
         Next
         Dim isOpen = socketserver IsNot Nothing AndAlso socketserver.State = WebSocket4Net.WebSocketState.Open
-        lbServerStatus.Values.ExtraText = If(isOpen, "Running", Localizer.amw(233, "Stopped"))
+        lbServerStatus.Values.ExtraText = If(isOpen, "Running", Localizer.Localize(233, "Stopped"))
         Dim port = LorbeTro.Utils.Check.ParserInt(parameters("TCPPort"))
         If isOpen AndAlso port = ServerPort Then Return
         If socketserver IsNot Nothing AndAlso socketserver.State = WebSocket4Net.WebSocketState.Connecting Then Return

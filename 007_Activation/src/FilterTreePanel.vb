@@ -10,7 +10,7 @@ Partial Public Class FilterTreePanel
     ''' </summary>
     Public Sub New()
         InitializeComponent()
-        tvDev.WaterMarkText = Localizer.amw(24, "Filter")
+        tvDev.WaterMarkText = Localizer.Localize(24, "Filter")
         _renderer = New CardDeviceAdapter()
         AddHandler tvDev.RefreshAction, AddressOf nh
         AddHandler Me.Load, AddressOf nm

@@ -20,9 +20,9 @@ Partial Public Class LocalSettingsForm
         ' The window icon is made from the bitmap returned by ResourceAccess.setting.
         Icon = Icon.FromHandle(bmp.GetHicon)
 
-        Me.Text = Localizer.amw(889, "Local settings")
-        Me.GrpLocaldatabase.Values.Heading = Localizer.amw(849, "Device database")
-        Me.GrpColor.Values.Heading = Localizer.amw(883, "Color of events")
+        Me.Text = Localizer.Localize(889, "Local settings")
+        Me.GrpLocaldatabase.Values.Heading = Localizer.Localize(849, "Device database")
+        Me.GrpColor.Values.Heading = Localizer.Localize(883, "Color of events")
 
         AddHandler Load, AddressOf LocalSettingsForm_Load
         AddHandler rdDefaultPath.Click, AddressOf rdPath_Click

@@ -3,7 +3,7 @@
 ''' default text is the answer.
 ''' </summary>
 Friend Module Localizer
-    Friend Function amw(id As Integer, text As String) As String
+    Friend Function Localize(id As Integer, text As String) As String
         Return text
     End Function
 End Module

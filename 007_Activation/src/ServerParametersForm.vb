@@ -21,7 +21,7 @@ Public Class ServerParametersForm
         ' being Boolean.
         ComboBoxBinder.awf(cbGroupSync)
 
-        Text = Localizer.amw(33, "Server parameters")
+        Text = Localizer.Localize(33, "Server parameters")
 
         AddHandler Load, AddressOf bbl
         AddHandler btCancel.Click, AddressOf bbm

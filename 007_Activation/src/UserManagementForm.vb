@@ -12,11 +12,11 @@ Public Class UserManagementForm
     Public Sub New()
         InitializeComponent()
         Me.Icon = Icon.FromHandle(ResourceAccess.file_delete.GetHicon())
-        Me.Text = Localizer.amw(786, "Delete user command")
+        Me.Text = Localizer.Localize(786, "Delete user command")
         ' Keeps only the designer columns; otherwise binding would add an extra column for each
         ' property of the bound items.
         GridUser.AutoGenerateColumns = False
-        lbTotal.Text = Localizer.amw(775, "Total:") & " 0"
+        lbTotal.Text = Localizer.Localize(775, "Total:") & " 0"
         ComboBoxBinder.FillPrivilege(clUserPrivilege)
         AddHandler Me.Load, AddressOf UserManagementForm_Load
         AddHandler Me.Shown, AddressOf UserManagementForm_Shown
@@ -101,7 +101,7 @@ Friend Module UserGrid
     ''' <summary>Shows the users found in grid, their number in total; returns their list.</summary>
     Friend Function Show(grid As DataGridView, total As ToolStripStatusLabel, e As UsersEventArgs) As BindingSource
         grid.DataSource = e.UserBindingSource
-        total.Text = Localizer.amw(775, "Total:") & " " & e.UserCount
+        total.Text = Localizer.Localize(775, "Total:") & " " & e.UserCount
         Return e.UserBindingSource
     End Function
 

@@ -10,7 +10,7 @@ Public Class UserManagementForm2
     Public Sub New()
         InitializeComponent()
         Icon = System.Drawing.Icon.FromHandle(ResourceAccess.cmdUser.GetHicon())
-        Text = Localizer.amw(776, "User command")
+        Text = Localizer.Localize(776, "User command")
 
 
         ' Columns come from the designer; left on, binding would add an extra column for each
@@ -19,7 +19,7 @@ Public Class UserManagementForm2
         ' The users go to the terminals ticked in the tree.
         DevTree.tvDev.TreeView.CheckBoxes = True
         ' The total reads zero until users are loaded.
-        lbTotal.Text = Localizer.amw(775, "Total:") & " 0"
+        lbTotal.Text = Localizer.Localize(775, "Total:") & " 0"
         ComboBoxBinder.FillPrivilege(clUserPrivilege)
         AddHandler Me.Load, AddressOf UserManagementForm2_Load
         AddHandler GridUser.CellContentClick, AddressOf GridUser_CellContentClick
