@@ -7,7 +7,7 @@ Imports LorbeTro.Models
 ''' </summary>
 Friend Module ComboBoxBinder
     ''' <summary>Lists the terminals' time zones, GMT-12 to GMT+14 in whole hours.</summary>
-    Friend Sub awe(cb As ComboBox)
+    Friend Sub FillTimeZones(cb As ComboBox)
         cb.Items.Clear()
         For hours = -12 To 14
             cb.Items.Add("GMT" & If(hours < 0, "-", "+") & Math.Abs(hours).ToString("00") & ":00")
@@ -15,17 +15,17 @@ Friend Module ComboBoxBinder
     End Sub
 
     ''' <summary>Selects the time zone of hours (a TimeZone option); none for one out of range.</summary>
-    Friend Sub awe(cb As ComboBox, hours As Integer)
+    Friend Sub SelectTimeZone(cb As ComboBox, hours As Integer)
         cb.SelectedIndex = If(hours >= -12 AndAlso hours <= 14, hours + 12, -1)
     End Sub
 
     ''' <summary>The hours of the selected time zone.</summary>
-    Friend Function brv(cb As ComboBox) As Integer
+    Friend Function SelectedTimeZone(cb As ComboBox) As Integer
         Return cb.SelectedIndex - 12
     End Function
 
     ''' <summary>Every node the tree shows, parents before their children.</summary>
-    Friend Function awe(tree As FilterableTreeView) As List(Of KryptonTreeNode)
+    Friend Function AllNodes(tree As FilterableTreeView) As List(Of KryptonTreeNode)
         Dim nodes As New List(Of KryptonTreeNode)
         Dim add As Action(Of TreeNodeCollection) =
             Sub(level)
@@ -39,7 +39,7 @@ Friend Module ComboBoxBinder
     End Function
 
     ''' <summary>Group sync off or on: SelectedValue is the Boolean.</summary>
-    Friend Sub awf(cb As ComboBox)
+    Friend Sub FillGroupSync(cb As ComboBox)
         cb.DisplayMember = "Value"
         cb.ValueMember = "Key"
         cb.DataSource = New List(Of KeyValuePair(Of Boolean, String)) From {

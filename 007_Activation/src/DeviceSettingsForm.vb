@@ -189,10 +189,10 @@ Public Class DeviceSettingsForm
             ' TimeZoneIndex goes through ComboBoxBinder in both directions instead of
             ' SelectedIndex. Keep the getter, the setter and the list fill in New on the same
             ' helper so the values stay consistent.
-            Return ComboBoxBinder.brv(cbTimeZone)
+            Return ComboBoxBinder.SelectedTimeZone(cbTimeZone)
         End Get
         Set(value As Integer)
-            ComboBoxBinder.awe(cbTimeZone, value)
+            ComboBoxBinder.SelectTimeZone(cbTimeZone, value)
         End Set
     End Property
 
@@ -236,7 +236,7 @@ Public Class DeviceSettingsForm
         Me.Text = Localizer.Localize(2, "Device")
         ' This fills the time zone list before any TimeZoneIndex call, so the binder has items
         ' to map against.
-        ComboBoxBinder.awe(Me.cbTimeZone)
+        ComboBoxBinder.FillTimeZones(Me.cbTimeZone)
         ' The order of these Items.Add calls fixes what each StatusIndex value means.
         ' Reordering them changes the meaning of stored indexes.
         Dim statusConnected As Integer = Me.cbStatus.Items.Add(Localizer.Localize(78, "Connected"))

@@ -49,7 +49,7 @@ Partial Public Class FilterTreePanel
     Public ReadOnly Property VisibleNodes As List(Of KryptonTreeNode)
         Get
             Dim devices = New List(Of KryptonTreeNode)()
-            Dim tvDevice = ComboBoxBinder.awe(tvDev)
+            Dim tvDevice = ComboBoxBinder.AllNodes(tvDev)
             For Each step0 In tvDevice
                 With step0
                     ' Nodes named "0" are never returned.

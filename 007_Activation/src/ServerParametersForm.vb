@@ -19,7 +19,7 @@ Public Class ServerParametersForm
 
         ' Binding happens before any SelectedGroupSync access; the getter relies on SelectedValue
         ' being Boolean.
-        ComboBoxBinder.awf(cbGroupSync)
+        ComboBoxBinder.FillGroupSync(cbGroupSync)
 
         Text = Localizer.Localize(33, "Server parameters")
 
