@@ -5,16 +5,16 @@ Partial Public Class FilterTreePanel
     Private ReadOnly _renderer As IFilterableTreeRenderer
 
     ''' <summary>
-    ''' tvDev is used from the next line on, so InitializeComponent runs first. The nh handler runs
+    ''' tvDev is used from the next line on, so InitializeComponent runs first. The tvDev_RefreshOrSelect handler runs
     ''' on every refresh action and every selection change.
     ''' </summary>
     Public Sub New()
         InitializeComponent()
         tvDev.WaterMarkText = Localizer.Localize(24, "Filter")
         _renderer = New CardDeviceAdapter()
-        AddHandler tvDev.RefreshAction, AddressOf nh
-        AddHandler Me.Load, AddressOf nm
-        AddHandler tvDev.AfterSelect, AddressOf nh
+        AddHandler tvDev.RefreshAction, AddressOf tvDev_RefreshOrSelect
+        AddHandler Me.Load, AddressOf FilterTreePanel_Load
+        AddHandler tvDev.AfterSelect, AddressOf tvDev_RefreshOrSelect
     End Sub
 
     Public Event NodeSelected As EventHandler(Of TreeViewEventArgs)
@@ -50,13 +50,13 @@ Partial Public Class FilterTreePanel
         Get
             Dim devices = New List(Of KryptonTreeNode)()
             Dim tvDevice = ComboBoxBinder.AllNodes(tvDev)
-            For Each step0 In tvDevice
-                With step0
+            For Each deviceNode In tvDevice
+                With deviceNode
                     ' Nodes named "0" are never returned.
                     If .Name = "0" Then Continue For
-                    devices.Add(step0)
+                    devices.Add(deviceNode)
                 End With
-            Next step0
+            Next deviceNode
             Return devices
         End Get
     End Property
@@ -68,14 +68,14 @@ Partial Public Class FilterTreePanel
         _renderer.RenderFilterableTree(tvDev, False)
     End Sub
 
-    Private Sub nm(sender As Object, e As EventArgs)
+    Private Sub FilterTreePanel_Load(sender As Object, e As EventArgs)
         If tvDev.CountNode = 0 Then LoadTree()
     End Sub
 
     ''' <summary>
     ''' A selection raises NodeSelected; a refresh fills the tree again and raises Refreshed.
     ''' </summary>
-    Private Sub nh(sender As Object, e As EventArgs)
+    Private Sub tvDev_RefreshOrSelect(sender As Object, e As EventArgs)
         If TypeOf e Is TreeViewEventArgs Then
             RaiseEvent NodeSelected(Me, DirectCast(e, TreeViewEventArgs))
         Else

@@ -7,8 +7,8 @@ Partial Public Class FindPanel
     Public Sub New()
         InitializeComponent()
         AddHandler txtFind.KeyPress, AddressOf txtFind_KeyPress
-        AddHandler btOption.Click, AddressOf os
-        AddHandler btFind.Click, AddressOf ou
+        AddHandler btOption.Click, AddressOf btOption_Click
+        AddHandler btFind.Click, AddressOf btFind_Click
     End Sub
 
     Public Property Node As TreeNode
@@ -22,14 +22,14 @@ Partial Public Class FindPanel
     Private Sub txtFind_KeyPress(sender As Object, e As KeyPressEventArgs)
         If e.KeyChar = ChrW(Keys.Enter) Then
             e.Handled = True
-            ou(sender, e)
+            btFind_Click(sender, e)
         End If
     End Sub
 
     ''' <summary>
     ''' Shows the find options below the box; applying them closes the popup.
     ''' </summary>
-    Private Sub os(sender As Object, e As EventArgs)
+    Private Sub btOption_Click(sender As Object, e As EventArgs)
         RaiseEvent OptionRequested(Me, EventArgs.Empty)
         Dim options As New OptionsPanel()
         _popup = New LorbeTro.Controls.Popup(options)
@@ -43,7 +43,7 @@ Partial Public Class FindPanel
     ''' <summary>
     ''' Finds the users of Node's terminal that the text finds (all when it is empty).
     ''' </summary>
-    Private Sub ou(sender As Object, e As EventArgs)
+    Private Sub btFind_Click(sender As Object, e As EventArgs)
         If Node Is Nothing Then Return
         Dim provider As IUserListProvider = New DeviceUserRepository(Node.Name, AppState.DataDirectory)
         provider.UserFilter = txtFind.Text

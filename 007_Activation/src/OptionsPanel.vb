@@ -5,7 +5,7 @@ Partial Public Class OptionsPanel
     Public Sub New()
         InitializeComponent()
         AddHandler Me.Load, AddressOf OptionsPanel_Load
-        AddHandler btApply.Click, AddressOf pj
+        AddHandler btApply.Click, AddressOf btApply_Click
     End Sub
 
     Public Event ApplyRequested As EventHandler(Of EventArgs)
@@ -19,7 +19,7 @@ Partial Public Class OptionsPanel
     ''' <summary>
     ''' Keeps the ticked options in the settings, then raises ApplyRequested.
     ''' </summary>
-    Private Sub pj(sender As Object, e As EventArgs)
+    Private Sub btApply_Click(sender As Object, e As EventArgs)
         SettingsAccess.Settings.IsUserNameFind = chkIsUserNameFind.Checked
         SettingsAccess.Settings.IsCardNoFind = chkIsCardNoFind.Checked
         SettingsAccess.Settings.IsUserEnrollFind = chkIsUserEnrollFind.Checked

@@ -23,10 +23,10 @@ Public Class ServerParametersForm
 
         Text = Localizer.Localize(33, "Server parameters")
 
-        AddHandler Load, AddressOf bbl
-        AddHandler btCancel.Click, AddressOf bbm
-        AddHandler btExecute.Click, AddressOf bbn
-        AddHandler btGetIP.Click, AddressOf bbo
+        AddHandler Load, AddressOf ServerParametersForm_Load
+        AddHandler btCancel.Click, AddressOf btCancel_Click
+        AddHandler btExecute.Click, AddressOf btExecute_Click
+        AddHandler btGetIP.Click, AddressOf btGetIP_Click
     End Sub
 
     ''' <summary>
@@ -148,7 +148,7 @@ Public Class ServerParametersForm
     ''' Shows the proxy's server parameters from its store; a value that the store does not hold
     ''' yet keeps what the form shows.
     ''' </summary>
-    Private Sub bbl()
+    Private Sub ServerParametersForm_Load()
         Dim p = New ProxyDataRepository(AppState.DataDirectory).GetServerParameters().ToDictionary(Function(x) x.ParamName, Function(x) x.ParamValue)
         Dim value = Function(name As String, shown As Object) If(p.ContainsKey(name), p(name), CStr(shown))
         NetAddress = value("IPAddress", NetAddress)
@@ -165,7 +165,7 @@ Public Class ServerParametersForm
         AutoStartServerWhenStartWindows = Check.ParserBool(value("AutoStart", 0))
     End Sub
 
-    Private Sub bbm(sender As Object, e As EventArgs)
+    Private Sub btCancel_Click(sender As Object, e As EventArgs)
         Close()
     End Sub
 
@@ -173,7 +173,7 @@ Public Class ServerParametersForm
     ''' Saves the parameters in the proxy's store, which it reads when it starts. A new TCP port
     ''' must be free (LANHelper.PortAvailable); an empty one reads as 0 and is refused.
     ''' </summary>
-    Private Sub bbn(sender As Object, e As EventArgs)
+    Private Sub btExecute_Click(sender As Object, e As EventArgs)
         Dim store As New ProxyDataRepository(AppState.DataDirectory)
         If TCPPort <> Check.ParserInt(store.GetServerParameters().First(Function(x) x.ParamName = "TCPPort").ParamValue) AndAlso Not LANHelper.PortAvailable(TCPPort) Then
             MessageBox.Show(Me, $"The TCP port ""{txtTCPPort.Text}"" cannot be used: it must be a free port from 1025 to 65535.", Text)
@@ -191,7 +191,7 @@ Public Class ServerParametersForm
     End Sub
 
     ''' <summary>Picks the address from this machine's network adapters.</summary>
-    Private Sub bbo(sender As Object, e As EventArgs)
+    Private Sub btGetIP_Click(sender As Object, e As EventArgs)
         Using form As New AvailableIpForm With {.IPAddresses = LANHelper.GetAvailableIPAddress()}
             If form.ShowDialog(Me) = DialogResult.OK Then NetAddress = form.SelectedIP.Value
         End Using
