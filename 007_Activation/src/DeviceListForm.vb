@@ -25,7 +25,7 @@ Public Class DeviceListForm
         _ProxyRepository = New ProxyServerRepository()
         ' Saved proxy server settings are loaded into the shared setting at construction, before
         ' Load runs.
-        AppSettings.avz = _ProxyRepository.bbq()
+        AppSettings.ServerParameters = _ProxyRepository.LoadServerParameters()
         ' Handlers are attached only after InitializeComponent, because the controls are Nothing
         ' until it creates them.
         AddHandler Load, AddressOf DeviceListForm_Load
@@ -43,7 +43,7 @@ Public Class DeviceListForm
         If Machines Is Nothing Then Machines = New List(Of FoundDeviceModel)
         dataTable = New BindingSource With {.DataSource = Machines}
         GridDevice.DataSource = dataTable
-        Dim serverAddress = AppSettings.avz.FirstOrDefault(Function(p) p.ParamName = "IPAddress")?.ParamValue
+        Dim serverAddress = AppSettings.ServerParameters.FirstOrDefault(Function(p) p.ParamName = "IPAddress")?.ParamValue
         If LorbeTro.Utils.Check.ValidateIPv4(serverAddress) Then txtNetAddress.Text = LorbeTro.Utils.LANHelper.GetIPRange(serverAddress)
     End Sub
 
@@ -89,7 +89,7 @@ Public Class DeviceListForm
     ''' </summary>
     Private Sub btUpdateCloudServer_Click(sender As Object, e As EventArgs)
         GridDevice.EndEdit()
-        Call New ServerFormDefaults().SendServerAddress(Machines, AppSettings.avz)
+        Call New ServerFormDefaults().SendServerAddress(Machines, AppSettings.ServerParameters)
         For Each machine In Machines.Where(Function(m) m.IsChecked)
             lstInfo.Items.Add($"{machine.IPAddress}: {machine.Note}")
         Next

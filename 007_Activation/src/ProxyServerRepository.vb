@@ -12,14 +12,14 @@ Friend Class ProxyServerRepository
         MyBase.New(AppState.DataDirectory)
     End Sub
 
-    Public Function bbq() As List(Of ServerParameterModel)
+    Public Function LoadServerParameters() As List(Of ServerParameterModel)
         Return GetServerParameters()
     End Function
 End Class
 
 ''' <summary>
-''' What the manager's forms share: avz, the proxy's server parameters.
+''' What the manager's forms share: ServerParameters, the proxy's server parameters.
 ''' </summary>
 Friend Class AppSettings
-    Friend Shared avz As List(Of ServerParameterModel)
+    Friend Shared ServerParameters As List(Of ServerParameterModel)
 End Class
