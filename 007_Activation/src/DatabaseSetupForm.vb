@@ -9,8 +9,8 @@ Imports LorbeTro.Utils
 ''' </summary>
 Public Class DatabaseSetupForm : Implements IDatabaseConnectionView
     Private _isAccess As Boolean
-    Public Property StatusMessage As String Implements IDatabaseConnectionView.bhj
-    Public Property IsConfirmed As Boolean Implements IDatabaseConnectionView.bhk
+    Public Property StatusMessage As String Implements IDatabaseConnectionView.StatusMessage
+    Public Property IsConfirmed As Boolean Implements IDatabaseConnectionView.IsConfirmed
     Public Sub New()
         InitializeComponent()
 
@@ -94,9 +94,9 @@ Public Class DatabaseSetupForm : Implements IDatabaseConnectionView
         End Try
         MessageBox.Show(Me, "Saved; " & StatusMessage, Text)
     End Sub
-    Public Event ExecuteRequested As EventHandler Implements IDatabaseConnectionView.bhw
-    Public Event PathRequested As EventHandler Implements IDatabaseConnectionView.bhx
-    Public Property DatabaseType As DatabaseTypes Implements IDatabaseConnectionView.bhl
+    Public Event ExecuteRequested As EventHandler Implements IDatabaseConnectionView.ExecuteRequested
+    Public Event PathRequested As EventHandler Implements IDatabaseConnectionView.PathRequested
+    Public Property DatabaseType As DatabaseTypes Implements IDatabaseConnectionView.DatabaseType
         Get
             ' Only two values come out: both the SQL Server and the local SQL choice report
             ' SQLServer, and ConnectionSqlType tells them apart.
@@ -120,7 +120,7 @@ Public Class DatabaseSetupForm : Implements IDatabaseConnectionView
             End If
         End Set
     End Property
-    Public Property AccessDatabasePath As String Implements IDatabaseConnectionView.bhm
+    Public Property AccessDatabasePath As String Implements IDatabaseConnectionView.AccessDatabasePath
         Get
             Return txtAccessDatabasePath.Text
         End Get
@@ -128,7 +128,7 @@ Public Class DatabaseSetupForm : Implements IDatabaseConnectionView
             txtAccessDatabasePath.Text = value
         End Set
     End Property
-    Public Property SqlServerName As String Implements IDatabaseConnectionView.bhn
+    Public Property SqlServerName As String Implements IDatabaseConnectionView.SqlServerName
         Get
             Return txtSQLServer.Text
         End Get
@@ -136,7 +136,7 @@ Public Class DatabaseSetupForm : Implements IDatabaseConnectionView
             txtSQLServer.Text = value
         End Set
     End Property
-    Public Property SqlDataName As String Implements IDatabaseConnectionView.bho
+    Public Property SqlDataName As String Implements IDatabaseConnectionView.SqlDataName
         Get
             Return txtSQLDataName.Text
         End Get
@@ -144,7 +144,7 @@ Public Class DatabaseSetupForm : Implements IDatabaseConnectionView
             txtSQLDataName.Text = value
         End Set
     End Property
-    Public Property SqlUserID As String Implements IDatabaseConnectionView.bhp
+    Public Property SqlUserID As String Implements IDatabaseConnectionView.SqlUserID
         Get
             Return txtSQLUserID.Text
         End Get
@@ -152,7 +152,7 @@ Public Class DatabaseSetupForm : Implements IDatabaseConnectionView
             txtSQLUserID.Text = value
         End Set
     End Property
-    Public Property SqlPassword As String Implements IDatabaseConnectionView.bhq
+    Public Property SqlPassword As String Implements IDatabaseConnectionView.SqlPassword
         Get
             Return txtSQLPassword.Text
         End Get
@@ -160,7 +160,7 @@ Public Class DatabaseSetupForm : Implements IDatabaseConnectionView
             txtSQLPassword.Text = value
         End Set
     End Property
-    Public Property ConnectionSqlType As ConnSQLTypes Implements IDatabaseConnectionView.bhr
+    Public Property ConnectionSqlType As ConnSQLTypes Implements IDatabaseConnectionView.ConnectionSqlType
         '0 - Windows Author
         '1 - SQL Author
         Get
@@ -191,7 +191,7 @@ Public Class DatabaseSetupForm : Implements IDatabaseConnectionView
             End If
         End Set
     End Property
-    Public Property LocalServerName As String Implements IDatabaseConnectionView.bhs
+    Public Property LocalServerName As String Implements IDatabaseConnectionView.LocalServerName
         Get
             Return cbSQLLocalServer.Text
         End Get
@@ -199,7 +199,7 @@ Public Class DatabaseSetupForm : Implements IDatabaseConnectionView
             cbSQLLocalServer.Text = value
         End Set
     End Property
-    Public Property LocalDataName As String Implements IDatabaseConnectionView.bht
+    Public Property LocalDataName As String Implements IDatabaseConnectionView.LocalDataName
         Get
             Return txtSQLLocalDataName.Text
         End Get
@@ -207,7 +207,7 @@ Public Class DatabaseSetupForm : Implements IDatabaseConnectionView
             txtSQLLocalDataName.Text = value
         End Set
     End Property
-    Public ReadOnly Property ConnectionLabel As String Implements IDatabaseConnectionView.bhu
-    Public ReadOnly Property ConnectionHint As String Implements IDatabaseConnectionView.bhv
+    Public ReadOnly Property ConnectionLabel As String Implements IDatabaseConnectionView.ConnectionLabel
+    Public ReadOnly Property ConnectionHint As String Implements IDatabaseConnectionView.ConnectionHint
 
 End Class

@@ -14,11 +14,11 @@ Public Class DeviceSettingsForm
     ''' CurrentKey and IsModified are plain stored values that no control updates; nothing in
     ''' this class sets either one.
     ''' </summary>
-    Public Property CurrentKey As String Implements ITreeEditorView.bhy
+    Public Property CurrentKey As String Implements ITreeEditorView.CurrentKey
 
-    Public Property IsModified As Boolean Implements ITreeEditorView.bhz
+    Public Property IsModified As Boolean Implements ITreeEditorView.IsModified
 
-    Public Property SelectedNode As ComponentFactory.Krypton.Toolkit.KryptonTreeNode Implements ITreeEditorView.biv
+    Public Property SelectedNode As ComponentFactory.Krypton.Toolkit.KryptonTreeNode Implements ITreeEditorView.SelectedNode
         Get
             Return tvDeviceTree.SelectedNode
         End Get
@@ -27,7 +27,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property StatusIndex As Integer Implements ITreeEditorView.bia
+    Public Property StatusIndex As Integer Implements ITreeEditorView.StatusIndex
         Get
             Return cbStatus.SelectedIndex
         End Get
@@ -38,7 +38,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property AttLogEnabled As Boolean Implements ITreeEditorView.bib
+    Public Property AttLogEnabled As Boolean Implements ITreeEditorView.AttLogEnabled
         Get
             Return chkAttLog.Checked
         End Get
@@ -47,7 +47,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property OpLogEnabled As Boolean Implements ITreeEditorView.bic
+    Public Property OpLogEnabled As Boolean Implements ITreeEditorView.OpLogEnabled
         Get
             Return chkOpLog.Checked
         End Get
@@ -56,7 +56,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property AttPhotoEnabled As Boolean Implements ITreeEditorView.bid
+    Public Property AttPhotoEnabled As Boolean Implements ITreeEditorView.AttPhotoEnabled
         Get
             Return chkAttPhoto.Checked
         End Get
@@ -65,7 +65,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property EnrollUserEnabled As Boolean Implements ITreeEditorView.bie
+    Public Property EnrollUserEnabled As Boolean Implements ITreeEditorView.EnrollUserEnabled
         Get
             Return chkEnrollUser.Checked
         End Get
@@ -74,7 +74,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property ChgUserEnabled As Boolean Implements ITreeEditorView.bif
+    Public Property ChgUserEnabled As Boolean Implements ITreeEditorView.ChgUserEnabled
         Get
             Return chkChgUser.Checked
         End Get
@@ -83,7 +83,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property EnrollFPEnabled As Boolean Implements ITreeEditorView.big
+    Public Property EnrollFPEnabled As Boolean Implements ITreeEditorView.EnrollFPEnabled
         Get
             Return chkEnrollFP.Checked
         End Get
@@ -92,7 +92,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property ChgFPEnabled As Boolean Implements ITreeEditorView.bih
+    Public Property ChgFPEnabled As Boolean Implements ITreeEditorView.ChgFPEnabled
         Get
             Return chkChgFP.Checked
         End Get
@@ -101,7 +101,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property FPImgEnabled As Boolean Implements ITreeEditorView.bii
+    Public Property FPImgEnabled As Boolean Implements ITreeEditorView.FPImgEnabled
         Get
             Return chkFPImg.Checked
         End Get
@@ -110,7 +110,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property FaceEnabled As Boolean Implements ITreeEditorView.bij
+    Public Property FaceEnabled As Boolean Implements ITreeEditorView.FaceEnabled
         Get
             Return chkFACE.Checked
         End Get
@@ -119,7 +119,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property UserPicEnabled As Boolean Implements ITreeEditorView.bik
+    Public Property UserPicEnabled As Boolean Implements ITreeEditorView.UserPicEnabled
         Get
             Return chkUserPic.Checked
         End Get
@@ -128,7 +128,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property WorkcodeEnabled As Boolean Implements ITreeEditorView.bil
+    Public Property WorkcodeEnabled As Boolean Implements ITreeEditorView.WorkcodeEnabled
         Get
             Return chkWorkcode.Checked
         End Get
@@ -137,7 +137,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property ComparisonPhotoEnabled As Boolean Implements ITreeEditorView.bim
+    Public Property ComparisonPhotoEnabled As Boolean Implements ITreeEditorView.ComparisonPhotoEnabled
         Get
             Return chkComparationPhoto.Checked
         End Get
@@ -146,7 +146,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property LastRecordDate As Date Implements ITreeEditorView.bin
+    Public Property LastRecordDate As Date Implements ITreeEditorView.LastRecordDate
         Get
             Return dtpLastRecordDate.Value
         End Get
@@ -155,7 +155,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property ErrorDelay As Integer Implements ITreeEditorView.bio
+    Public Property ErrorDelay As Integer Implements ITreeEditorView.ErrorDelay
         Get
             ' The control value goes through CInt, so any fractional value is rounded to the
             ' nearest whole number, not cut off.
@@ -166,7 +166,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property Delay As Integer Implements ITreeEditorView.bip
+    Public Property Delay As Integer Implements ITreeEditorView.Delay
         Get
             Return CInt(nmrDelay.Value)
         End Get
@@ -175,7 +175,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property CycleReload As Integer Implements ITreeEditorView.biq
+    Public Property CycleReload As Integer Implements ITreeEditorView.CycleReload
         Get
             Return CInt(nmrCycleReLoad.Value)
         End Get
@@ -184,7 +184,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property TimeZoneIndex As Integer Implements ITreeEditorView.bir
+    Public Property TimeZoneIndex As Integer Implements ITreeEditorView.TimeZoneIndex
         Get
             ' TimeZoneIndex goes through ComboBoxBinder in both directions instead of
             ' SelectedIndex. Keep the getter, the setter and the list fill in New on the same
@@ -196,7 +196,7 @@ Public Class DeviceSettingsForm
         End Set
     End Property
 
-    Public Property RegDataPriorityIndex As Integer Implements ITreeEditorView.bis
+    Public Property RegDataPriorityIndex As Integer Implements ITreeEditorView.RegDataPriorityIndex
         Get
             Return cbRegDataPriority.SelectedIndex
         End Get
@@ -211,13 +211,13 @@ Public Class DeviceSettingsForm
     ''' This is write-only, so the serial number can be shown but not read back through the
     ''' view.
     ''' </summary>
-    Public WriteOnly Property SerialNumber As String Implements ITreeEditorView.biu
+    Public WriteOnly Property SerialNumber As String Implements ITreeEditorView.SerialNumber
         Set(value As String)
             txtSerialNumber.Text = value
         End Set
     End Property
 
-    Public Property DoRestart As Boolean Implements ITreeEditorView.bit
+    Public Property DoRestart As Boolean Implements ITreeEditorView.DoRestart
         Get
             Return chkDoRestart.Checked
         End Get
@@ -263,25 +263,25 @@ Public Class DeviceSettingsForm
         AddHandler tvDeviceTree.NodeSelected, AddressOf tvDeviceTree_NodeSelected
     End Sub
 
-    Public Event NodeSelected As EventHandler(Of TreeViewEventArgs) Implements ITreeEditorView.biw
-    Public Event UpdateParamsRequested As System.EventHandler Implements ITreeEditorView.bix
-    Public Event AddMacRequested As System.EventHandler Implements ITreeEditorView.biy
-    Public Event AddProductionTimeRequested As System.EventHandler Implements ITreeEditorView.biz
-    Public Event DeleteRequested As System.EventHandler Implements ITreeEditorView.bja
-    Public Event OnlineLicenseRequested As System.EventHandler Implements ITreeEditorView.bjb
-    Public Event OfflineLicenseRequested As System.EventHandler Implements ITreeEditorView.bjc
-    Public Event AllOnlineLicenseRequested As System.EventHandler Implements ITreeEditorView.bjd
-    Public Event ConnectAllRequested As System.EventHandler Implements ITreeEditorView.bje
+    Public Event NodeSelected As EventHandler(Of TreeViewEventArgs) Implements ITreeEditorView.NodeSelected
+    Public Event UpdateParamsRequested As System.EventHandler Implements ITreeEditorView.UpdateParamsRequested
+    Public Event AddMacRequested As System.EventHandler Implements ITreeEditorView.AddMacRequested
+    Public Event AddProductionTimeRequested As System.EventHandler Implements ITreeEditorView.AddProductionTimeRequested
+    Public Event DeleteRequested As System.EventHandler Implements ITreeEditorView.DeleteRequested
+    Public Event OnlineLicenseRequested As System.EventHandler Implements ITreeEditorView.OnlineLicenseRequested
+    Public Event OfflineLicenseRequested As System.EventHandler Implements ITreeEditorView.OfflineLicenseRequested
+    Public Event AllOnlineLicenseRequested As System.EventHandler Implements ITreeEditorView.AllOnlineLicenseRequested
+    Public Event ConnectAllRequested As System.EventHandler Implements ITreeEditorView.ConnectAllRequested
 
     ''' <summary>
     ''' This uses EventHandler(Of EventArgs) where the events above use System.EventHandler. The
     ''' arguments are the same, but the delegate types differ.
     ''' </summary>
-    Public Event DisconnectAllRequested As EventHandler(Of System.EventArgs) Implements ITreeEditorView.bjf
+    Public Event DisconnectAllRequested As EventHandler(Of System.EventArgs) Implements ITreeEditorView.DisconnectAllRequested
 
-    Public Event AddOtherParameterRequested As EventHandler(Of System.EventArgs) Implements ITreeEditorView.bjg
+    Public Event AddOtherParameterRequested As EventHandler(Of System.EventArgs) Implements ITreeEditorView.AddOtherParameterRequested
 
-    Public Event DeleteAllCommandRequested As EventHandler(Of System.EventArgs) Implements ITreeEditorView.bjh
+    Public Event DeleteAllCommandRequested As EventHandler(Of System.EventArgs) Implements ITreeEditorView.DeleteAllCommandRequested
 
     Private ReadOnly _devices As New ServerFormDefaults()
 

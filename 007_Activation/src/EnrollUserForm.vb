@@ -6,9 +6,9 @@ Imports LorbeTro.Models
 Partial Public Class EnrollUserForm : Inherits WseChildForm
     Implements IBindingView
 
-    Public Event NodeSelected As EventHandler(Of TreeViewEventArgs) Implements IBindingView.bjk
-    Public Event ReloadRequested As EventHandler(Of EventArgs) Implements IBindingView.bjl
-    Public Event UsersSelected As EventHandler(Of UsersEventArgs) Implements IBindingView.bjm
+    Public Event NodeSelected As EventHandler(Of TreeViewEventArgs) Implements IBindingView.NodeSelected
+    Public Event ReloadRequested As EventHandler(Of EventArgs) Implements IBindingView.ReloadRequested
+    Public Event UsersSelected As EventHandler(Of UsersEventArgs) Implements IBindingView.UsersSelected
 
     Public Sub New()
         InitializeComponent()
@@ -36,9 +36,9 @@ Partial Public Class EnrollUserForm : Inherits WseChildForm
 
     Private userRepository As IUserRepository
 
-    Public Property BindingKey As String Implements IBindingView.bji
+    Public Property BindingKey As String Implements IBindingView.BindingKey
 
-    Public Property IsBound As Boolean Implements IBindingView.bjj
+    Public Property IsBound As Boolean Implements IBindingView.IsBound
 
     ''' <summary>
     ''' Private, so the form cursor is set only through IBindingView.

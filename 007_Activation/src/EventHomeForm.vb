@@ -45,9 +45,9 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
 
     Private command As CommandView
 
-    Property _SysLoading As String Implements IEditableItem.bjt
+    Property _SysLoading As String Implements IEditableItem.SysLoading
 
-    Property _IsFirstLoad As Boolean Implements IEditableItem.bju
+    Property _IsFirstLoad As Boolean Implements IEditableItem.IsFirstLoad
 
     ''' <summary>The proxy's Windows service (the proxy program's name).</summary>
     Private Const ServiceName As String = "LorbeTroProxy"

@@ -88,71 +88,71 @@ Interface IPageItemView
 End Interface
 
 Interface IDatabaseConnectionView
-    Property bhj As String
-    Property bhk As Boolean
-    Property bhl As DatabaseTypes
-    Property bhm As String
-    Property bhn As String
-    Property bho As String
-    Property bhp As String
-    Property bhq As String
-    Property bhr As ConnSQLTypes
-    Property bhs As String
-    Property bht As String
-    ReadOnly Property bhu As String
-    ReadOnly Property bhv As String
-    Event bhw As EventHandler
-    Event bhx As EventHandler
+    Property StatusMessage As String
+    Property IsConfirmed As Boolean
+    Property DatabaseType As DatabaseTypes
+    Property AccessDatabasePath As String
+    Property SqlServerName As String
+    Property SqlDataName As String
+    Property SqlUserID As String
+    Property SqlPassword As String
+    Property ConnectionSqlType As ConnSQLTypes
+    Property LocalServerName As String
+    Property LocalDataName As String
+    ReadOnly Property ConnectionLabel As String
+    ReadOnly Property ConnectionHint As String
+    Event ExecuteRequested As EventHandler
+    Event PathRequested As EventHandler
 End Interface
 
 Interface ITreeEditorView
-    Property bhy As String
-    Property bhz As Boolean
-    Property bia As Integer
-    Property bib As Boolean
-    Property bic As Boolean
-    Property bid As Boolean
-    Property bie As Boolean
-    Property bif As Boolean
-    Property big As Boolean
-    Property bih As Boolean
-    Property bii As Boolean
-    Property bij As Boolean
-    Property bik As Boolean
-    Property bil As Boolean
-    Property bim As Boolean
-    Property bin As DateTime
-    Property bio As Integer
-    Property bip As Integer
-    Property biq As Integer
-    Property bir As Integer
-    Property bis As Integer
-    Property bit As Boolean
+    Property CurrentKey As String
+    Property IsModified As Boolean
+    Property StatusIndex As Integer
+    Property AttLogEnabled As Boolean
+    Property OpLogEnabled As Boolean
+    Property AttPhotoEnabled As Boolean
+    Property EnrollUserEnabled As Boolean
+    Property ChgUserEnabled As Boolean
+    Property EnrollFPEnabled As Boolean
+    Property ChgFPEnabled As Boolean
+    Property FPImgEnabled As Boolean
+    Property FaceEnabled As Boolean
+    Property UserPicEnabled As Boolean
+    Property WorkcodeEnabled As Boolean
+    Property ComparisonPhotoEnabled As Boolean
+    Property LastRecordDate As DateTime
+    Property ErrorDelay As Integer
+    Property Delay As Integer
+    Property CycleReload As Integer
+    Property TimeZoneIndex As Integer
+    Property RegDataPriorityIndex As Integer
+    Property DoRestart As Boolean
     ''' <summary>
-    ''' biu is WriteOnly, so callers that need the serial number must keep their own copy.
+    ''' SerialNumber is WriteOnly, so callers that need the serial number must keep their own copy.
     ''' </summary>
-    WriteOnly Property biu As String
-    Property biv As KryptonTreeNode
-    Event biw As EventHandler(Of TreeViewEventArgs)
-    Event bix As EventHandler
-    Event biy As EventHandler
-    Event biz As EventHandler
-    Event bja As EventHandler
-    Event bjb As EventHandler
-    Event bjc As EventHandler
-    Event bjd As EventHandler
-    Event bje As EventHandler
-    Event bjf As EventHandler(Of EventArgs)
-    Event bjg As EventHandler(Of EventArgs)
-    Event bjh As EventHandler(Of EventArgs)
+    WriteOnly Property SerialNumber As String
+    Property SelectedNode As KryptonTreeNode
+    Event NodeSelected As EventHandler(Of TreeViewEventArgs)
+    Event UpdateParamsRequested As EventHandler
+    Event AddMacRequested As EventHandler
+    Event AddProductionTimeRequested As EventHandler
+    Event DeleteRequested As EventHandler
+    Event OnlineLicenseRequested As EventHandler
+    Event OfflineLicenseRequested As EventHandler
+    Event AllOnlineLicenseRequested As EventHandler
+    Event ConnectAllRequested As EventHandler
+    Event DisconnectAllRequested As EventHandler(Of EventArgs)
+    Event AddOtherParameterRequested As EventHandler(Of EventArgs)
+    Event DeleteAllCommandRequested As EventHandler(Of EventArgs)
 End Interface
 Interface IBindingView
     Property Cursor As Cursor
-    Property bji As String
-    Property bjj As Boolean
-    Event bjk As EventHandler(Of TreeViewEventArgs)
-    Event bjl As EventHandler(Of EventArgs)
-    Event bjm As EventHandler(Of UsersEventArgs)
+    Property BindingKey As String
+    Property IsBound As Boolean
+    Event NodeSelected As EventHandler(Of TreeViewEventArgs)
+    Event ReloadRequested As EventHandler(Of EventArgs)
+    Event UsersSelected As EventHandler(Of UsersEventArgs)
 End Interface
 
 Interface IListViewItemView
@@ -165,8 +165,8 @@ Interface IListViewItemView
 End Interface
 
 Interface IEditableItem
-    Property bjt As String
-    Property bju As Boolean
+    Property SysLoading As String
+    Property IsFirstLoad As Boolean
 End Interface
 
 Interface IDeviceFormView
@@ -182,42 +182,42 @@ Interface IDeviceFormView
 End Interface
 
 Interface IConnectionConfigView
-    Property bke As String
-    Property bkf As Boolean
-    Property bkg As Boolean
-    Property bkh As String
-    Property bki As String
-    Property bkj As String
-    Property bkk As String
-    Property bkl As String
-    Property bkm As String
-    Property bkn As String
-    Property bko As String
-    Property bkp As String
-    Property bkq As Integer
-    Property bkr As String
-    Event bks As EventHandler
-    Event bkt As EventHandler
+    Property OriginalPath As String
+    Property PathChanged As Boolean
+    Property OptionByFolder As Boolean
+    Property PathLocal As String
+    Property ColorOperation As String
+    Property ColorOperationLog As String
+    Property ColorError As String
+    Property ColorUserInfo As String
+    Property ColorRegistedData As String
+    Property AttlogColorHtml As String
+    Property CreateCmdColorHtml As String
+    Property SendCmdColorHtml As String
+    Property LimitedCpuCount As Integer
+    Property ResultCmdColorHtml As String
+    Event SelectedPathChanged As EventHandler
+    Event SelectedColorChanged As EventHandler
 End Interface
 
 Interface IPageSettingsView
-    Property bku As String
-    Property bkv As Boolean
-    Property bkw As Boolean
-    Property bkx As String
-    Property bky As Integer
-    Property bkz As String
-    Property bla As Boolean
-    Property blb As Integer
-    Property blc As Integer
-    Property bld As Integer
-    Property ble As Boolean
-    Property blf As Integer
-    Property blg As Boolean
-    Property blh As Boolean
-    Event bli As EventHandler
-    Event blj As EventHandler
-    Event blk As EventHandler
+    Property CodeID As String
+    Property IsVisible As Boolean
+    Property AutoStartServerWhenStartWindows As Boolean
+    Property NetAddress As String
+    Property TCPPort As Integer
+    Property KeyMac As String
+    Property SelectedGroupSync As Boolean
+    Property BufferSize As Integer
+    Property ReceiveTimeout As Integer
+    Property SendTimeout As Integer
+    Property UpdateCloudServerInfo As Boolean
+    Property UserFullCodeLength As Integer
+    Property TimeOutWebsocketEnabled As Boolean
+    Property AlwaysUpdateUserFullCode As Boolean
+    Event ExecuteClicked As EventHandler
+    Event ClosingClicked As EventHandler
+    Event GetIPClicked As EventHandler
 End Interface
 
 ''' <summary>

@@ -4,8 +4,8 @@ Imports LorbeTro.LocalDatabase
 Partial Public Class LocalSettingsForm
     Implements IConnectionConfigView
 
-    Public Event SelectedPathChanged As EventHandler Implements IConnectionConfigView.bks
-    Public Event SelectedColorChanged As EventHandler Implements IConnectionConfigView.bkt
+    Public Event SelectedPathChanged As EventHandler Implements IConnectionConfigView.SelectedPathChanged
+    Public Event SelectedColorChanged As EventHandler Implements IConnectionConfigView.SelectedColorChanged
 
     Private _ocurrentpath As String
     Private _chgpath As Boolean
@@ -94,7 +94,7 @@ Partial Public Class LocalSettingsForm
     ''' OriginalPath and PathChanged only store what the caller sets and are not tied to any
     ''' control.
     ''' </summary>
-    Public Property OriginalPath As String Implements IConnectionConfigView.bke
+    Public Property OriginalPath As String Implements IConnectionConfigView.OriginalPath
         Get
             Return _ocurrentpath
         End Get
@@ -103,7 +103,7 @@ Partial Public Class LocalSettingsForm
         End Set
     End Property
 
-    Public Property PathChanged As Boolean Implements IConnectionConfigView.bkf
+    Public Property PathChanged As Boolean Implements IConnectionConfigView.PathChanged
         Get
             Return _chgpath
         End Get
@@ -117,7 +117,7 @@ Partial Public Class LocalSettingsForm
     ''' unchecked. The setter keeps both radio buttons opposite and enables the folder text box and
     ''' browse button only for the chosen-folder option.
     ''' </summary>
-    Property OptionByFolder As Boolean Implements IConnectionConfigView.bkg
+    Property OptionByFolder As Boolean Implements IConnectionConfigView.OptionByFolder
         Get
             Return Not rdDefaultPath.Checked
         End Get
@@ -133,7 +133,7 @@ Partial Public Class LocalSettingsForm
     ''' The text is returned whichever option is selected, so OptionByFolder tells whether it
     ''' applies.
     ''' </summary>
-    Property PathLocal As String Implements IConnectionConfigView.bkh
+    Property PathLocal As String Implements IConnectionConfigView.PathLocal
         Get
             Return txtDataDirectory.Text
         End Get
@@ -146,7 +146,7 @@ Partial Public Class LocalSettingsForm
     ''' Each colour property passes an HTML colour code string to and from its colour button.
     ''' Tranfer does the conversion both ways.
     ''' </summary>
-    Property ColorOperation As String Implements IConnectionConfigView.bki
+    Property ColorOperation As String Implements IConnectionConfigView.ColorOperation
         Get
             Return Tranfer.ToHtmlColorCode(btRequestColor.SelectedColor)
         End Get
@@ -155,7 +155,7 @@ Partial Public Class LocalSettingsForm
         End Set
     End Property
 
-    Property ColorOperationLog As String Implements IConnectionConfigView.bkj
+    Property ColorOperationLog As String Implements IConnectionConfigView.ColorOperationLog
         Get
             Return Tranfer.ToHtmlColorCode(btOpLogColor.SelectedColor)
         End Get
@@ -164,7 +164,7 @@ Partial Public Class LocalSettingsForm
         End Set
     End Property
 
-    Property ColorError As String Implements IConnectionConfigView.bkk
+    Property ColorError As String Implements IConnectionConfigView.ColorError
         Get
             Return Tranfer.ToHtmlColorCode(btErrorColor.SelectedColor)
         End Get
@@ -173,7 +173,7 @@ Partial Public Class LocalSettingsForm
         End Set
     End Property
 
-    Property ColorUserInfo As String Implements IConnectionConfigView.bkl
+    Property ColorUserInfo As String Implements IConnectionConfigView.ColorUserInfo
         Get
             Return Tranfer.ToHtmlColorCode(btUserInfoColor.SelectedColor)
         End Get
@@ -182,7 +182,7 @@ Partial Public Class LocalSettingsForm
         End Set
     End Property
 
-    Property ColorRegistedData As String Implements IConnectionConfigView.bkm
+    Property ColorRegistedData As String Implements IConnectionConfigView.ColorRegistedData
         Get
             Return Tranfer.ToHtmlColorCode(btRegisteredDataColor.SelectedColor)
         End Get
@@ -191,7 +191,7 @@ Partial Public Class LocalSettingsForm
         End Set
     End Property
 
-    Property AttlogColorHtml As String Implements IConnectionConfigView.bkn
+    Property AttlogColorHtml As String Implements IConnectionConfigView.AttlogColorHtml
         Get
             Return Tranfer.ToHtmlColorCode(btAttlogColor.SelectedColor)
         End Get
@@ -200,7 +200,7 @@ Partial Public Class LocalSettingsForm
         End Set
     End Property
 
-    Property CreateCmdColorHtml As String Implements IConnectionConfigView.bko
+    Property CreateCmdColorHtml As String Implements IConnectionConfigView.CreateCmdColorHtml
         Get
             Return Tranfer.ToHtmlColorCode(btCreateCmdColor.SelectedColor)
         End Get
@@ -209,7 +209,7 @@ Partial Public Class LocalSettingsForm
         End Set
     End Property
 
-    Property SendCmdColorHtml As String Implements IConnectionConfigView.bkp
+    Property SendCmdColorHtml As String Implements IConnectionConfigView.SendCmdColorHtml
         Get
             Return Tranfer.ToHtmlColorCode(btSendCmdColor.SelectedColor)
         End Get
@@ -218,7 +218,7 @@ Partial Public Class LocalSettingsForm
         End Set
     End Property
 
-    Property ResultCmdColorHtml As String Implements IConnectionConfigView.bkr
+    Property ResultCmdColorHtml As String Implements IConnectionConfigView.ResultCmdColorHtml
         Get
             Return Tranfer.ToHtmlColorCode(btResultCmdColor.SelectedColor)
         End Get
@@ -227,7 +227,7 @@ Partial Public Class LocalSettingsForm
         End Set
     End Property
 
-    Property LimitedCpuCount As Integer Implements IConnectionConfigView.bkq
+    Property LimitedCpuCount As Integer Implements IConnectionConfigView.LimitedCpuCount
         Get
             ' CInt rounds a Decimal to the nearest whole number, with halves going to the even
             ' one, so 2.5 gives 2 and 3.5 gives 4.

@@ -32,9 +32,9 @@ Public Class ServerParametersForm
     ''' <summary>
     ''' These two auto-properties only store their values; no control shows or edits them.
     ''' </summary>
-    Public Property CodeID As String Implements IPageSettingsView.bku
-    Public Property IsVisible As Boolean Implements IPageSettingsView.bkv
-    Public Property NetAddress As String Implements IPageSettingsView.bkx
+    Public Property CodeID As String Implements IPageSettingsView.CodeID
+    Public Property IsVisible As Boolean Implements IPageSettingsView.IsVisible
+    Public Property NetAddress As String Implements IPageSettingsView.NetAddress
         Get
             Return txtNetAddress.Text
         End Get
@@ -43,7 +43,7 @@ Public Class ServerParametersForm
         End Set
     End Property
 
-    Public Property TCPPort As Integer Implements IPageSettingsView.bky
+    Public Property TCPPort As Integer Implements IPageSettingsView.TCPPort
         Get
             Return Check.ParserInt(txtTCPPort.Text)
         End Get
@@ -55,9 +55,9 @@ Public Class ServerParametersForm
     ''' <summary>
     ''' Stored only; no control on this form shows or edits this value.
     ''' </summary>
-    Public Property AutoStartServerWhenStartWindows As Boolean Implements IPageSettingsView.bkw
+    Public Property AutoStartServerWhenStartWindows As Boolean Implements IPageSettingsView.AutoStartServerWhenStartWindows
 
-    Public Property SelectedGroupSync As Boolean Implements IPageSettingsView.bla
+    Public Property SelectedGroupSync As Boolean Implements IPageSettingsView.SelectedGroupSync
         Get
             ' With nothing selected, SelectedValue is Nothing, and CBool(Nothing) gives False.
             Return CBool(cbGroupSync.SelectedValue)
@@ -67,7 +67,7 @@ Public Class ServerParametersForm
         End Set
     End Property
 
-    Public Property KeyMac As String Implements IPageSettingsView.bkz
+    Public Property KeyMac As String Implements IPageSettingsView.KeyMac
         Get
             Return txtKeyMac.Text
         End Get
@@ -75,7 +75,7 @@ Public Class ServerParametersForm
             txtKeyMac.Text = value
         End Set
     End Property
-    Public Property UpdateCloudServerInfo As Boolean Implements IPageSettingsView.ble
+    Public Property UpdateCloudServerInfo As Boolean Implements IPageSettingsView.UpdateCloudServerInfo
         Get
             Return chkUpdateCloudServerInfo.Checked
         End Get
@@ -84,7 +84,7 @@ Public Class ServerParametersForm
         End Set
     End Property
 
-    Public Property BufferSize As Integer Implements IPageSettingsView.blb
+    Public Property BufferSize As Integer Implements IPageSettingsView.BufferSize
         Get
             ' Convert.ToInt32 on a Decimal rounds half to even (2.5 gives 2, 3.5 gives 4). A value
             ' outside the Integer range throws OverflowException.
@@ -95,7 +95,7 @@ Public Class ServerParametersForm
         End Set
     End Property
 
-    Public Property ReceiveTimeout As Integer Implements IPageSettingsView.blc
+    Public Property ReceiveTimeout As Integer Implements IPageSettingsView.ReceiveTimeout
         Get
             Return Convert.ToInt32(nmrReceiveTimeout.Value)
         End Get
@@ -104,7 +104,7 @@ Public Class ServerParametersForm
         End Set
     End Property
 
-    Public Property SendTimeout As Integer Implements IPageSettingsView.bld
+    Public Property SendTimeout As Integer Implements IPageSettingsView.SendTimeout
         Get
             Return Convert.ToInt32(nmrSendTimeout.Value)
         End Get
@@ -113,7 +113,7 @@ Public Class ServerParametersForm
         End Set
     End Property
 
-    Public Property TimeOutWebsocketEnabled As Boolean Implements IPageSettingsView.blg
+    Public Property TimeOutWebsocketEnabled As Boolean Implements IPageSettingsView.TimeOutWebsocketEnabled
         Get
             Return chkTimeOutWebsocket.Checked
         End Get
@@ -123,7 +123,7 @@ Public Class ServerParametersForm
         End Set
     End Property
 
-    Public Property UserFullCodeLength As Integer Implements IPageSettingsView.blf
+    Public Property UserFullCodeLength As Integer Implements IPageSettingsView.UserFullCodeLength
         Get
             Return Convert.ToInt32(nmrUserFullCodeLenght.Value)
         End Get
@@ -132,7 +132,7 @@ Public Class ServerParametersForm
         End Set
     End Property
 
-    Public Property AlwaysUpdateUserFullCode As Boolean Implements IPageSettingsView.blh
+    Public Property AlwaysUpdateUserFullCode As Boolean Implements IPageSettingsView.AlwaysUpdateUserFullCode
         Get
             Return chkAlwaysUpdateUserFullCode.Checked
         End Get
@@ -140,9 +140,9 @@ Public Class ServerParametersForm
             chkAlwaysUpdateUserFullCode.Checked = value
         End Set
     End Property
-    Public Event ExecuteClicked As EventHandler Implements IPageSettingsView.bli
-    Public Event ClosingClicked As EventHandler Implements IPageSettingsView.blj
-    Public Event GetIPClicked As EventHandler Implements IPageSettingsView.blk
+    Public Event ExecuteClicked As EventHandler Implements IPageSettingsView.ExecuteClicked
+    Public Event ClosingClicked As EventHandler Implements IPageSettingsView.ClosingClicked
+    Public Event GetIPClicked As EventHandler Implements IPageSettingsView.GetIPClicked
 
     ''' <summary>
     ''' Shows the proxy's server parameters from its store; a value that the store does not hold
