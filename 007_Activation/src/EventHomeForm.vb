@@ -19,7 +19,7 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
 
         ' Called after InitializeComponent so that the controls created by the designer already
         ' exist.
-        BtnLanguage_Click()
+        SetButtonTexts()
 
 
         lbServerStatus.Values.Text = Localizer.Localize(234, "Server status:")
@@ -58,7 +58,7 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
     ''' <summary>
     ''' Sets the texts of the buttons and the request check box (the program has one language).
     ''' </summary>
-    Private Sub BtnLanguage_Click()
+    Private Sub SetButtonTexts()
         btStartService.Text = "Start service"
         btStopService.Text = "Stop service"
         btRestartService.Text = "Restart service"
