@@ -25,9 +25,9 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
         lbServerStatus.Values.Text = Localizer.Localize(234, "Server status:")
         ' The label always starts as stopped, because the constructor never queries the service.
         lbServerStatus.Values.ExtraText = Localizer.Localize(233, "Stopped")
-        ' CommandInterface is ReadOnly, so it can only be assigned here in the constructor or at
+        ' DeviceScanner is ReadOnly, so it can only be assigned here in the constructor or at
         ' its declaration.
-        CommandInterface = New ScreenController()
+        DeviceScanner = New LanDeviceScanner()
 
 
     End Sub
@@ -39,7 +39,7 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
 
     Private IsLocked As Integer
 
-    Private ReadOnly CommandInterface As IFoundDeviceScanner
+    Private ReadOnly DeviceScanner As IFoundDeviceScanner
 
     Private PopupCtl As LorbeTro.Controls.Popup
 
@@ -174,7 +174,7 @@ Partial Public Class EventHomeForm : Inherits LorbeTro.Controls.WseChildForm
     Private Async Sub btFindDevice_Click(sender As Object, e As EventArgs) Handles btFindDevice.Click
         btFindDevice.Enabled = False
         lbInfo.Values.Text = "Finding devices..."
-        Dim found = Await Task.Run(Function() CommandInterface.ScanDevices())
+        Dim found = Await Task.Run(Function() DeviceScanner.ScanDevices())
         lbInfo.Values.Text = $"{found.Count} device(s) found"
         btFindDevice.Enabled = True
         Using list As New DeviceListForm With {.Machines = found}

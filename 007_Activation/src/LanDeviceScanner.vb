@@ -6,7 +6,7 @@ Imports LorbeTro.Utils
 ''' Finds the terminals on the proxy's LAN for the home page: the hosts of the /24 of the proxy's
 ''' IPAddress parameter that answer a ping and have a hardware address (LANHelper).
 ''' </summary>
-Friend Class ScreenController
+Friend Class LanDeviceScanner
     Implements IFoundDeviceScanner
 
     Public Function FormatDeviceEndpoint(subNet As String, port As Integer) As String Implements IFoundDeviceScanner.FormatDeviceEndpoint
