@@ -9,7 +9,7 @@ Partial Public Class DeviceFilterPanel
     Public Sub New()
         InitializeComponent()
         FilterTextBox.WaterMarkText = Localizer.Localize(24, "Filter")
-        _treeRenderer = New PalmDeviceAdapter()
+        _treeRenderer = New CheckedDeviceTreeRenderer()
         ' Runs after _treeRenderer is assigned, so the renderer is already set when the tree first
         ' loads.
         LoadTree()

@@ -17,7 +17,7 @@ Friend Module DeviceTreeNodes
 End Module
 
 ''' <summary>The home page's device tree.</summary>
-Friend Class FingerprintDeviceAdapter
+Friend Class DeviceTreeBinder
     Implements IFilterableTreeBinder
 
     Public Sub BindFilterableTree(deviceTree As FilterableTreeView) Implements IFilterableTreeBinder.BindFilterableTree
@@ -27,8 +27,8 @@ Friend Class FingerprintDeviceAdapter
 End Class
 
 ''' <summary>The device tree of the device and user screens (no caller asks for the users under the terminals).</summary>
-Class CardDeviceAdapter
-    Inherits FingerprintDeviceAdapter
+Class DeviceTreeRenderer
+    Inherits DeviceTreeBinder
     Implements IFilterableTreeRenderer
 
     Public Sub RenderFilterableTree(deviceTree As FilterableTreeView, addEmployees As Boolean) Implements IFilterableTreeRenderer.RenderFilterableTree
@@ -37,7 +37,7 @@ Class CardDeviceAdapter
 End Class
 
 ''' <summary>The device tree with check boxes: checking the root checks every terminal.</summary>
-Class PalmDeviceAdapter
+Class CheckedDeviceTreeRenderer
     Implements ITriStateTreeRenderer
 
     Public Sub RenderTriStateTree(deviceTree As TriStateTreeView) Implements ITriStateTreeRenderer.RenderTriStateTree

@@ -8,7 +8,7 @@ Public Class DeviceTreePanel
     Public Sub New()
         InitializeComponent()
         tvDev.WaterMarkText = Localizer.Localize(24, "Filter")
-        _treeBinder = New FingerprintDeviceAdapter()
+        _treeBinder = New DeviceTreeBinder()
         ' The handler is attached here, after tvDev exists.
         AddHandler tvDev.RefreshAction, AddressOf tvDev_RefreshAction
         AddHandler tvDev.AfterSelect, Sub(sender, e) RaiseEvent NodeSelected(Me, e)

@@ -11,7 +11,7 @@ Partial Public Class FilterTreePanel
     Public Sub New()
         InitializeComponent()
         tvDev.WaterMarkText = Localizer.Localize(24, "Filter")
-        _renderer = New CardDeviceAdapter()
+        _renderer = New DeviceTreeRenderer()
         AddHandler tvDev.RefreshAction, AddressOf tvDev_RefreshOrSelect
         AddHandler Me.Load, AddressOf FilterTreePanel_Load
         AddHandler tvDev.AfterSelect, AddressOf tvDev_RefreshOrSelect
