@@ -11,7 +11,7 @@ Public Class DeviceListForm
 
     Public Property Machines() As List(Of FoundDeviceModel)
 
-    Private dataTable As BindingSource
+    Private machineSource As BindingSource
 
     Private _ProxyRepository As ProxyServerRepository
 
@@ -41,8 +41,8 @@ Public Class DeviceListForm
     ''' </summary>
     Private Sub DeviceListForm_Load(sender As Object, e As EventArgs)
         If Machines Is Nothing Then Machines = New List(Of FoundDeviceModel)
-        dataTable = New BindingSource With {.DataSource = Machines}
-        GridDevice.DataSource = dataTable
+        machineSource = New BindingSource With {.DataSource = Machines}
+        GridDevice.DataSource = machineSource
         Dim serverAddress = AppSettings.ServerParameters.FirstOrDefault(Function(p) p.ParamName = "IPAddress")?.ParamValue
         If LorbeTro.Utils.Check.ValidateIPv4(serverAddress) Then txtNetAddress.Text = LorbeTro.Utils.LANHelper.GetIPRange(serverAddress)
     End Sub
@@ -51,7 +51,7 @@ Public Class DeviceListForm
         For Each machine In Machines
             machine.IsChecked = chkIsChecked.Checked
         Next
-        dataTable.ResetBindings(False)
+        machineSource.ResetBindings(False)
     End Sub
 
     ''' <summary>
@@ -79,7 +79,7 @@ Public Class DeviceListForm
         For Each pair In found
             Machines.Add(New FoundDeviceModel With {.IPAddress = pair.Key.ToString(), .MAC = LorbeTro.Utils.Tranfer.ToString(pair.Value, ":")})
         Next
-        dataTable.ResetBindings(False)
+        machineSource.ResetBindings(False)
         lstInfo.Items.Add($"{found.Count} device(s) found in {range}.")
         btScan.Enabled = True
     End Sub
@@ -93,6 +93,6 @@ Public Class DeviceListForm
         For Each machine In Machines.Where(Function(m) m.IsChecked)
             lstInfo.Items.Add($"{machine.IPAddress}: {machine.Note}")
         Next
-        dataTable.ResetBindings(False)
+        machineSource.ResetBindings(False)
     End Sub
 End Class

@@ -31,16 +31,16 @@ Public Class UserManagementForm2
 
     Public Property DesNode As TreeNode
 
-    Private dbEnrollUsers As String
+    Private selectedNode As String
 
     ''' <summary>
     ''' Lists the users of DesNode's terminal; the terminals to send them to are ticked in DevTree.
     ''' </summary>
     Private Sub UserManagementForm2_Load(sender As Object, e As EventArgs)
         If DesNode Is Nothing Then Return
-        dbEnrollUsers = DesNode.Name
+        selectedNode = DesNode.Name
         Text &= " - " & DesNode.Text
-        userRepository = New DeviceUserRepository(dbEnrollUsers, AppState.DataDirectory)
+        userRepository = New DeviceUserRepository(selectedNode, AppState.DataDirectory)
         FindUser.Node = DesNode
         FindUser_FindRequested(Me, New UsersEventArgs(userRepository.GetUsers()))
     End Sub
