@@ -6,8 +6,7 @@ Partial Public Class AttendanceExportForm
 
     Public Sub New()
         InitializeComponent()
-        Dim e As Bitmap = ResourceAccess.cmd
-        Me.Icon = Icon.FromHandle(e.GetHicon())
+        Me.Icon = Icon.FromHandle(ResourceAccess.cmd.GetHicon())
         cbDataType.Items.Add(Localizer.Localize(731, "Attlogs"))
         cbDataType.Items.Add(Localizer.Localize(732, "Attphotos"))
         ' Index 0 selects attendance logs, because indexes follow the order the items were added.

@@ -19,8 +19,7 @@ Public Class DeviceListForm
         ' This call is required by the designer.
         InitializeComponent()
         ' Add any initialization after the InitializeComponent() call.
-        Dim ico = ResourceAccess.dev16
-        Me.Icon = Icon.FromHandle(ico.GetHicon)
+        Me.Icon = Icon.FromHandle(ResourceAccess.dev16.GetHicon)
         Me.Text = Localizer.Localize(957, "Devices in LAN")
         _ProxyRepository = New ProxyServerRepository()
         ' Saved proxy server settings are loaded into the shared setting at construction, before

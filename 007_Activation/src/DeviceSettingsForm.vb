@@ -239,12 +239,12 @@ Public Class DeviceSettingsForm
         ComboBoxBinder.FillTimeZones(Me.cbTimeZone)
         ' The order of these Items.Add calls fixes what each StatusIndex value means.
         ' Reordering them changes the meaning of stored indexes.
-        Dim statusConnected As Integer = Me.cbStatus.Items.Add(Localizer.Localize(78, "Connected"))
+        Me.cbStatus.Items.Add(Localizer.Localize(78, "Connected"))
         Me.cbStatus.Items.Add(Localizer.Localize(79, "Disconnected"))
         ' As with status, the add order here decides what each RegDataPriorityIndex value
         ' means.
-        Dim bssPrivateData As Integer = Me.cbRegDataPriority.Items.Add(Localizer.Localize(819, "Private data"))
-        Dim bssGeneral As Integer = Me.cbRegDataPriority.Items.Add(Localizer.Localize(820, "General main data"))
+        Me.cbRegDataPriority.Items.Add(Localizer.Localize(819, "Private data"))
+        Me.cbRegDataPriority.Items.Add(Localizer.Localize(820, "General main data"))
         ' Every handler is attached only here. The controls are also declared WithEvents, so
         ' adding a Handles clause for the same event would make the handler run twice.
         AddHandler Me.Shown, AddressOf DeviceSettingsForm_Shown

@@ -16,9 +16,8 @@ Partial Public Class LocalSettingsForm
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        Dim bmp = ResourceAccess.setting
         ' The window icon is made from the bitmap returned by ResourceAccess.setting.
-        Icon = Icon.FromHandle(bmp.GetHicon)
+        Icon = Icon.FromHandle(ResourceAccess.setting.GetHicon)
 
         Me.Text = Localizer.Localize(889, "Local settings")
         Me.GrpLocaldatabase.Values.Heading = Localizer.Localize(849, "Device database")

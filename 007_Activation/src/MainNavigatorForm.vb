@@ -40,8 +40,7 @@ Public Class MainNavigatorForm
     ''' </summary>
     Private Sub ShowServicePage()
         Dim top = 12
-        For Each homeLabel In {HomePage.lbServerStatus, HomePage.lbInfo}
-            Dim source = homeLabel
+        For Each source In {HomePage.lbServerStatus, HomePage.lbInfo}
             Dim mirror As New ComponentFactory.Krypton.Toolkit.KryptonLabel With {.Location = New Point(12, top)}
             mirror.Values.Text = source.Text
             AddHandler source.TextChanged, Sub() mirror.Values.Text = source.Text
@@ -49,8 +48,7 @@ Public Class MainNavigatorForm
             top += 72
         Next
         Dim left = 12
-        For Each serviceButton In {HomePage.btStartService, HomePage.btStopService, HomePage.btRestartService}
-            Dim target = serviceButton
+        For Each target In {HomePage.btStartService, HomePage.btStopService, HomePage.btRestartService}
             Dim button As New ComponentFactory.Krypton.Toolkit.KryptonButton With {.Text = target.Text, .Location = New Point(left, 44), .Size = target.Size}
             AddHandler button.Click, Sub() InvokeOnClick(target, EventArgs.Empty)
             PageWindowsService.Controls.Add(button)

@@ -14,8 +14,7 @@ Public Class ServerParametersForm
     Public Sub New()
         InitializeComponent()
 
-        Dim bmp As Bitmap = ResourceAccess.server16
-        Icon = Icon.FromHandle(bmp.GetHicon())
+        Icon = Icon.FromHandle(ResourceAccess.server16.GetHicon())
 
         ' Binding happens before any SelectedGroupSync access; the getter relies on SelectedValue
         ' being Boolean.

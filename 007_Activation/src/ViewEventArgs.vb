@@ -9,11 +9,9 @@ Public Class UsersEventArgs
     ''' </summary>
     Public Sub New(userList As List(Of UserModel))
         Me.Users = userList
-        Dim usersBindingSource = New BindingSource With {
+        UserBindingSource = New BindingSource With {
             .DataSource = Me.Users
         }
-
-        UserBindingSource = usersBindingSource
     End Sub
 
     Public Property Users As List(Of UserModel)
