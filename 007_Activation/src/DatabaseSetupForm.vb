@@ -14,10 +14,7 @@ Public Class DatabaseSetupForm : Implements IDatabaseConnectionView
     Public Sub New()
         InitializeComponent()
 
-        Dim btmIcon As Bitmap
-        btmIcon = ResourceAccess.db
-        Me.Icon = System.Drawing.Icon.FromHandle(btmIcon.GetHicon)
-        Me.Icon = System.Drawing.Icon.FromHandle(btmIcon.GetHicon)
+        Me.Icon = System.Drawing.Icon.FromHandle(ResourceAccess.db.GetHicon)
         Me.Text = Localizer.Localize(805, "Main database")
         ' Seeded from the designer's checked state so DatabaseType has a value before the caller
         ' sets it.
